@@ -1,0 +1,9 @@
+/// <summary>
+/// Holds no state; instances differ only by reference identity.
+/// </summary>
+internal sealed class EmptyState
+{
+	public EmptyState()
+	{
+	}
+}

@@ -1,0 +1,4 @@
+Public Class DrawHyperlink
+    Sub New(HyperlinkMask As String)
+    End Sub
+End Class

@@ -1,0 +1,51 @@
+Partial Class FormAnalysisPlanning
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents LblSelection As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblProject As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents ProjectList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents SelectionList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents LblYear As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents YearList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents LblPoints As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents PointList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents bImportFromProject As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bImportFromSelection As Telerik.WinControls.UI.RadButton
+    Friend WithEvents LblJanuary As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents PlannedGroups01 As Telerik.WinControls.UI.RadCheckedDropDownList
+    Friend WithEvents PlannedGroups02 As Telerik.WinControls.UI.RadCheckedDropDownList
+    Friend WithEvents PlannedGroups03 As Telerik.WinControls.UI.RadCheckedDropDownList
+    Friend WithEvents PlannedGroups04 As Telerik.WinControls.UI.RadCheckedDropDownList
+    Friend WithEvents PlannedGroups05 As Telerik.WinControls.UI.RadCheckedDropDownList
+    Friend WithEvents PlannedGroups06 As Telerik.WinControls.UI.RadCheckedDropDownList
+    Friend WithEvents PlannedGroups07 As Telerik.WinControls.UI.RadCheckedDropDownList
+    Friend WithEvents PlannedGroups08 As Telerik.WinControls.UI.RadCheckedDropDownList
+    Friend WithEvents PlannedGroups09 As Telerik.WinControls.UI.RadCheckedDropDownList
+    Friend WithEvents PlannedGroups10 As Telerik.WinControls.UI.RadCheckedDropDownList
+    Friend WithEvents PlannedGroups12 As Telerik.WinControls.UI.RadCheckedDropDownList
+    Friend WithEvents bSavePoint As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bUpdateAnalysisPlanning As Telerik.WinControls.UI.RadButton
+    Friend WithEvents LblFebruary As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblMarch As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblApril As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblMay As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblJune As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblJuly As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblAugust As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblSeptember As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblOctober As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblNovember As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblDecember As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblIntakes As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents IntakeList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents LblPlannedSamples As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents PlannedSamples As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents bExit As Telerik.WinControls.UI.RadButton
+    Friend WithEvents Planned01 As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents Planned02 As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents Planned03 As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents Planned04 As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents Planned05 As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents Planned06 As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents Planned07 As Telerik.WinControls.UI.RadCheckBox
+End Class

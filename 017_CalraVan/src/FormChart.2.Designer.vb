@@ -1,0 +1,50 @@
+Partial Class FormChart
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents RadDock As Telerik.WinControls.UI.Docking.RadDock
+    Friend WithEvents DocumentContainer1 As Telerik.WinControls.UI.Docking.DocumentContainer
+    Private WithEvents ChartTreeWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Private WithEvents ChartWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Friend WithEvents ToolTabStrip3 As Telerik.WinControls.UI.Docking.ToolTabStrip
+    Friend WithEvents ToolTabStrip1 As Telerik.WinControls.UI.Docking.ToolTabStrip
+    Friend WithEvents ToolTabStrip4 As Telerik.WinControls.UI.Docking.ToolTabStrip
+    Private WithEvents DetailWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Friend WithEvents PropertyGrid As Telerik.WinControls.UI.RadPropertyGrid
+    Private WithEvents EditorWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Public WithEvents RadTextBox As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents RadSplitContainer1 As Telerik.WinControls.UI.RadSplitContainer
+    Friend WithEvents ToolTabStrip2 As Telerik.WinControls.UI.Docking.ToolTabStrip
+    Private WithEvents DataWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Friend WithEvents RadGridData As Telerik.WinControls.UI.RadGridView
+    Private WithEvents ParameterWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Friend WithEvents StandardViewMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DesignMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RefreshMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RefreshAllMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintPreviewMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents PChart As System.Windows.Forms.PictureBox
+    Friend WithEvents PrintDocument As System.Drawing.Printing.PrintDocument
+    Friend WithEvents PrintDialog As System.Windows.Forms.PrintDialog
+    Friend WithEvents TreeViewContextMenu As Telerik.WinControls.UI.RadContextMenu
+    Friend WithEvents AddMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents CopyMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents DeleteMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents CopyImageMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ZoomMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FitAllMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ChartTreeView As Telerik.WinControls.UI.RadTreeView
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CategoriesMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DataViewMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AxisSettingsMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SplitMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NoSplitMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitInSeriesMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,56 @@
+Partial Class FormGSearch
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents PointTypeList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents lblPointType As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents cPointType As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents cRegion As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents ExportList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents RegionList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents MunicipalityList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents ProjectList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents PointList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents GroupList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents IntakeList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents UnitList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents lblDB As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents DBList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents MaxRowsList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents cMunicipality As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents cProject As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents cPoint As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents SelectionList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents Parameters As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents cIntake As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents cSelection As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents cActive As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents cPurpose As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents StartDate As Telerik.WinControls.UI.RadDateTimePicker
+    Friend WithEvents EndDate As Telerik.WinControls.UI.RadDateTimePicker
+    Friend WithEvents cStartDate As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents cEndDate As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents cParameter As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents cParameters As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents cGroup As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents cUnit As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents cCriteria As Telerik.WinControls.UI.RadCheckBox
+    Friend WithEvents lblExport As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblRegion As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblMunicipality As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblProject As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblPoint As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblIntake As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblSelection As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblActive As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents bExit As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bExecute As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bSQL As Telerik.WinControls.UI.RadButton
+    Friend WithEvents lblPurpose As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblStartDate As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblEndDate As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblParameter As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblParameters As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblGroup As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblUnit As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblCriteria As Telerik.WinControls.UI.RadLabel
+End Class

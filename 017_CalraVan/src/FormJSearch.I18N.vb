@@ -1,0 +1,4 @@
+Partial Public Class FormJSearch
+    Inherits Telerik.WinControls.UI.RadForm
+
+End Class

@@ -1,0 +1,52 @@
+Partial Class FormMBuilderModel
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents DBList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents lblDB As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents lblProjectList As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents ProjectList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents bGenerateCellLayers As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bExit As Telerik.WinControls.UI.RadButton
+    Private WithEvents TreeView As Telerik.WinControls.UI.RadTreeView
+    Friend WithEvents bNew As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bUpdate As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bDelete As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bGetExtent As Telerik.WinControls.UI.RadButton
+    Friend WithEvents PropertyGrid As Telerik.WinControls.UI.RadPropertyGrid
+    Friend WithEvents bReadStrataFromPoints As Telerik.WinControls.UI.RadButton
+    Friend WithEvents lblData As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents bCopySettings As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bLoadSettings As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bRefresh As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bGenerateCells As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bGenerateBlocks As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bWriteStrataToPointsUsingModelBlock As Telerik.WinControls.UI.RadButton
+    Friend WithEvents RadSplitContainer1 As Telerik.WinControls.UI.RadSplitContainer
+    Friend WithEvents SplitPanel1 As Telerik.WinControls.UI.SplitPanel
+    Friend WithEvents SplitPanel2 As Telerik.WinControls.UI.SplitPanel
+    Friend WithEvents InterpretationList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents bWriteValuesToSection As Telerik.WinControls.UI.RadButton
+    Friend WithEvents LblLoadStrata As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblSettings As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblSurfaceSections As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents LblModel As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents bClearStrata As Telerik.WinControls.UI.RadButton
+    Friend WithEvents LblWriteStrata As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents bUpdateSelection As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bWriteModelValuesToSection As Telerik.WinControls.UI.RadButton
+    Friend WithEvents LblModelList As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents ModelList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents LblModelBlockList As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents ModelBlockList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents LblAlignmentList As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents AlignmentList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents LblSectionList As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents SectionList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents LblModelBlock As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents bReadStrataFromPointsAllBlocks As Telerik.WinControls.UI.RadButton
+    Friend WithEvents bGenerateCellLayersAllBlocks As Telerik.WinControls.UI.RadButton
+    Friend WithEvents LblSelectionList As Telerik.WinControls.UI.RadLabel
+    Friend WithEvents SelectionList As Telerik.WinControls.UI.RadDropDownList
+    Friend WithEvents bWriteStrataToPointsUsingSelection As Telerik.WinControls.UI.RadButton
+    Friend WithEvents LblSurfaceModels As Telerik.WinControls.UI.RadLabel
+End Class

@@ -1,0 +1,6 @@
+Imports Telerik.WinControls.UI
+
+Partial Public Class FormMain
+    Inherits RadRibbonForm
+
+End Class

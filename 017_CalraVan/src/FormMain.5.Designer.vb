@@ -1,0 +1,49 @@
+Partial Class FormMain
+    Inherits Telerik.WinControls.UI.RadRibbonForm
+
+    Friend WithEvents QueryReloadAllViewButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ReloadAllViewsButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents QueryCreateItemScriptButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents QueryNewViewButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents QuerySortGroup As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents QueryNoSortButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents QuerySortAscendingButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents QuerySortDescendingButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ImportExpressionGroup As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents ImportExpressionSQLButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ImportExpressionVBButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ImportExpressionClearButton As Telerik.WinControls.UI.RadButtonElement
+    Private WithEvents ReportWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Friend WithEvents ReportDesign1Group As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents ReportAddItemButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ReportDeleteItemButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ReportCopyItemButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ReportColumnsGroup As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents ReportLoadColumnsButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ReportDeleteColumnButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ReportRefreshGroup As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents ReportExecuteGroup As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents ReportRefreshAllButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ReportRefreshDefinitionButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ReportExecuteButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ReportAbortButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ReportPrintGroup As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents ReportPrintPreview As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ReportPrint As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ReportPageSetup As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents FormsAddNewButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents FormsDeleteButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents FormsCopyButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents FormsPasteButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents FormsCopyAppendButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents DrawingRefreshAllButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents Scale As Telerik.WinControls.UI.RadLabelElement
+    Public WithEvents RadLabelElement1 As Telerik.WinControls.UI.RadLabelElement
+    Friend WithEvents MobileGroup As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents Tester1Button As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents QueryUpdateItemScriptButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ChartsCopyButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ChartsDecorationGroup1 As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents ChartsViewGroup As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents ChartsStandardViewButton As Telerik.WinControls.UI.RadButtonElement
+End Class

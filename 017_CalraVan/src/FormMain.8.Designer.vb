@@ -1,0 +1,53 @@
+Partial Class FormMain
+    Inherits Telerik.WinControls.UI.RadRibbonForm
+
+    Friend WithEvents Draw3DNavigate3 As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents Draw3DFitButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents DrawingViewSymbolDefButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents DrawingViewSymbolListButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ChartsGeneralGroup2 As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents ChartsSaveButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ImportDataMapperGroup2 As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents ImportDataMapperTestButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents FormsHistoryButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents QueryViewGroup2 As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents QueryEditViewButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents QueryUpdateViewButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents DrawingSizeGroup As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents DrawingSizesDropDownList As Telerik.WinControls.UI.RadDropDownListElement
+    Friend WithEvents RadButtonElement14 As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents DrawingSetSizeButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents Draw3DNavigate4 As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents Draw3DIsoViewButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents DrawingViewDataButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ImportEdit3Group As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents ImportUpdateItemButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents Draw3DRenderButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents CoordinatesTransformButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents bUsername As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents bVersion As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents FormsGISGroup As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents FormsGISAddLayerButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents FormsGISAddProjectButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents FormsGISExportButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents DrawingPdfButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents DrawingCADButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents DrawingSvgButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents DrawingPngButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents MapsRefreshDataButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents RadButtonElement15 As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents FormsSaveGroup As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents RadButtonElement18 As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents FormsSaveButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents RadButtonElement17 As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents FormsCancelButton As Telerik.WinControls.UI.RadButtonElement
+    Public WithEvents Epsg As Telerik.WinControls.UI.RadLabelElement
+    Friend WithEvents ImportDataMapperToggleDropDownButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ImportDataMapperSQLButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents MapsNavigateGroup3 As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents MapsPanButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ShortcutFileGroup As Telerik.WinControls.UI.RadRibbonBarGroup
+    Friend WithEvents ShortcutOpenFileButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents ShortcutSaveFileButton As Telerik.WinControls.UI.RadButtonElement
+    Friend WithEvents FolderDesignRefreshButton As Telerik.WinControls.UI.RadButtonElement
+End Class

@@ -1,0 +1,49 @@
+Partial Class FormMap
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents RadDock As Telerik.WinControls.UI.Docking.RadDock
+    Friend WithEvents ToolTabStrip4 As Telerik.WinControls.UI.Docking.ToolTabStrip
+    Private WithEvents DetailWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Friend WithEvents PropertyGrid As Telerik.WinControls.UI.RadPropertyGrid
+    Friend WithEvents ToolTabStrip3 As Telerik.WinControls.UI.Docking.ToolTabStrip
+    Friend WithEvents DocumentContainer As Telerik.WinControls.UI.Docking.DocumentContainer
+    Friend WithEvents OpenFileDialog As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog As System.Windows.Forms.SaveFileDialog
+    Private WithEvents MapTreeWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Friend WithEvents ToolTabStrip2 As Telerik.WinControls.UI.Docking.ToolTabStrip
+    Private WithEvents MapWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Private WithEvents MapOverviewWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Private WithEvents EditorWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Public WithEvents RadTextBox As Telerik.WinControls.UI.RadTextBox
+    Friend WithEvents MapMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents StandardViewMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DesignViewMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PanMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RefreshMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrintPreviewMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RadSplitContainer2 As Telerik.WinControls.UI.RadSplitContainer
+    Friend WithEvents ToolTabStrip8 As Telerik.WinControls.UI.Docking.ToolTabStrip
+    Friend WithEvents LayerContextMenu As Telerik.WinControls.UI.RadContextMenu
+    Friend WithEvents LayerZoomContextMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadMenuSeparatorItem1 As Telerik.WinControls.UI.RadMenuSeparatorItem
+    Friend WithEvents LayerSaveAsContextMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Private WithEvents ParameterWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Private WithEvents MapListWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Friend WithEvents DataViewMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolTabStrip5 As Telerik.WinControls.UI.Docking.ToolTabStrip
+    Friend WithEvents ToolTabStrip1 As Telerik.WinControls.UI.Docking.ToolTabStrip
+    Public WithEvents MapTreeView As Telerik.WinControls.UI.RadTreeView
+    Public WithEvents LegendWindow As Telerik.WinControls.UI.Docking.ToolWindow
+    Public WithEvents MapBox As SharpMap.Forms.MapBox
+    Public WithEvents MapOverViewBox As SharpMap.Forms.MapBox
+    Public WithEvents MapListGrid As Telerik.WinControls.UI.RadGridView
+    Friend WithEvents RadMenuSeparatorItem2 As Telerik.WinControls.UI.RadMenuSeparatorItem
+    Friend WithEvents LayerSelectContextMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RefreshDataMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,50 @@
+Partial Class FormMap
+    Inherits Telerik.WinControls.UI.RadForm
+
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents CopyMenuItem As ToolStripMenuItem
+    Friend WithEvents AddItemContextMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents CopyItemContextMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents DeleteItemContextMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadMenuSeparatorItem3 As Telerik.WinControls.UI.RadMenuSeparatorItem
+    Friend WithEvents ZoomMenuItem As ToolStripMenuItem
+    Friend WithEvents ZoomAreaMenuItem As ToolStripMenuItem
+    Friend WithEvents ZoomInMenuItem As ToolStripMenuItem
+    Friend WithEvents ZoomOutMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ZoomSelectedMenuItem As ToolStripMenuItem
+    Friend WithEvents ZoomLayerMenuItem As ToolStripMenuItem
+    Friend WithEvents ZoomExtentMenuItem As ToolStripMenuItem
+    Friend WithEvents SaveExtentMenuItem As ToolStripMenuItem
+    Friend WithEvents AddMenuItem As ToolStripMenuItem
+    Friend WithEvents AddSectionMenuItem As ToolStripMenuItem
+    Friend WithEvents AddPointMenuItem As ToolStripMenuItem
+    Friend WithEvents AddAreaMenuItem As ToolStripMenuItem
+    Friend WithEvents AddAlignmentMenuItem As ToolStripMenuItem
+    Friend WithEvents SelectMenuItem As ToolStripMenuItem
+    Friend WithEvents SelectPointMenuItem As ToolStripMenuItem
+    Friend WithEvents SelectAreaMenuItem As ToolStripMenuItem
+    Friend WithEvents SelectPolygonMenuItem As ToolStripMenuItem
+    Friend WithEvents SelectLayerMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents ClearSelectionMenuItem As ToolStripMenuItem
+    Friend WithEvents ItemsContextMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents AddShortcutMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents InfoMenuItem As ToolStripMenuItem
+    Friend WithEvents InfoPointMenuItem As ToolStripMenuItem
+    Friend WithEvents InfoAreaMenuItem As ToolStripMenuItem
+    Friend WithEvents ShortcutsContextMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents AddShortcutContextMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents EditShortcutContextMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents DeleteShortcutContextMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents RadMenuSeparatorItem4 As Telerik.WinControls.UI.RadMenuSeparatorItem
+    Friend WithEvents RadMenuSeparatorItem5 As Telerik.WinControls.UI.RadMenuSeparatorItem
+    Friend WithEvents CategoriesContextMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents GroupEditMenuItem As Telerik.WinControls.UI.RadMenuItem
+    Friend WithEvents PrintDialog As PrintDialog
+    Friend WithEvents PrintDocument As System.Drawing.Printing.PrintDocument
+    Public WithEvents PLegend As PictureBox
+    Friend WithEvents ToolStripSeparator7 As ToolStripSeparator
+    Friend WithEvents CopyCurrentPositionMenuItem As ToolStripMenuItem
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' Has no logic of its own beyond the designer setup.
+''' </summary>
+Public Class FormPointAddFile
+
+End Class

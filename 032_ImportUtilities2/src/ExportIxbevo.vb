@@ -1,0 +1,6 @@
+Imports System.Data.SqlClient
+Imports DBUtilities
+
+Public Class ExportIxbevo
+
+End Class
