@@ -82,7 +82,7 @@ Partial Public Class ChartSeries
           If Me.Chart.DisplayLimits And Me.ChartArea.DisplayLimits And DisplayLimits Then
 
             If BreakMaskA <> "" Then
-              BreakValue = SystemUtilities2.Object1.Substitute(BreakMaskA, DRow)
+              BreakValue = MetaDataUtilities2.metaMisc.Substitute(BreakMaskA, DRow)
 
               ' BreakValue2 holds the previous row's group, so the lookup runs only when the value
               ' changes. A value that comes back later is found by Find rather than added twice.
@@ -108,7 +108,7 @@ Partial Public Class ChartSeries
             ' The second split applies only with ExtendedSplit. Its groups are looked up inside
             ' the ChartPointLists of the current first-level group.
             If BreakMaskB <> "" And ExtendedSplit = True Then
-              BreakValueB = SystemUtilities2.Object1.Substitute(BreakMaskB, DRow)
+              BreakValueB = MetaDataUtilities2.metaMisc.Substitute(BreakMaskB, DRow)
 
               If BreakValueB <> BreakValueB2 Then
                 ChartPointList = ChartPointLists.Find(ChartPointList.FindByBreakValue(BreakValueB))

@@ -16,7 +16,9 @@ namespace DbfFile
         {
             HeaderOnly,
             AsNew,
-            GetData
+            GetData,
+            // The name GISUtilities2 creates its files with.
+            eOpenReadWrite = AsNew
         }
         private struct udtHeader
         {
@@ -113,7 +115,7 @@ namespace DbfFile
             if (mode == eOpenMode.AsNew)
             {
                 // AsNew deletes any existing target and temporary file, then opens the temporary
-                // file for rows; other modes open no file here.
+                // file for rows; the other modes read the existing file's header.
                 if (Operators.CompareString(FileSystem.Dir(msFileName), "", TextCompare: false) != 0)
                 {
                     FileSystem.Kill(msFileName);
@@ -124,6 +126,10 @@ namespace DbfFile
                 }
                 chnDbf = checked((short)FileSystem.FreeFile());
                 FileSystem.FileOpen(chnDbf, TmpFileName(), OpenMode.Output, OpenAccess.Write);
+            }
+            else
+            {
+                ReadHeader();
             }
             return result;
         }

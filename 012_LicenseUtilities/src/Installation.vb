@@ -101,6 +101,8 @@ Public Class Installation
         Success = 0
         NewInstallation = 1
         LicenseInValid = 2
+        Trial = 3
+        RegistrationTerminated = 4
         LicenseNotValidated = 5
         LicenseMissingInformation = 7
         LicenseMailError = 8

@@ -124,7 +124,9 @@ Public Class CfgItem
 
         ' The key is opened writable so the numbered values can be deleted through it. When it
         ' cannot be opened, nothing is deleted.
-        regkey = My.Computer.Registry.LocalMachine.OpenSubKey(RegistryPrefix + "Dravaza\RAMServer" + RegistrySuffix, True)
+        ' The hive is taken from the front of RegistryPrefix and the rest is the subkey path.
+        Dim hive As Microsoft.Win32.RegistryKey = If(RegistryPrefix.StartsWith("HKEY_CURRENT_USER\"), My.Computer.Registry.CurrentUser, My.Computer.Registry.LocalMachine)
+        regkey = hive.OpenSubKey(Mid(RegistryPrefix, InStr(RegistryPrefix, "\") + 1) + "Dravaza\RAMServer" + RegistrySuffix, True)
         If regkey IsNot Nothing Then
             Dim i As Int32 = 1
             Dim bStop As Boolean = True

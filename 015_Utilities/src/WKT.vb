@@ -5,9 +5,9 @@ Imports System.Security
 Imports System.Data.SqlClient
 Public Module WKT
     ''' <summary>
-    ''' Parses WKT into p (all points, in order) and np (per-part counts, 1-based; np(0) = 0). p and
-    ''' np are never resized, so the caller must size them for every point and part. nr returns the
-    ''' number of parts.
+    ''' Parses WKT into p (all points, in order) and np (running point totals, 1-based; np(0) = 0,
+    ''' so part i holds p(np(i - 1)) to p(np(i) - 1)). p and np are never resized, so the caller
+    ''' must size them for every point and part. nr returns the number of parts.
     ''' </summary>
     Public Function WKTParse(ByVal WKT As String, ByRef p() As System.Windows.Point, ByRef np() As Integer, ByRef nr As Integer, Optional ByRef XMin As Double = -999, Optional ByRef YMin As Double = -999, Optional ByRef XMax As Double = -999, Optional ByRef YMax As Double = -999) As String
         Dim WKTType As String
@@ -107,6 +107,7 @@ Public Module WKT
             np(0) = 0
             Do While Pos > 0
                 nr += 1
+                np(nr) = np(nr - 1)
 
                 For i = Pos To temp.Length - 1
                     If Mid(temp, i, 1) <> "(" Then
@@ -147,6 +148,7 @@ Public Module WKT
             np(0) = 0
             Do While Pos > 0
                 nr += 1
+                np(nr) = np(nr - 1)
 
                 ' Double brackets are collapsed so that each pass reads one ring between a single
                 ' "(" and the next ")".
@@ -194,6 +196,7 @@ Public Module WKT
             Do While Pos > 0
 
                 nr += 1
+                np(nr) = np(nr - 1)
 
 
                 temp = Replace(temp, "((", "(")
@@ -231,6 +234,7 @@ Public Module WKT
             Do While Pos > 0
 
                 nr += 1
+                np(nr) = np(nr - 1)
 
 
                 j = InStr(Pos, temp, "(", CompareMethod.Text)
@@ -265,6 +269,7 @@ Public Module WKT
             np(0) = 0
             Do While Pos > 0
                 nr += 1
+                np(nr) = np(nr - 1)
                 j = InStr(Pos, temp, "(", CompareMethod.Text)
                 k = InStr(j + 1, temp, ")", CompareMethod.Text)
                 If k < j Then

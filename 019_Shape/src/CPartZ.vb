@@ -292,9 +292,10 @@ Err_AddPointZ:
             If iAfter > mCntPkt Then iAfter = 2
 
             ' DirAnglePrior is the direction of the edge leaving point i, and DirAngle is the
-            ' direction of the edge arriving at it.
-            DirAnglePrior = Dir_Angle(mPktZ(i).X, mPktZ(i).Y, mPktZ(iAfter).X, mPktZ(iAfter).Y)
-            DirAngle = Dir_Angle(mPktZ(iBefore).X, mPktZ(iBefore).Y, mPktZ(i).X, mPktZ(i).Y)
+            ' direction of the edge arriving at it, in degrees clockwise (Dir_Angle gives radians
+            ' counterclockwise).
+            DirAnglePrior = -Dir_Angle(mPktZ(i).X, mPktZ(i).Y, mPktZ(iAfter).X, mPktZ(iAfter).Y) * 180 / Math.PI
+            DirAngle = -Dir_Angle(mPktZ(iBefore).X, mPktZ(iBefore).Y, mPktZ(i).X, mPktZ(i).Y) * 180 / Math.PI
 
             DirAngleDif = DirAnglePrior - DirAngle
             ' The turn at this vertex is folded into -180..180. Leaving at 10 and arriving at 350

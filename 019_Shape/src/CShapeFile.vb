@@ -39,6 +39,10 @@ Imports VB = Microsoft.VisualBasic
         typePolygonM = 25
         typeMultiPointM = 28
         typeMultiPatch = 31
+        ' The names GISUtilities2 asks for.
+        eShapePoint = 1
+        eShapePolyline = 3
+        eShapePolygon = 5
     End Enum
 
     Private mlShapeType As SHAPEFILETYPE
@@ -1774,17 +1778,20 @@ errProc:
                 bNewExtentDefined = True
             Else
                 'update extent for subsequent data point
+                ' A shape can widen both ends at once, so each bound is checked on its own.
                 If shp.Xmin < .Xmin Then
                     .Xmin = shp.Xmin
                     bNewExtentDefined = True
-                ElseIf shp.Xmax > .Xmax Then
+                End If
+                If shp.Xmax > .Xmax Then
                     .Xmax = shp.Xmax
                     bNewExtentDefined = True
                 End If
                 If shp.Ymax > .Ymax Then
                     .Ymax = shp.Ymax
                     bNewExtentDefined = True
-                ElseIf shp.Ymin < .Ymin Then
+                End If
+                If shp.Ymin < .Ymin Then
                     .Ymin = shp.Ymin
                     bNewExtentDefined = True
                 End If
@@ -1792,7 +1799,8 @@ errProc:
                     If shp.Zmax > .Zmax Then
                         .Zmax = shp.Zmax
                         bNewExtentDefined = True
-                    ElseIf shp.Zmin < .Zmin Then
+                    End If
+                    If shp.Zmin < .Zmin Then
                         .Zmin = shp.Zmin
                         bNewExtentDefined = True
                     End If

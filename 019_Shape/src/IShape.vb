@@ -9,6 +9,13 @@ Public Interface _IShape
   ReadOnly Property IsNull() As Boolean
   WriteOnly Property MakeNull() As Boolean
 
+  ReadOnly Property Xmin() As Double
+  ReadOnly Property Xmax() As Double
+  ReadOnly Property Ymin() As Double
+  ReadOnly Property Ymax() As Double
+  ReadOnly Property Zmin() As Double
+  ReadOnly Property Zmax() As Double
+
   Function ShapeType() As Integer
   Function Distance(ByRef aShape As Object) As Double
 End Interface
@@ -47,38 +54,38 @@ Public Class IShape
     ''' <summary>
     ''' Bounding box of the shape, read-only from outside.
     ''' </summary>
-    Public ReadOnly Property Ymax() As Double
+    Public ReadOnly Property Ymax() As Double Implements _IShape.Ymax
         Get
 
         End Get
     End Property
 
-    Public ReadOnly Property Ymin() As Double
+    Public ReadOnly Property Ymin() As Double Implements _IShape.Ymin
         Get
 
         End Get
     End Property
 
-    Public ReadOnly Property Xmin() As Double
+    Public ReadOnly Property Xmin() As Double Implements _IShape.Xmin
         Get
 
         End Get
     End Property
 
-    Public ReadOnly Property Xmax() As Double
+    Public ReadOnly Property Xmax() As Double Implements _IShape.Xmax
         Get
 
         End Get
     End Property
 
 
-    Public ReadOnly Property Zmin() As Double
+    Public ReadOnly Property Zmin() As Double Implements _IShape.Zmin
         Get
 
         End Get
     End Property
 
-    Public ReadOnly Property Zmax() As Double
+    Public ReadOnly Property Zmax() As Double Implements _IShape.Zmax
         Get
 
         End Get

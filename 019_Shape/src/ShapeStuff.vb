@@ -122,28 +122,28 @@ ItemErr:
     End Set
   End Property
 
-  Private ReadOnly Property _IShape_Xmax() As Double
+  Private ReadOnly Property _IShape_Xmax() As Double Implements _IShape.Xmax
     Get
       _IShape_Xmax = uExt.Xmax
     End Get
 
   End Property
 
-  Private ReadOnly Property _IShape_Ymax() As Double
+  Private ReadOnly Property _IShape_Ymax() As Double Implements _IShape.Ymax
     Get
       _IShape_Ymax = uExt.Ymax
     End Get
 
   End Property
 
-  Private ReadOnly Property _IShape_Zmax() As Double
+  Private ReadOnly Property _IShape_Zmax() As Double Implements _IShape.Zmax
     Get
       MsgBox("SNot Implemented")
     End Get
 
   End Property
 
-  Private ReadOnly Property _IShape_Xmin() As Double
+  Private ReadOnly Property _IShape_Xmin() As Double Implements _IShape.Xmin
     Get
       _IShape_Xmin = uExt.Xmin
     End Get
@@ -160,14 +160,14 @@ ItemErr:
     End Set
   End Property
 
-  Private ReadOnly Property _IShape_Ymin() As Double
+  Private ReadOnly Property _IShape_Ymin() As Double Implements _IShape.Ymin
     Get
       _IShape_Ymin = uExt.Ymin
     End Get
 
   End Property
 
-  Private ReadOnly Property _IShape_Zmin() As Double
+  Private ReadOnly Property _IShape_Zmin() As Double Implements _IShape.Zmin
     Get
       MsgBox("SNot Implemented")
     End Get
@@ -312,28 +312,28 @@ ItemErr:
     End Set
   End Property
 
-  Private ReadOnly Property _IShape_Xmax() As Double
+  Private ReadOnly Property _IShape_Xmax() As Double Implements _IShape.Xmax
     Get
       _IShape_Xmax = uExt.Xmax
     End Get
 
   End Property
 
-  Private ReadOnly Property _IShape_Ymax() As Double
+  Private ReadOnly Property _IShape_Ymax() As Double Implements _IShape.Ymax
     Get
       _IShape_Ymax = uExt.Ymax
     End Get
 
   End Property
 
-  Private ReadOnly Property _IShape_Zmax() As Double
+  Private ReadOnly Property _IShape_Zmax() As Double Implements _IShape.Zmax
     Get
       _IShape_Zmax = uExt.Zmax
     End Get
 
   End Property
 
-  Private ReadOnly Property _IShape_Xmin() As Double
+  Private ReadOnly Property _IShape_Xmin() As Double Implements _IShape.Xmin
     Get
       _IShape_Xmin = uExt.Xmin
     End Get
@@ -346,14 +346,14 @@ ItemErr:
     End Set
   End Property
 
-  Private ReadOnly Property _IShape_Ymin() As Double
+  Private ReadOnly Property _IShape_Ymin() As Double Implements _IShape.Ymin
     Get
       _IShape_Ymin = uExt.Ymin
     End Get
 
   End Property
 
-  Private ReadOnly Property _IShape_Zmin() As Double
+  Private ReadOnly Property _IShape_Zmin() As Double Implements _IShape.Zmin
     Get
       _IShape_Zmin = uExt.Zmin
     End Get
@@ -469,7 +469,7 @@ Class CRect
     MsgBox("NOT IMPLEMENTED")
   End Function
 
-  Private ReadOnly Property _IShape_Ymin() As Double
+  Private ReadOnly Property _IShape_Ymin() As Double Implements _IShape.Ymin
     Get
       _IShape_Ymin = POINT2.Y
     End Get
@@ -482,7 +482,7 @@ Class CRect
     End Get
   End Property
 
-  Private ReadOnly Property _IShape_Xmin() As Double
+  Private ReadOnly Property _IShape_Xmin() As Double Implements _IShape.Xmin
     Get
       _IShape_Xmin = POINT1.X
     End Get
@@ -495,28 +495,28 @@ Class CRect
     End Set
   End Property
 
-  Private ReadOnly Property _IShape_Xmax() As Double
+  Private ReadOnly Property _IShape_Xmax() As Double Implements _IShape.Xmax
     Get
       _IShape_Xmax = POINT2.X
     End Get
 
   End Property
 
-  Private ReadOnly Property _IShape_Ymax() As Double
+  Private ReadOnly Property _IShape_Ymax() As Double Implements _IShape.Ymax
     Get
       _IShape_Ymax = POINT1.Y
     End Get
 
   End Property
 
-  Private ReadOnly Property _IShape_Zmin() As Double
+  Private ReadOnly Property _IShape_Zmin() As Double Implements _IShape.Zmin
     Get
       MsgBox("SNot Implemented")
     End Get
 
   End Property
 
-  Private ReadOnly Property _IShape_Zmax() As Double
+  Private ReadOnly Property _IShape_Zmax() As Double Implements _IShape.Zmax
     Get
       MsgBox("SNot Implemented")
     End Get
@@ -656,7 +656,7 @@ End Class
         MsgBox("NOT IMPLEMENTED")
     End Function
 
-    Private ReadOnly Property _IShape_Ymin() As Double
+    Private ReadOnly Property _IShape_Ymin() As Double Implements _IShape.Ymin
         Get
             _IShape_Ymin = POINT2.Y
 
@@ -669,7 +669,7 @@ End Class
         End Get
     End Property
 
-    Private ReadOnly Property _IShape_Xmin() As Double
+    Private ReadOnly Property _IShape_Xmin() As Double Implements _IShape.Xmin
         Get
             _IShape_Xmin = POINT1.X
         End Get
@@ -681,27 +681,27 @@ End Class
         End Set
     End Property
 
-    Private ReadOnly Property _IShape_Xmax() As Double
+    Private ReadOnly Property _IShape_Xmax() As Double Implements _IShape.Xmax
         Get
             _IShape_Xmax = POINT2.X
         End Get
     End Property
 
-    Private ReadOnly Property _IShape_Ymax() As Double
+    Private ReadOnly Property _IShape_Ymax() As Double Implements _IShape.Ymax
         Get
             _IShape_Ymax = POINT1.Y
 
         End Get
     End Property
 
-    Private ReadOnly Property _IShape_Zmin() As Double
+    Private ReadOnly Property _IShape_Zmin() As Double Implements _IShape.Zmin
         Get
             _IShape_Zmin = mdZmin
         End Get
 
     End Property
 
-    Private ReadOnly Property _IShape_Zmax() As Double
+    Private ReadOnly Property _IShape_Zmax() As Double Implements _IShape.Zmax
         Get
             _IShape_Zmax = mdZmax
         End Get

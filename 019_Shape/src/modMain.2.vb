@@ -2,11 +2,7 @@ Option Compare Text
 Option Strict Off
 Option Explicit On
 
-Module modMain
-
-  Public gdMaxClosePolygonDistance As Double
-  Public gIsEnsureClockWise As Boolean
-  Public gIsRejectCrossingPolygon As Boolean
+Partial Module modMain
 
   Public Structure udtPkt
     Dim X As Double
@@ -17,15 +13,6 @@ Module modMain
     Dim X As Double
     Dim Y As Double
     Dim Z As Double
-  End Structure
-
-  Public Structure udtExtent
-    Dim Xmin As Double
-    Dim Xmax As Double
-    Dim Ymin As Double
-    Dim Ymax As Double
-    Dim Zmin As Double
-    Dim Zmax As Double
   End Structure
 
   ' Function to get larger value
@@ -55,29 +42,6 @@ Module modMain
   errorhandler:
 
   End Function
-
-  '  Debugging aid used in the shapefile reader/writer
-  Sub DebugPrint(ByVal sStr As String)
-
-    ' Static keeps the line counter across calls, so numbering continues through the whole run.
-    Static iLineNo As Integer
-    Dim iFileNo As Integer
-
-    ' Option Compare Text makes this test case-insensitive, so only "Rotate" in any casing is
-    ' logged.
-    If sStr <> "Rotate" Then Exit Sub
-
-    iLineNo = iLineNo + 1
-
-    iFileNo = 17
-
-    FileOpen(iFileNo, "C:\DebugPrnt.txt", OpenMode.Append)
-    sStr = Replace(sStr, " ", vbTab)
-    PrintLine(iFileNo, CStr(iLineNo) & vbTab & sStr)
-    FileClose(iFileNo)
-    Debug.Print(CStr(iLineNo), sStr)
-
-  End Sub
 
   ''' <summary>
   ''' Collapses the extent onto one point so later min/max updates can only widen it. Z defaults to

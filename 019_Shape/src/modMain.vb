@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Module modMain
+Partial Module modMain
     ''' <summary>
     ''' These settings live in the module, so every CShapeFile instance reads and writes the same
     ''' three values.
@@ -19,6 +19,16 @@ Module modMain
         Dim Zmin As Double
         Dim Zmax As Double
     End Structure
+
+    ''' <summary>
+    ''' ShapeType values of the shape classes: the shapefile codes, and shpRect for the
+    ''' rectangles, which no shapefile holds.
+    ''' </summary>
+    Public Enum enumShapeType
+        shpPolyLine = 3
+        shpPolyLineZ = 13
+        shpRect = -1
+    End Enum
 
     Sub DebugPrint(ByVal sMsg As String)
         Debug.Print(sMsg)

@@ -199,7 +199,7 @@ Public Class Marker
     ''' This constructor renders the marker into a new 32-bit premultiplied-alpha bitmap, returned
     ''' through Image, for use as an icon or legend swatch.
     ''' </summary>
-    Public Sub New(Marker As String, PointColor As Color, PointSize As Single, FillColor As Color, EnableOutline As Boolean, OutlineColor As Color, OutlineWidth As Single)
+    Public Sub New(Marker As String, PointColor As Color, PointSize As Single, FillColor As Color, EnableOutline As Boolean, OutlineColor As Color, Optional OutlineWidth As Single = 1)
         Try
             d = Marker
             Me.PointColor = PointColor

@@ -33,6 +33,14 @@ Public Class DBFormat
             _DBFormat = value
         End Set
     End Property
+    Public Property DBFormat As String
+        Get
+            Return _DBFormat
+        End Get
+        Set(value As String)
+            _DBFormat = value
+        End Set
+    End Property
     Public Property Description As String
         Get
             Return _Description

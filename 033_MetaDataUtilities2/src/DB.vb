@@ -19,12 +19,12 @@ Public Class DB
     Sub New(ByVal DBFormat As DBFormat, ByVal DRow As DataRow)
         Try
             Me.DBFormat = DBFormat
-            Me.DBId = Utilities.nz(DRow("DBId"), Guid.NewGuid)
-            Me.DBShort = Utilities.nz(DRow("DBShort"), "")
+            Me.DBId = Utilities.Strings.nz(DRow("DBId"), Guid.NewGuid)
+            Me.DBShort = Utilities.Strings.nz(DRow("DBShort"), "")
             ' DBType may be stored as its enum number or as a display name. Option Compare Text
             ' makes the name matches case-insensitive. An unrecognised name leaves DBType at 0,
             ' which is MSAccess.
-            Dim DBtypeString As String = Utilities.nz(DRow("DBType"), -1)
+            Dim DBtypeString As String = Utilities.Strings.nz(DRow("DBType"), -1)
             If IsNumeric(DBtypeString) Then
                 Me.DBType = Val(DBtypeString)
             Else
@@ -34,11 +34,11 @@ Public Class DB
                 If DBtypeString = "Web Service" Then Me.DBType = DatabaseType.WebService
                 If DBtypeString = "Web Service - GEUS" Then Me.DBType = DatabaseType.JupiterWebService
             End If
-            Me.DBExclusively = Utilities.nz(DRow("DBExclusively"), False)
-            Me.DBConnect = Utilities.nz(DRow("DBConnect"), "")
-            Me.DBPageId = Utilities.nz(DRow("DBPageId"), Guid.Empty)
-            Me.DBIdentityProvider = Utilities.nz(DRow("DBIdentityProvider"), "")
-            Me.DBUsername = Utilities.nz(DRow("DBUsername"), "")
+            Me.DBExclusively = Utilities.Strings.nz(DRow("DBExclusively"), False)
+            Me.DBConnect = Utilities.Strings.nz(DRow("DBConnect"), "")
+            Me.DBPageId = Utilities.Strings.nz(DRow("DBPageId"), Guid.Empty)
+            Me.DBIdentityProvider = Utilities.Strings.nz(DRow("DBIdentityProvider"), "")
+            Me.DBUsername = Utilities.Strings.nz(DRow("DBUsername"), "")
             ' Older SQL Server rows kept the user only inside the connection string. "User Id" is
             ' tried first and "UId" is tried second.
             If Me.DBUsername = "" And Me.DBType = DatabaseType.SQLServer Then
@@ -47,9 +47,9 @@ Public Class DB
             If Me.DBUsername = "" And Me.DBType = DatabaseType.SQLServer Then
                 Me.DBUsername = GetAttributevalue(Me.DBConnect, "UId", "", ";")
             End If
-            Me.DBPassword = Utilities.nz(DRow("DBPassword"), "")
-            Me.DBDate = Utilities.nz(DRow("DBDate"), #1900-01-01#)
-            Me.DBActive = Utilities.nz(DRow("DBActive"), True)
+            Me.DBPassword = Utilities.Strings.nz(DRow("DBPassword"), "")
+            Me.DBDate = Utilities.Strings.nz(DRow("DBDate"), #1900-01-01#)
+            Me.DBActive = Utilities.Strings.nz(DRow("DBActive"), True)
 
             ' This requires a DataSet relation named "DBShortcuts". If any step throws, a message
             ' box is shown and every field after that step keeps its default.
@@ -224,19 +224,19 @@ Public Class DB
     Public Sub Save(ByVal DTab As DataTable)
         Try
             Dim DRow As DataRow = DTab.NewRow
-            DRow("DBFormat") = Utilities.nulv(Me.DBFormat.hb, "")
+            DRow("DBFormat") = Utilities.Strings.nulv(Me.DBFormat.hb, "")
             DRow("DBId") = Me.DBId
-            DRow("DBShort") = Utilities.nulv(Me.DBShort, "")
-            DRow("DBConnect") = Utilities.nulv(Me.DBConnect, "")
+            DRow("DBShort") = Utilities.Strings.nulv(Me.DBShort, "")
+            DRow("DBConnect") = Utilities.Strings.nulv(Me.DBConnect, "")
             ' The type is written as its number, which the IsNumeric branch of the row constructor
             ' reads back.
-            DRow("DBType") = Utilities.nulv(Me.DBType, "")
+            DRow("DBType") = Utilities.Strings.nulv(Me.DBType, "")
             DRow("DBExclusively") = Me.DBExclusively
-            DRow("DBPageId") = Utilities.nulv(Me.DBPageId, Guid.Empty)
-            DRow("DBIdentityProvider") = Utilities.nulv(Me.DBIdentityProvider, "")
-            DRow("DBUsername") = Utilities.nulv(Me.DBUsername, "")
-            DRow("DBPassword") = Utilities.nulv(Me.DBPassword, "")
-            DRow("DBDate") = Utilities.nulv(Me.DBDate, #1900-01-01#)
+            DRow("DBPageId") = Utilities.Strings.nulv(Me.DBPageId, Guid.Empty)
+            DRow("DBIdentityProvider") = Utilities.Strings.nulv(Me.DBIdentityProvider, "")
+            DRow("DBUsername") = Utilities.Strings.nulv(Me.DBUsername, "")
+            DRow("DBPassword") = Utilities.Strings.nulv(Me.DBPassword, "")
+            DRow("DBDate") = Utilities.Strings.nulv(Me.DBDate, #1900-01-01#)
             DRow("DBActive") = Me.DBActive
             DTab.Rows.Add(DRow)
         Catch ex As System.Exception
@@ -540,9 +540,9 @@ Public Class DB
     Public Function Backup() As String
         'take backup
         Try
-            Dim FilePath As String = Utilities.FindPath(Me.FileName)
-            Dim FileNameWithoutExtension As String = Utilities.FindName(Me.FileName)
-            Dim Extension As String = Utilities.FindExtension(Me.FileName)
+            Dim FilePath As String = Utilities.Strings.FindPath(Me.FileName)
+            Dim FileNameWithoutExtension As String = Utilities.Strings.FindName(Me.FileName)
+            Dim Extension As String = Utilities.Strings.FindExtension(Me.FileName)
             ' The copy goes into the same folder as name_yyyyMMdd_HHmmss.ext. Two backups within
             ' the same second get the same name.
             Dim NewFileName As String = FilePath & "\" & FileNameWithoutExtension & "_" & Format(Now, "yyyyMMdd_HHmmss") & "." & Extension
@@ -581,7 +581,7 @@ Public Class DBFind
     Public Sub Save(ByVal FTab As DataTable)
         Try
             Dim FRow As DataRow = FTab.NewRow
-            FRow("Text") = Utilities.nulv(Me.Text, "")
+            FRow("Text") = Utilities.Strings.nulv(Me.Text, "")
             FTab.Rows.Add(FRow)
         Catch ex As System.Exception
             MsgBox(ex.ToString)

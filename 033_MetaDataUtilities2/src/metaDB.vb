@@ -346,7 +346,7 @@ Public Class metaDB
             DBTableTab = DSet.Tables("sysTables")
             DBRoleTab = DSet.Tables("sysRoles")
             DBTableRoleTab = DSet.Tables("sysTableRoles")
-            FormRelationTab = DSet.Tables("System")
+            FormRelationTab = DSet.Tables("FormRelations")
 
             For Each SystemRow As DataRow In SystemTab.Rows
                 Setup = Strings.nz(SystemRow("Setup"), "UK")
@@ -754,7 +754,7 @@ Public Class metaDB
                         MetaDBTable.Sequence = ColumnSequence
                         metaDBTables.Add(MetaDBTable)
                     Else
-                        MetaDBTable.Reload(ACatTable)
+                        MetaDBTable.Reload(ACatTable, True)
                     End If
                 End If
             Next

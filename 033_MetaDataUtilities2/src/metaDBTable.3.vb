@@ -217,7 +217,7 @@ Partial Public Class metaDBTable
                 Row.Item("Title") = Me.DBTable
                 Row.Item("Table") = Me.Table
                 Row.Item("DBTable") = Me.DBTable
-                Row.Item("FormGroup") = Utilities.FindName(Me.metaDB.Filename)
+                Row.Item("FormGroup") = Utilities.Strings.FindName(Me.metaDB.Filename)
                 Row.Item("Description") = nulv(Me.Description, "")
                 Dim PKName As String = Me.PrimaryKey
                 ' Without a primary key the select has no ordering. With one, the key name is

@@ -10,7 +10,7 @@ Partial Public Class metaDBTable
     ''' WebService or Access. CheckExist adds If Exists guards to some statements. An empty result
     ''' means either that nothing changed or that an error was already shown to the user.
     ''' </summary>
-    Public Function SQLUpdate(Optional ByVal DatabaseType As DB.DatabaseType = DB.DatabaseType.SQLServer, Optional ByVal CheckExist As Boolean = False) As String
+    Public Function SQLUpdate(Optional ByVal DatabaseType As DB.DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer, Optional ByVal CheckExist As Boolean = False) As String
         'Go through the defined meta data and generate statements to update the database table
         Dim SQL As String = ""
         Dim SQLKey As String = ""
@@ -32,10 +32,10 @@ Partial Public Class metaDBTable
 
             If Status = metaDB.Status.NewTable Then
                 'if table not yet exist, then create new table on database
-                If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                     For Each TableRole In MetaDBTableRoles
                         ' WebService targets get the SQL Server grant syntax.
-                        SQLAccessRoleGrant += TableRole.SQLGrantRoleAccess(DB.DatabaseType.SQLServer)
+                        SQLAccessRoleGrant += TableRole.SQLGrantRoleAccess(MetaDataUtilities2.DB.DatabaseType.SQLServer)
                     Next
                 End If
 
@@ -48,7 +48,7 @@ Partial Public Class metaDBTable
                 SQLRelations = ""
                 SQL = ""
                 'get list of columns to update
-                For Each TableColumn In (From col As metaDBColumn In MetaDBColumns Where col.Status <> metaDB.Status.NoChange Order By col.Sequence)
+                For Each TableColumn In (From col As metaDBColumn In MetaDBColumns Where col.Status <> metaDB.Status.Unchanged Order By col.Sequence)
                     Dim SQLColumn As String
 
                     ' An added index emits only CREATE INDEX. It produces no column statement and
@@ -56,9 +56,9 @@ Partial Public Class metaDBTable
                     If TableColumn.Status = metaDB.Status.IndexAdded Then
                         'if index added then add index
                         SQLIndex = DBTable + "_" + TableColumn.Column + "_Index"
-                        If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                        If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                             SQLIndexCreate += "CREATE INDEX [" + SQLIndex + "] ON [" + DBTable + "] ([" + TableColumn.Column + "])" & vbCrLf & "GO" & vbCrLf
-                        ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                        ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                             SQLIndexCreate += "CREATE INDEX [" + SQLIndex + "] ON [" + DBTable + "] ([" + TableColumn.Column + "]);" & vbCrLf
                         End If
                     Else 'otherwise add or modify column
@@ -80,7 +80,7 @@ Partial Public Class metaDBTable
 
                         'if column deleted drop it
                         If TableColumn.Status = metaDB.Status.DeleteColumn Then
-                            If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                            If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                 'remove index and constraints
                                 SQLIndex = DBTable + "_" + TableColumn.Column + "_Index"
                                 ' The index drop is placed inline, so it runs just before DROP
@@ -94,7 +94,7 @@ Partial Public Class metaDBTable
                         Else
                             'add or modify column
                             'set sql column statement according to attributes
-                            If DatabaseType = DB.DatabaseType.MSAccess Then
+                            If DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                                 If TableColumn.Status = metaDB.Status.NewColumn Then
                                     SQLColumn += "ALTER TABLE [" + DBTable + "] ADD " + lpad("[" + TableColumn.Column + "]", 60) + " " + lpad(TableColumn.MSAccessDataType(), 20)
                                 Else
@@ -114,16 +114,16 @@ Partial Public Class metaDBTable
                             End If
                             'set column identity
                             If TableColumn.Autonumber Then
-                                If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                                If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                     SQLColumn += " Identity (1,1)"
-                                ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                                ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                                     SQLColumn += " AutoIncrement"
                                 End If
                             End If
                             'set column mandatory unless when auto number
                             If TableColumn.Key Or TableColumn.Mandatory Or TableColumn.Autonumber Or TableColumn.DataType = "Boolean" Then
                                 If Not TableColumn.Autonumber Then
-                                    If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                                    If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                         If TableColumn.Status = metaDB.Status.NewColumn Then
                                             ' Option Compare Text makes these string comparisons
                                             ' ignore case, so "setup" or "STRING" also match.
@@ -238,7 +238,7 @@ Partial Public Class metaDBTable
                             'add default
                             If TableColumn.DataType = "Boolean" Then
                                 'for boolean value
-                                If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                                If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                     'drop constraint
                                     If CheckExist Then
                                         ' A T-SQL IF governs only the next statement. This If
@@ -251,13 +251,13 @@ Partial Public Class metaDBTable
                                 End If
                                 'set default as -1 ( True ) /  0 ( False )
                                 If TableColumn.DefaultValue = "1" Or TableColumn.DefaultValue = "-1" Or TableColumn.DefaultValue = "True" Then
-                                    If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                                    If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                         SQLDefaultCreate += "Alter Table [" + DBTable + "] Add Constraint [DF_" + DBTable + "_" + TableColumn.Column + "]  Default ((1)) FOR [" + TableColumn.Column + "]" & vbCrLf & "GO" & vbCrLf & vbCrLf
-                                    ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                                    ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                                         SQLColumn += " DEFAULT -1"
                                     End If
                                 Else
-                                    If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                                    If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                         SQLDefaultCreate += "Alter Table [" + DBTable + "] Add Constraint [DF_" + DBTable + "_" + TableColumn.Column + "]  Default ((0)) FOR [" + TableColumn.Column + "]" & vbCrLf & "GO" & vbCrLf & vbCrLf
                                     Else
                                         SQLColumn += " DEFAULT 0"
@@ -265,7 +265,7 @@ Partial Public Class metaDBTable
                                 End If
                             ElseIf nz(TableColumn.DefaultValue, "") <> "" AndAlso Not TableColumn.DefaultValue.Contains("&") AndAlso Not TableColumn.DefaultValue.Contains("@") AndAlso Not TableColumn.DefaultValue.Contains("#") AndAlso Not TableColumn.DefaultValue.Contains("ValueNo") Then
                                 'for non boolean data type
-                                If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                                If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                     'drop constraint
                                     If CheckExist Then
                                         SQLDefaultDrop += "If Exists (Select * From sysobjects Where id = object_id(N'[DF_" + DBTable + "_" + TableColumn.Column + "]'))" + vbCrLf
@@ -274,27 +274,27 @@ Partial Public Class metaDBTable
                                 End If
                                 If TableColumn.DataType = "String" Or TableColumn.DataType = "String(Max)" Then
                                     'for string data type, add constraint in this manner
-                                    If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                                    If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                         ' Single quotes are doubled so the literal stays valid.
                                         ' For example, a default of it's becomes ('it''s').
                                         SQLDefaultCreate += "Alter Table [" + DBTable + "] Add Constraint [DF_" + DBTable + "_" + TableColumn.Column + "]  Default (('" + TableColumn.DefaultValue.Replace("'", "''") + "')) For [" + TableColumn.Column + "]" & vbCrLf & "GO" & vbCrLf & vbCrLf
-                                    ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                                    ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                                         SQLColumn += " DEFAULT '" + TableColumn.DefaultValue.Replace("'", "''") + "'"
                                     End If
                                 ElseIf TableColumn.DataType = "Bit" Or TableColumn.DataType = "Integer" Or TableColumn.DataType = "Single" Or TableColumn.DataType = "Double" Then
                                     'for numeric data type add constraint in this manner
-                                    If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                                    If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                         ' Commas become dots so a default entered as 1,5 is
                                         ' emitted as 1.5. Boolean columns never reach this branch,
                                         ' because they are handled above.
                                         SQLDefaultCreate += "Alter Table [" + DBTable + "] Add Constraint [DF_" + DBTable + "_" + TableColumn.Column + "]  Default (" + TableColumn.DefaultValue.Replace(",", ".") + ") For [" + TableColumn.Column + "]" & vbCrLf & "GO" & vbCrLf & vbCrLf
-                                    ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                                    ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                                         SQLColumn += " DEFAULT " + TableColumn.DefaultValue.Replace(",", ".")
                                     End If
                                 End If
                             Else
                                 'no default, remove constraint in sql server
-                                If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                                If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                     'drop constraint
                                     If CheckExist Then
                                         SQLDefaultDrop += "If Exists (Select * From sysobjects Where id = object_id(N'[DF_" + DBTable + "_" + TableColumn.Column + "]'))" + vbCrLf
@@ -310,7 +310,7 @@ Partial Public Class metaDBTable
                             'add index for keys and index
                             If TableColumn.Key Or TableColumn.Index Then
                                 SQLIndex = DBTable + "_" + TableColumn.Column + "_Index"
-                                If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                                If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                     If CheckExist Then
                                         SQLIndexCreate += "If Exists (Select * From sysobjects Where id = object_id(N'[" + SQLIndex + "]') And OBJECTPROPERTY(id, N'IsIndex') = 1)" + vbCrLf
                                     End If
@@ -320,7 +320,7 @@ Partial Public Class metaDBTable
                                     ' Orders_Line_Index.
                                     SQLIndexDrop += "Drop   index [" + DBTable + "].[" + SQLIndex + "]" & vbCrLf & "GO" & vbCrLf
                                     SQLIndexCreate += "Create index [" + SQLIndex + "] on [" + DBTable + "] ([" + TableColumn.Column + "])" & vbCrLf & "GO" & vbCrLf
-                                ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                                ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                                     ' Access uses the "Drop index name On table" form, and each
                                     ' statement ends with a semicolon instead of a GO batch.
                                     SQLIndexDrop += "Drop   index " + SQLIndex + " On " + DBTable + ";" & vbCrLf
@@ -333,9 +333,9 @@ Partial Public Class metaDBTable
                         ' GO is a batch separator understood by SQL Server client tools, not a
                         ' T-SQL statement, so whatever runs this script must split on it. Access
                         ' statements end with ";" instead.
-                        If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                        If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                             SQLColumn += vbCrLf + "GO" + vbCrLf + vbCrLf
-                        ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                        ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                             SQLColumn += ";" + vbCrLf + vbCrLf
                         End If
 
@@ -344,15 +344,15 @@ Partial Public Class metaDBTable
                 Next
                 'deal with table relations and constraints
 
-                For Each TableRelation In (From rel In MetaDBRelations Where rel.Status <> metaDB.Status.NoChange)
+                For Each TableRelation In (From rel In MetaDBRelations Where rel.Status <> metaDB.Status.Unchanged)
                     If TableRelation.Status = metaDB.Status.RelationDeleted Then
                         'if relation deleted remove it
-                        If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                        If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                             If CheckExist Then
                                 SQLRelationsCreate += "If Exists (Select * From SysObjects Where id = object_id(N'[" + TableRelation.Relation + "]') And OBJECTPROPERTY(id, N'IsConstraint') = 1)" + vbCrLf
                             End If
                             SQLRelationsDrop += "Alter Table [" + DBTable + "] Drop Constraint [" + nz(TableRelation.RelationOrg, TableRelation.Relation) + "]" + vbCrLf + "GO" + vbCrLf
-                        ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                        ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                             SQLRelationsDrop += "Alter Table [" + DBTable + "] Drop Constraint [" + nz(TableRelation.RelationOrg, TableRelation.Relation) + "];" + vbCrLf
                         End If
                     Else
@@ -361,14 +361,14 @@ Partial Public Class metaDBTable
                         ' an existing relation with a RelationOrg.
                         If TableRelation.Type = metaDBRelation.RelationType.KeyPrimary Then
                             'deal with primary key
-                            If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                            If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                 If CheckExist Then
                                     SQLRelationsCreate += "If Exists (Select * From SysObjects Where id = object_id(N'[" + TableRelation.Relation + "]') And OBJECTPROPERTY(id, N'IsConstraint') = 1)" + vbCrLf
                                 End If
                                 SQLRelationsDrop += "Alter Table [" + DBTable + "] Drop Constraint [" + TableRelation.Relation + "]" + vbCrLf + "GO" + vbCrLf
                                 SQLRelationsCreate += "Alter Table [" + DBTable + "] Add Constraint [" + TableRelation.Relation + "] Primary Key (" + TableRelation.ColumnList() + ")"
                                 SQLRelationsCreate += vbCrLf + "GO" + vbCrLf + vbCrLf
-                            ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                            ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                                 If TableRelation.Status <> metaDB.Status.NewRelation AndAlso TableRelation.RelationOrg <> "" Then
                                     SQLRelationsDrop += "Alter Table [" + DBTable + "] Drop Constraint [" + nz(TableRelation.RelationOrg, TableRelation.Relation) + "];" + vbCrLf
                                 End If
@@ -376,14 +376,14 @@ Partial Public Class metaDBTable
                             End If
                         ElseIf TableRelation.Type = metaDBRelation.RelationType.KeyUnique Then
                             'deal with unique key
-                            If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                            If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                 If CheckExist Then
                                     SQLRelationsDrop += "If Exists (Select * From SysObjects Where id = object_id(N'[" + TableRelation.Relation + "]') And OBJECTPROPERTY(id, N'IsConstraint') = 1)" + vbCrLf
                                 End If
                                 SQLRelationsDrop += "Alter Table [" + DBTable + "] Drop Constraint [" + nz(TableRelation.RelationOrg, TableRelation.Relation) + "]" + vbCrLf + "GO" + vbCrLf
                                 SQLRelationsCreate += "Alter Table [" + DBTable + "] Add Constraint [" + TableRelation.Relation + "] Unique (" + TableRelation.ColumnList() + ")"
                                 SQLRelationsCreate += vbCrLf + "GO" + vbCrLf + vbCrLf
-                            ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                            ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                                 If TableRelation.Status <> metaDB.Status.NewRelation AndAlso TableRelation.RelationOrg <> "" Then
                                     SQLRelationsDrop += "Alter Table [" + DBTable + "] Drop Constraint [" + nz(TableRelation.RelationOrg, TableRelation.Relation) + "];" + vbCrLf
                                 End If
@@ -393,13 +393,13 @@ Partial Public Class metaDBTable
                             ' An enforced foreign key is dropped here and its creation text goes
                             ' to SQLRelations.
                             If TableRelation.Enforce Then
-                                If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                                If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                     'if enforced foreign key
                                     If CheckExist Then
                                         SQLKeyDrop += "If Exists (Select * From SysObjects Where id = object_id(N'[" + TableRelation.Relation + "]') And OBJECTPROPERTY(id, N'IsConstraint') = 1)" + vbCrLf
                                     End If
                                     SQLKeyDrop += "Alter Table [" + DBTable + "] Drop Constraint [" + TableRelation.Relation + "]" + vbCrLf + "GO" + vbCrLf
-                                ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                                ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                                     If TableRelation.Status <> metaDB.Status.NewRelation Then
                                         SQLKeyDrop += "Alter Table [" + DBTable + "] Drop Constraint [" + nz(TableRelation.RelationOrg, TableRelation.Relation) + "];" + vbCrLf
                                     End If
@@ -408,19 +408,19 @@ Partial Public Class metaDBTable
                                 SQLRelations += "References [" + TableRelation.RelatedDBTable + "] (" + TableRelation.RelatedColumnList() + ")"
                                 If TableRelation.CascadeUpdate Then SQLRelations += " On Update Cascade"
                                 If TableRelation.CascadeDelete Then SQLRelations += " On Delete Cascade"
-                                If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                                If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                     SQLRelations += vbCrLf + "GO" + vbCrLf
-                                ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                                ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                                     SQLRelations += ";" + vbCrLf
                                 End If
                             Else
                                 'if not enforced foreign key
-                                If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                                If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                     If CheckExist Then
                                         SQLKeyDrop += "If Exists (Select * From SysObjects Where id = object_id(N'[" + TableRelation.Relation + "]') And OBJECTPROPERTY(id, N'IsConstraint') = 1)" + vbCrLf
                                     End If
                                     SQLKeyDrop += "Alter Table [" + DBTable + "] Drop Constraint [" + TableRelation.Relation + "]" + vbCrLf + "GO" + vbCrLf
-                                ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                                ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                                     If TableRelation.Status <> metaDB.Status.NewRelation Then
                                         SQLKeyDrop += "Alter Table [" + DBTable + "] Drop Constraint [" + nz(TableRelation.RelationOrg, TableRelation.Relation) + "];" + vbCrLf
                                     End If
@@ -437,12 +437,12 @@ Partial Public Class metaDBTable
                     If ChildRelation.Type = metaDBRelation.RelationType.KeyForeign Then
                         If ChildRelation.Enforce Then
                             'if enforced foreign key
-                            If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                            If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                 If CheckExist Then
                                     SQLKeyDrop += "If Exists (Select * From SysObjects Where id = object_id(N'[" + ChildRelation.Relation + "]') And OBJECTPROPERTY(id, N'IsConstraint') = 1)" + vbCrLf
                                 End If
                                 SQLKeyDrop += "Alter Table [" + DBTable + "] Drop Constraint [" + ChildRelation.Relation + "]" + vbCrLf + "GO" + vbCrLf
-                            ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                            ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                                 If ChildRelation.Status <> metaDB.Status.NewRelation Then
                                     SQLKeyDrop += "Alter Table [" + DBTable + "] Drop Constraint [" + ChildRelation.RelationOrg + "];" + vbCrLf
                                 End If
@@ -451,9 +451,9 @@ Partial Public Class metaDBTable
                             SQLRelations += "References [" + ChildRelation.RelatedDBTable + "] (" + ChildRelation.RelatedColumnList() + ")"
                             If ChildRelation.CascadeUpdate Then SQLRelations += " On Update Cascade"
                             If ChildRelation.CascadeDelete Then SQLRelations += " On Delete Cascade"
-                            If DatabaseType = DB.DatabaseType.SQLServer Or DatabaseType = DB.DatabaseType.WebService Then
+                            If DatabaseType = MetaDataUtilities2.DB.DatabaseType.SQLServer Or DatabaseType = MetaDataUtilities2.DB.DatabaseType.WebService Then
                                 SQLRelations += vbCrLf + "GO" + vbCrLf
-                            ElseIf DatabaseType = DB.DatabaseType.MSAccess Then
+                            ElseIf DatabaseType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                                 SQLRelations += ";" + vbCrLf
                             End If
                         End If

@@ -241,13 +241,13 @@ Namespace wwwDBServer
         End Property
     End Class
     
-End Namespace
 
 
 ''' <summary>
 ''' SOAP client for the service. Every call, synchronous or asynchronous, gets its request from
 ''' the GetWebRequest override below.
 ''' </summary>
+<System.Web.Services.WebServiceBindingAttribute(Name:="ServiceSoap", [Namespace]:="http://tempuri.org/")>  _
 Public Class Service
     Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
     
@@ -257,6 +257,127 @@ Public Class Service
     Public Sub New()
         MyBase.New
     End Sub
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetDS", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function GetDS(ByVal DBShort As String, ByVal Username As String, ByVal Password As String, ByVal SQL As String, ByRef ErrMessage As String) As System.Data.DataSet
+        Dim results() As Object = Me.Invoke("GetDS", New Object() {DBShort, Username, Password, SQL, ErrMessage})
+        ErrMessage = CType(results(1),String)
+        Return CType(results(0),System.Data.DataSet)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetDS2", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function GetDS2(ByVal DBShort As String, ByVal Username As String, ByVal Password As String, ByVal UserId As String, ByVal SQL As String, ByRef ErrMessage As String) As System.Data.DataSet
+        Dim results() As Object = Me.Invoke("GetDS2", New Object() {DBShort, Username, Password, UserId, SQL, ErrMessage})
+        ErrMessage = CType(results(1),String)
+        Return CType(results(0),System.Data.DataSet)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetDS3", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function GetDS3(ByVal DBShort As String, ByVal Token As String, ByVal SQL As String, ByRef ErrMessage As String) As System.Data.DataSet
+        Dim results() As Object = Me.Invoke("GetDS3", New Object() {DBShort, Token, SQL, ErrMessage})
+        ErrMessage = CType(results(1),String)
+        Return CType(results(0),System.Data.DataSet)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/PutDS", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function PutDS(ByVal DBShort As String, ByVal Username As String, ByVal Password As String, ByVal DS As System.Data.DataSet, ByVal SQLUpdate As String, ByRef ErrMessage As String, ByRef ReturnIdentity As Integer()) As Boolean
+        Dim results() As Object = Me.Invoke("PutDS", New Object() {DBShort, Username, Password, DS, SQLUpdate, ErrMessage, ReturnIdentity})
+        ErrMessage = CType(results(1),String)
+        ReturnIdentity = CType(results(2),Integer())
+        Return CType(results(0),Boolean)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/PutDS2", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function PutDS2(ByVal DBShort As String, ByVal Username As String, ByVal Password As String, ByVal UserId As String, ByVal DS As System.Data.DataSet, ByVal SQLUpdate As String, ByRef ErrMessage As String, ByRef ReturnIdentity As Integer()) As Boolean
+        Dim results() As Object = Me.Invoke("PutDS2", New Object() {DBShort, Username, Password, UserId, DS, SQLUpdate, ErrMessage, ReturnIdentity})
+        ErrMessage = CType(results(1),String)
+        ReturnIdentity = CType(results(2),Integer())
+        Return CType(results(0),Boolean)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/PutDS3", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function PutDS3(ByVal DBShort As String, ByVal Username As String, ByVal Password As String, ByVal UserId As String, ByVal DS As System.Data.DataSet, ByRef ErrMessage As String) As Boolean
+        Dim results() As Object = Me.Invoke("PutDS3", New Object() {DBShort, Username, Password, UserId, DS, ErrMessage})
+        ErrMessage = CType(results(1),String)
+        Return CType(results(0),Boolean)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/PutDS4", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function PutDS4(ByVal DBShort As String, ByVal Token As String, ByVal DS As System.Data.DataSet, ByVal SQLUpdate As String, ByRef ErrMessage As String, ByRef ReturnIdentity As Integer()) As Boolean
+        Dim results() As Object = Me.Invoke("PutDS4", New Object() {DBShort, Token, DS, SQLUpdate, ErrMessage, ReturnIdentity})
+        ErrMessage = CType(results(1),String)
+        ReturnIdentity = CType(results(2),Integer())
+        Return CType(results(0),Boolean)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/ExecuteSQL", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function ExecuteSQL(ByVal DBShort As String, ByVal Username As String, ByVal Password As String, ByVal SQL As String, ByRef ErrMessage As String) As Object
+        Dim results() As Object = Me.Invoke("ExecuteSQL", New Object() {DBShort, Username, Password, SQL, ErrMessage})
+        ErrMessage = CType(results(1),String)
+        Return CType(results(0),Object)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/ExecuteSQL2", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function ExecuteSQL2(ByVal DBShort As String, ByVal Username As String, ByVal Password As String, ByVal UserId As String, ByVal SQL As String, ByRef ErrMessage As String) As Object
+        Dim results() As Object = Me.Invoke("ExecuteSQL2", New Object() {DBShort, Username, Password, UserId, SQL, ErrMessage})
+        ErrMessage = CType(results(1),String)
+        Return CType(results(0),Object)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/ExecuteSQL3", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function ExecuteSQL3(ByVal DBShort As String, ByVal Token As String, ByVal SQL As String, ByRef ErrMessage As String) As Object
+        Dim results() As Object = Me.Invoke("ExecuteSQL3", New Object() {DBShort, Token, SQL, ErrMessage})
+        ErrMessage = CType(results(1),String)
+        Return CType(results(0),Object)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetVal", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function GetVal(ByVal DBShort As String, ByVal Username As String, ByVal Password As String, ByVal SQL As String, ByRef ErrMessage As String) As Object
+        Dim results() As Object = Me.Invoke("GetVal", New Object() {DBShort, Username, Password, SQL, ErrMessage})
+        ErrMessage = CType(results(1),String)
+        Return CType(results(0),Object)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetVal2", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function GetVal2(ByVal DBShort As String, ByVal Username As String, ByVal Password As String, ByVal UserId As String, ByVal SQL As String, ByRef ErrMessage As String) As Object
+        Dim results() As Object = Me.Invoke("GetVal2", New Object() {DBShort, Username, Password, UserId, SQL, ErrMessage})
+        ErrMessage = CType(results(1),String)
+        Return CType(results(0),Object)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetVal3", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function GetVal3(ByVal DBShort As String, ByVal Token As String, ByVal SQL As String, ByRef ErrMessage As String) As Object
+        Dim results() As Object = Me.Invoke("GetVal3", New Object() {DBShort, Token, SQL, ErrMessage})
+        ErrMessage = CType(results(1),String)
+        Return CType(results(0),Object)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetDBList", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function GetDBList() As System.Data.DataSet
+        Dim results() As Object = Me.Invoke("GetDBList", New Object() {})
+        Return CType(results(0),System.Data.DataSet)
+    End Function
+    
+    '''<remarks/>
+    <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetToken", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+    Public Function GetToken(ByVal DBShort As String, ByVal CompanyId As System.Guid, ByVal CompanyName As String, ByVal CompanyCode As String, ByVal UserId As System.Guid, ByVal UserName As String, ByVal UserMail As String) As String
+        Dim results() As Object = Me.Invoke("GetToken", New Object() {DBShort, CompanyId, CompanyName, CompanyCode, UserId, UserName, UserMail})
+        Return CType(results(0),String)
+    End Function
     
     ''' <summary>
     ''' The base class calls this once for each web method invocation, so these settings apply
@@ -275,3 +396,5 @@ Public Class Service
     End Function
     
 End Class
+
+End Namespace

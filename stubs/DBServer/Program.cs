@@ -1,0 +1,9 @@
+// Stand-in for the maker's database web service (DBServer.asmx, client wwwDBServer.Service):
+// hosts the SOAP endpoint on ASP.NET Core through SoapCore.
+using SoapCore;
+var builder = WebApplication.CreateBuilder(args);
+builder.Services.AddSoapCore();
+builder.Services.AddSingleton<IDBService>(new DBService(builder.Configuration["DataFolder"] ?? "data"));
+var app = builder.Build();
+app.UseSoapEndpoint<IDBService>("/DBServer.asmx", new SoapEncoderOptions(), SoapSerializer.XmlSerializer);
+app.Run();
