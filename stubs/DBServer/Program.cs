@@ -5,5 +5,6 @@ var builder = WebApplication.CreateBuilder(args);
 builder.Services.AddSoapCore();
 builder.Services.AddSingleton<IDBService>(new DBService(builder.Configuration["DataFolder"] ?? "data"));
 var app = builder.Build();
-app.UseSoapEndpoint<IDBService>("/DBServer.asmx", new SoapEncoderOptions(), SoapSerializer.XmlSerializer);
+foreach (var path in new[] { "/DBServer.asmx", "/Service.asmx" })
+    ((IApplicationBuilder)app).UseSoapEndpoint<IDBService>(path, new SoapEncoderOptions(), SoapSerializer.XmlSerializer, caseInsensitivePath: true);
 app.Run();

@@ -18,9 +18,14 @@ Public Class LicenseLoginTests
         ClearRegistry()
     End Sub
 
+    ' Only the two values are removed; the program keeps other settings under the same keys.
     Private Shared Sub ClearRegistry()
-        Registry.CurrentUser.DeleteSubKeyTree(InstallationKey, False)
-        Registry.CurrentUser.DeleteSubKeyTree(LicenseKey, False)
+        Using Key As RegistryKey = Registry.CurrentUser.OpenSubKey(InstallationKey, True)
+            If Key IsNot Nothing Then Key.DeleteValue("Hexc", False)
+        End Using
+        Using Key As RegistryKey = Registry.CurrentUser.OpenSubKey(LicenseKey, True)
+            If Key IsNot Nothing Then Key.DeleteValue("LicenseNo", False)
+        End Using
     End Sub
 
     <Fact>
