@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' Program-wide settings that the parts read by class name: the data folder (tools such as
 ''' zip\zip.exe, and the Work folder for logs) and the named connection strings kept with the

@@ -438,7 +438,7 @@ Public Class mBuilder
     ''' than a throw, so callers can receive a partly filled object.
     ''' </summary>
     Public Sub New(Sys As sysDefinition, DBList As List(Of DB), DB As DB, Project As PointUtilities.Project, MBuilderId As Guid,
-                   Optional FormMain = Nothing)
+                   Optional FormMain As Object = Nothing)
         MyBase.New()
 
         Try
@@ -760,7 +760,7 @@ Public Class mBuilder
     ''' Loads every active table in Sequence order and then replaces ProjectList and DSet. The
     ''' FormMain passed in replaces the stored one, including with Nothing.
     ''' </summary>
-    Public Sub LoadAllData(Reload As Boolean, Optional FormMain = Nothing)
+    Public Sub LoadAllData(Reload As Boolean, Optional FormMain As Object = Nothing)
         Dim i As Integer = 0
 
         Try

@@ -253,6 +253,109 @@ Public Class MBuilderFeature
 
 End Class
 
+''' <summary>
+''' A row linking a file to an MBuilder, with its Sequence. RRow is kept for writing changes back.
+''' </summary>
+Public Class MBuilderFile
+    Public _MBuilderId As Guid
+    Public _MBuilderFileId As Guid
+    Public _Sequence As Integer
+    Public _FileId As Guid
+    Public _Active As Boolean
+
+    Public Property MBuilderId As Guid
+        Get
+            Return _MBuilderId
+        End Get
+        Set(value As Guid)
+            _MBuilderId = value
+        End Set
+    End Property
+
+    Public Property MBuilderFileId As Guid
+        Get
+            Return _MBuilderFileId
+        End Get
+        Set(value As Guid)
+            _MBuilderFileId = value
+        End Set
+    End Property
+
+    Public Property FileId As Guid
+        Get
+            Return _FileId
+        End Get
+        Set(value As Guid)
+            _FileId = value
+        End Set
+    End Property
+
+    Public Property Sequence As Integer
+        Get
+            Return _Sequence
+        End Get
+        Set(value As Integer)
+            _Sequence = value
+        End Set
+    End Property
+
+    Public Property Active As Boolean
+        Get
+            Return _Active
+        End Get
+        Set(value As Boolean)
+            _Active = value
+        End Set
+    End Property
+
+    Public RRow As DataRow
+    Public MBuilder As mBuilder
+
+    Public Sub LoadReference(ByVal RRow As DataRow)
+
+        Try
+
+            Me.RRow = RRow
+
+            MBuilderId = nz(RRow.Item("MBuilderId"), Guid.Empty)
+
+            MBuilderFileId = nz(RRow.Item("MBuilderFileId"), Guid.Empty)
+
+            FileId = nz(RRow.Item("FileId"), Guid.Empty)
+            Sequence = nz(RRow.Item("Sequence"), -999)
+
+            Active = nz(RRow.Item("Active"), False)
+
+        Catch ex As Exception
+
+            MsgBox(ex.ToString)
+
+        End Try
+
+    End Sub
+
+    Public Sub UpdateReferenceRow()
+
+        Try
+
+            RRow.Item("MBuilderId") = nulv(MBuilderId, Guid.Empty)
+            RRow.Item("MBuilderFileId") = nulv(MBuilderFileId, Guid.Empty)
+
+            RRow.Item("FileId") = nulv(FileId, Guid.Empty)
+            RRow.Item("Sequence") = nulv(Sequence, -999)
+
+            RRow.Item("Active") = Active
+
+        Catch ex As Exception
+
+            MsgBox(ex.ToString)
+
+        End Try
+
+    End Sub
+
+End Class
+
 
 ''' <summary>
 ''' A lighting scene held in a row of MScenesTab, with its lights loaded from child rows. Add

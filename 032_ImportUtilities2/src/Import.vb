@@ -823,7 +823,7 @@ DB1Sniffer:
     ''' </summary>
     Public Shared Function DBSniffer(Filename) As FileFormat
         Try
-            Dim MetaDB0 As New metaDB("", Filename, FindName(Filename), metaDB.LoadContent.Tables)
+            Dim MetaDB0 As New metaDB("", Filename, FindName(Filename), metaDB.LoadContent.TablesOnly)
 
             ' Order matters. GeoGIS2005System is told apart from CalraVanSystem only by the
             ' absence of sysViews, and JupiterXL is tested last with just two tables.

@@ -1863,13 +1863,13 @@ ExitFunction:
     Try
       If IsDBNull(v) Then
         S = "[" & name & "] Is Null"
-      ElseIf v.GetType = Type.GetType("System.boolean") Then
+      ElseIf v.GetType = System.Type.GetType("System.boolean") Then
         S = ""
 
-      ElseIf v.GetType = Type.GetType("System.Byte") Then
+      ElseIf v.GetType = System.Type.GetType("System.Byte") Then
         S = ""
 
-      ElseIf v.GetType = Type.GetType("System.DateTime") Then
+      ElseIf v.GetType = System.Type.GetType("System.DateTime") Then
         Dim ProdDate As Date
         Dim ProdDateText As String
         If InStr(SConn, "dk.geus.jupiter") > 0 Then
@@ -1896,31 +1896,31 @@ ExitFunction:
           S = "[" & name & "] = " & ProdDateText
         End If
 
-      ElseIf v.GetType = Type.GetType("System.Double") Then
+      ElseIf v.GetType = System.Type.GetType("System.Double") Then
         S = "[" & name & "] = " & Str(v)
 
-      ElseIf v.GetType = Type.GetType("System.Int16") Then
+      ElseIf v.GetType = System.Type.GetType("System.Int16") Then
         S = "[" & name & "] = " & Str(v)
 
-      ElseIf v.GetType = Type.GetType("System.Int32") Then
+      ElseIf v.GetType = System.Type.GetType("System.Int32") Then
         S = "[" & name & "] = " & Str(v)
 
-      ElseIf v.GetType = Type.GetType("System.Int64") Then
+      ElseIf v.GetType = System.Type.GetType("System.Int64") Then
         S = "[" & name & "] = " & Str(v)
 
-      ElseIf v.GetType = Type.GetType("System.Integer") Then
+      ElseIf v.GetType = System.Type.GetType("System.Integer") Then
         S = "[" & name & "] = " & Str(v)
 
-      ElseIf v.GetType = Type.GetType("System.Text") Then
+      ElseIf v.GetType = System.Type.GetType("System.Text") Then
         S = "[" & name & "] = '" & v & "'"
 
-      ElseIf v.GetType = Type.GetType("System.String") Then
+      ElseIf v.GetType = System.Type.GetType("System.String") Then
         S = "[" & name & "] = '" & Replace(v, "'", "''") & "'"
 
-      ElseIf v.GetType = Type.GetType("System.Single") Then
+      ElseIf v.GetType = System.Type.GetType("System.Single") Then
         S = "[" & name & "] = " & Str(v)
 
-      ElseIf v.GetType = Type.GetType("System.Guid") Then
+      ElseIf v.GetType = System.Type.GetType("System.Guid") Then
         If InStr(SConn, ".mdb") > 0 Or InStr(SConn, ".accdb") > 0 Then
           S = "[" & name & "] = {" & v.ToString & "}"
         Else

@@ -373,7 +373,7 @@ Public Class ImportExcel2
                         ' header.
                         If Not MetaDBColumn.Skip Then
                             WS.Columns(C1).SetFontFamily(New ThemableFontFamily("Segoe UI"))
-                            Debug.WriteLine(Format(C1, "000"), MetaDBColumn.Column)
+                            Debug.WriteLine(Microsoft.VisualBasic.Format(C1, "000"), MetaDBColumn.Column)
                             WS.Cells(1, C1).SetValueAsText(MetaDBColumn.Column)
                             WS.Cells(2, C1).SetValueAsText(MetaDBColumn.Caption)
                             WS.Cells(3, C1).SetValueAsText(Utilities.Strings.nz(MetaDBColumn.Unit, "-"))
@@ -435,7 +435,7 @@ Public Class ImportExcel2
                             MetaDBColumn = MetaDBTable.MetaDBColumns(MetaDBTable.ColumnSequence(ColNo).MetaIndex)
                             Dim Value As Object = Row(MetaDBTable.ColumnSequence(ColNo).DataIndex)
                             If Not MetaDBColumn.Skip Then
-                                If RowNo = 0 Then Debug.WriteLine(Format(C1, "000"), MetaDBColumn.Column)
+                                If RowNo = 0 Then Debug.WriteLine(Microsoft.VisualBasic.Format(C1, "000"), MetaDBColumn.Column)
                                 ' Geom values are never written, so that column stays empty in the
                                 ' sheet.
                                 If MetaDBColumn.Column = "Geom" Then

@@ -148,7 +148,7 @@ Public Class ImportExpr
       If CRes.Errors.Count > 0 Then
 
         ErrorMessage = "Error in:" & vbCrLf
-        ErrorMessage &= "   " & Import.Desc & " > " & ImportDefinition.Description & " > " & ImportColumn.Column & vbCrLf & vbCrLf
+        ErrorMessage &= "   " & Import.Description & " > " & ImportDefinition.Description & " > " & ImportColumn.Column & vbCrLf & vbCrLf
         For Each Be As CompilerError In CRes.Errors
           ErrorMessage &= "Line number " & Be.Line & ", Error Number: " & Be.ErrorNumber & ", '" & Be.ErrorText & ";" & vbCrLf
         Next

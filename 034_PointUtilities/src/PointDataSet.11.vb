@@ -377,7 +377,7 @@ Partial Public Class PointDataSet
   ''' ModelId and BlockId are not checked against each other or against ProjectId. Surfaces are
   ''' loaded whether active or not, and surface data sources are not queried.
   ''' </summary>
-  Public Sub LoadDataByProjectId8g(ProjectId As Guid, ModelId As Guid, BlockId As Guid, x1 As Double, y1 As Double, x2 As Double, y2 As Double, Optional Interpretation As String = "", Optional AddPrimaryKey As Boolean = False)
+  Public Overloads Sub LoadDataByProjectId8g(ProjectId As Guid, ModelId As Guid, BlockId As Guid, x1 As Double, y1 As Double, x2 As Double, y2 As Double, Optional Interpretation As String = "", Optional AddPrimaryKey As Boolean = False)
     Dim SqlSelect As String = ""
     Dim ErrorString As String = ""
 

@@ -17,7 +17,7 @@ public class DBService : IDBService
     // ---- SOAP operations -------------------------------------------------------------------
 
     public DataSet GetDS(string DBShort, string Username, string Password, string SQL, ref string ErrMessage)
-        => Run(DBShort, ref ErrMessage, c => { var ds = new DataSet("NewDataSet"); ds.Tables.Add(Read(c, SQL, "Table")); return ds; });
+        => Run(DBShort, ref ErrMessage, c => { var ds = new WireDataSet(); ds.Tables.Add(Read(c, SQL, "Table")); return ds; });
 
     public DataSet GetDS2(string DBShort, string Username, string Password, string UserId, string SQL, ref string ErrMessage)
         => GetDS(DBShort, Username, Password, SQL, ref ErrMessage);
@@ -76,7 +76,7 @@ public class DBService : IDBService
         if (Directory.Exists(dataFolder))
             foreach (var f in Directory.GetFiles(dataFolder, "*.sqlite").OrderBy(f => f))
                 t.Rows.Add(Path.GetFileNameWithoutExtension(f), "SQLite", Path.GetFileName(f));
-        var ds = new DataSet("NewDataSet");
+        var ds = new WireDataSet();
         ds.Tables.Add(t);
         return ds;
     }
@@ -205,7 +205,8 @@ public class DBService : IDBService
             var name = r.GetName(i);
             var unique = name;
             for (int k = 1; t.Columns.Contains(unique); k++) unique = name + k;
-            t.Columns.Add(unique, type);
+            var col = t.Columns.Add(unique, type);
+            if (type == typeof(DateTime)) col.DateTimeMode = DataSetDateTime.Unspecified;
         }
         t.BeginLoadData();
         foreach (var vals in rows)

@@ -48,6 +48,18 @@ namespace devDept.Eyeshot.Entities
         public void Scale(double sx, double sy, double sz) => TransformBy(new Scaling(sx, sy, sz));
         public void Scale(Point3D center, double s) => TransformBy(new Scaling(center, s, s, s));
         public virtual void Regen(double chordalErr) { }
+
+        /// <summary>Draws the entity's wires through the viewport's projection.</summary>
+        protected virtual void Draw(DrawParams data)
+        {
+            foreach (var w in Wires()) data.RenderContext.DrawLineStrip(w.Select(data.Project).ToArray());
+        }
+        protected virtual void Render(RenderParams data) => Draw(data);
+        protected virtual void DrawEdges(DrawParams data) { }
+        protected virtual void DrawForShadow(RenderParams data) { }
+        protected virtual void DrawSilhouettes(DrawSilhouettesParams data) { }
+        protected virtual void DrawIsocurves(DrawParams data) { }
+        internal void DrawOn(DrawParams data) => Draw(data);
         public virtual object Clone() => MemberwiseClone();
     }
 
@@ -300,6 +312,12 @@ namespace devDept.Eyeshot.Entities
         public normalAveragingType NormalAveragingMode;
 
         public Mesh() : this(0, 0, natureType.Plain) { }
+        /// <summary>A copy of another mesh (vertices, triangles and style).</summary>
+        public Mesh(Mesh other) : this(other.Vertices.Select(v => (Point3D)v.Clone()).ToArray(), other.Triangles.Select(t => (IndexTriangle)t.Clone()).ToArray(), other.MeshNature)
+        {
+            Color = other.Color; ColorMethod = other.ColorMethod; LayerName = other.LayerName; EntityData = other.EntityData; MaterialName = other.MaterialName;
+            LineWeight = other.LineWeight; LineWeightMethod = other.LineWeightMethod;
+        }
         public Mesh(int vertices, int triangles, natureType nature) { Vertices = new Point3D[vertices]; Triangles = new IndexTriangle[triangles]; MeshNature = nature; }
         public Mesh(Point3D[] vertices, IndexTriangle[] triangles, natureType nature) { Vertices = vertices; Triangles = triangles; MeshNature = nature; }
 

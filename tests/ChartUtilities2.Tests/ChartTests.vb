@@ -103,7 +103,9 @@ Public Class ChartTests
             .ChartTablesDataTab = .DSet.Tables("ChartTables") : .ChartPageSizesDataTab = .DSet.Tables("ChartPageSizes")
             .ChartPalettesDataTab = .DSet.Tables("ChartPalettes") : .LogoDataTab = .DSet.Tables("Logo")
         End With
-        Add(store, "Charts", "ChartId", ChartId, "DBFormat", "", "ChartName", "Test", "Rows", 1, "Columns", 1)
+        Dim pageSizeId = Guid.NewGuid()
+        Add(store, "Charts", "ChartId", ChartId, "DBFormat", "", "ChartName", "Test", "Rows", 1, "Columns", 1, "PageSizeId", pageSizeId, "TitleForeColor", Color.Black.ToArgb())
+        Add(store, "ChartPageSizes", "PageSizeId", pageSizeId, "PageSize", "A4", "PageWidth", 210, "PageHeight", 297)
         Add(store, "ChartBlocks", "BlockId", BlockId, "DBFormat", "", "BlockName", "Block", "Sequence", 1)
         Add(store, "ChartBlockReferences", "ChartId", ChartId, "BlockId", BlockId, "Active", True, "Sequence", 1)
         Add(store, "ChartAreas", "AreaId", AreaId, "BlockId", BlockId, "Area", "Area 01", "Sequence", 1)
@@ -135,7 +137,7 @@ Public Class ChartTests
         Dim store = NewStore()
         AddSeries(store, 1, "Y1", Color.Red)
         AddSeries(store, 2, "Y2", Color.Blue)
-        Dim chart As New Chart(Nothing, ChartId) With {.ChartDataSet = store}
+        Dim chart As New Chart(Nothing, ChartId) With {.ChartDataSet = store, .Sys = New SystemUtilities2.sysDefinition}
         chart.Reload()
         points.TableName = TableId.ToString
         chart.DSet = New DataSet
@@ -203,31 +205,42 @@ Public Class ChartTests
         Assert.Empty(MessageBoxes.Shown)
     End Sub
 
-    <Fact>
-    Public Sub TwoSeriesAreDrawnOnAPdfPageWhereTheirDataPutsThem()
-        Dim chart = TwoSeriesChart(Points({0, 0, 10}, {10, 10, 0}))
+    ''' <summary>The chart written as the program writes it, one PDF file of its pages.</summary>
+    Private Shared Function PdfFile(chart As Chart) As String
         chart.Pages = 1
         chart.Pdf()
         Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
         Using s As New FileStream(file, FileMode.Create)
             Call New PdfFormatProvider().Export(chart.PDFDocument, s)
         End Using
+        Return file
+    End Function
+
+    <Fact>
+    Public Sub TwoSeriesAreDrawnOnAPdfPageWhereTheirDataPutsThem()
+        Dim file = PdfFile(TwoSeriesChart(Points({0, 0, 10}, {10, 10, 0})))
         Dim start As New ProcessStartInfo("pdftoppm", "-r 50 -png -singlefile """ & file & """ """ & file & """") With {.UseShellExecute = False}
         Process.Start(start).WaitForExit()
-        Assert.Equal(1, chart.PDFDocument.Pages.Count)
         Using page As New Bitmap(file & ".png")
+            ' The page is the chart's A4 page size.
+            Assert.InRange(page.Width, 411, 415)
+            Assert.InRange(page.Height, 583, 587)
             AssertCorners(page)
         End Using
         Assert.Empty(MessageBoxes.Shown)
     End Sub
 
     <Fact>
-    Public Sub AnAreaWhoseSeriesHaveNoRowsDrawsNoPoints()
+    Public Sub AChartWhoseSeriesHaveNoRowsSaysSoAndDrawsNoPoints()
         Dim chart = TwoSeriesChart(Points())
         Assert.False(chart.ChartAreas(0).HasData)
         Dim bmp = Screen(chart)
         Assert.Empty(Blobs(bmp, Color.Red))
         Assert.Empty(Blobs(bmp, Color.Blue))
+        Dim start As New ProcessStartInfo("pdftotext", """" & PdfFile(chart) & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p = Process.Start(start)
+            Assert.Contains("No Data", p.StandardOutput.ReadToEnd())
+        End Using
         Assert.Empty(MessageBoxes.Shown)
     End Sub
 

@@ -81,7 +81,7 @@ Public Class JupiterWriteClient
         ' public overload, which takes a different parameter type. Keep this cast pattern in every
         ' wrapper.
         Dim retVal As getDRWFirmInMunicipalityByContactTypePwResponse = CType(Me, JupiterWrite).getDRWFirmInMunicipalityByContactTypePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -96,7 +96,7 @@ Public Class JupiterWriteClient
     Public Function userPriviledges() As userPriviledgesRet
         Dim inValue As userPriviledgesRequest = New userPriviledgesRequest()
         Dim retVal As userPriviledgesResponse1 = CType(Me, JupiterWrite).userPriviledges(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     ''' <summary>
@@ -119,7 +119,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertAdministratorPwRequest = New insertAdministratorPwRequest()
         inValue.admin = admin
         Dim retVal As insertAdministratorPwResponse = CType(Me, JupiterWrite).insertAdministratorPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -134,7 +134,7 @@ Public Class JupiterWriteClient
         Dim inValue As getSingleDRWFirmPwRequest = New getSingleDRWFirmPwRequest()
         inValue.firmId = firmId
         Dim retVal As getSingleDRWFirmPwResponse1 = CType(Me, JupiterWrite).getSingleDRWFirmPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -149,7 +149,7 @@ Public Class JupiterWriteClient
         Dim inValue As getDRWFirmInMunicipalityPwRequest = New getDRWFirmInMunicipalityPwRequest()
         inValue.municipalityno2007 = municipalityno2007
         Dim retVal As getDRWFirmInMunicipalityPwResponse = CType(Me, JupiterWrite).getDRWFirmInMunicipalityPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -165,7 +165,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertDRWPlantPwRequest = New insertDRWPlantPwRequest()
         inValue.plant = plant
         Dim retVal As insertDRWPlantPwResponse1 = CType(Me, JupiterWrite).insertDRWPlantPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -177,7 +177,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertDRWPlantCompanyTypePwRequest = New insertDRWPlantCompanyTypePwRequest()
         inValue.plantCompanyType = plantCompanyType
         Dim retVal As insertDRWPlantCompanyTypePwResponse = CType(Me, JupiterWrite).insertDRWPlantCompanyTypePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -194,7 +194,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertDRWChemSamplePwRequest = New insertDRWChemSamplePwRequest()
         inValue.sample = sample
         Dim retVal As insertDRWChemSamplePwResponse1 = CType(Me, JupiterWrite).insertDRWChemSamplePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -206,7 +206,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertDRWChemAnalysisPwRequest = New insertDRWChemAnalysisPwRequest()
         inValue.analysis = analysis
         Dim retVal As insertDRWChemAnalysisPwResponse = CType(Me, JupiterWrite).insertDRWChemAnalysisPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -218,7 +218,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertWatLevelPwRequest = New insertWatLevelPwRequest()
         inValue.watLevel = watLevel
         Dim retVal As insertWatLevelPwResponse = CType(Me, JupiterWrite).insertWatLevelPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -230,7 +230,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertWatLevMpPwRequest = New insertWatLevMpPwRequest()
         inValue.watLevMp = watLevMp
         Dim retVal As insertWatLevMpPwResponse = CType(Me, JupiterWrite).insertWatLevMpPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -242,7 +242,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertBoreCatchCondPwRequest = New insertBoreCatchCondPwRequest()
         inValue.boreCatchCond = boreCatchCond
         Dim retVal As insertBoreCatchCondPwResponse = CType(Me, JupiterWrite).insertBoreCatchCondPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -258,7 +258,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertCatchPermPwRequest = New insertCatchPermPwRequest()
         inValue.catchPerm = catchPerm
         Dim retVal As insertCatchPermPwResponse1 = CType(Me, JupiterWrite).insertCatchPermPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -274,7 +274,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertDRWFirmPwRequest = New insertDRWFirmPwRequest()
         inValue.drwFirm = drwFirm
         Dim retVal As insertDRWFirmPwResponse1 = CType(Me, JupiterWrite).insertDRWFirmPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -286,7 +286,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertDRWFirmRefPwRequest = New insertDRWFirmRefPwRequest()
         inValue.drwFirmRef = drwFirmRef
         Dim retVal As insertDRWFirmRefPwResponse = CType(Me, JupiterWrite).insertDRWFirmRefPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -301,7 +301,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertDRWPlantLandRegPwRequest = New insertDRWPlantLandRegPwRequest()
         inValue.drwPlantLandReg = drwPlantLandReg
         Dim retVal As insertDRWPlantLandRegPwResponse1 = CType(Me, JupiterWrite).insertDRWPlantLandRegPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -317,7 +317,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertDRWPlantIntakePwRequest = New insertDRWPlantIntakePwRequest()
         inValue.drwPlantIntake = drwPlantIntake
         Dim retVal As insertDRWPlantIntakePwResponse1 = CType(Me, JupiterWrite).insertDRWPlantIntakePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -329,7 +329,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertDRWSampleRemarkPwRequest = New insertDRWSampleRemarkPwRequest()
         inValue.drwSampleRemark = drwSampleRemark
         Dim retVal As insertDRWSampleRemarkPwResponse = CType(Me, JupiterWrite).insertDRWSampleRemarkPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -341,7 +341,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertFieldWatCondPwRequest = New insertFieldWatCondPwRequest()
         inValue.fieldWatCond = fieldWatCond
         Dim retVal As insertFieldWatCondPwResponse = CType(Me, JupiterWrite).insertFieldWatCondPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -353,7 +353,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertFieldWatSoilTypePwRequest = New insertFieldWatSoilTypePwRequest()
         inValue.fieldWatSoilType = fieldWatSoilType
         Dim retVal As insertFieldWatSoilTypePwResponse = CType(Me, JupiterWrite).insertFieldWatSoilTypePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -365,7 +365,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertGRWChemAnalysisPwRequest = New insertGRWChemAnalysisPwRequest()
         inValue.grwChemAnalysis = grwChemAnalysis
         Dim retVal As insertGRWChemAnalysisPwResponse = CType(Me, JupiterWrite).insertGRWChemAnalysisPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -380,7 +380,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertGRWChemSamplePwRequest = New insertGRWChemSamplePwRequest()
         inValue.grwChemSample = grwChemSample
         Dim retVal As insertGRWChemSamplePwResponse1 = CType(Me, JupiterWrite).insertGRWChemSamplePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -392,7 +392,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertGRWSampleRemarkPwRequest = New insertGRWSampleRemarkPwRequest()
         inValue.grwSampleRemark = grwSampleRemark
         Dim retVal As insertGRWSampleRemarkPwResponse = CType(Me, JupiterWrite).insertGRWSampleRemarkPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -404,7 +404,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertIntakeCatchmentPwRequest = New insertIntakeCatchmentPwRequest()
         inValue.intakeCatchment = intakeCatchment
         Dim retVal As insertIntakeCatchmentPwResponse = CType(Me, JupiterWrite).insertIntakeCatchmentPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -419,7 +419,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertMeasuringStationPwRequest = New insertMeasuringStationPwRequest()
         inValue.measuringStation = measuringStation
         Dim retVal As insertMeasuringStationPwResponse1 = CType(Me, JupiterWrite).insertMeasuringStationPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -435,7 +435,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertSupplAnalysesParamPwRequest = New insertSupplAnalysesParamPwRequest()
         inValue.supplantAnalyseParam = supplantAnalyseParam
         Dim retVal As insertSupplAnalysesParamPwResponse = CType(Me, JupiterWrite).insertSupplAnalysesParamPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -447,7 +447,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertTreatmentPlantPwRequest = New insertTreatmentPlantPwRequest()
         inValue.treatmentPlant = treatmentPlant
         Dim retVal As insertTreatmentPlantPwResponse = CType(Me, JupiterWrite).insertTreatmentPlantPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -462,7 +462,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertWRRCatchmentPwRequest = New insertWRRCatchmentPwRequest()
         inValue.wrrCatchment = wrrCatchment
         Dim retVal As insertWRRCatchmentPwResponse1 = CType(Me, JupiterWrite).insertWRRCatchmentPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -474,7 +474,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertWRRExportPwRequest = New insertWRRExportPwRequest()
         inValue.wrrExport = wrrExport
         Dim retVal As insertWRRExportPwResponse = CType(Me, JupiterWrite).insertWRRExportPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -486,7 +486,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertWRRFeeBillPwRequest = New insertWRRFeeBillPwRequest()
         inValue.wrrFeeBill = wrrFeeBill
         Dim retVal As insertWRRFeeBillPwResponse = CType(Me, JupiterWrite).insertWRRFeeBillPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -498,7 +498,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertWRRSupplyPwRequest = New insertWRRSupplyPwRequest()
         inValue.wrrSupply = wrrSupply
         Dim retVal As insertWRRSupplyPwResponse = CType(Me, JupiterWrite).insertWRRSupplyPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -513,7 +513,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertWRRWatCourDrainPwRequest = New insertWRRWatCourDrainPwRequest()
         inValue.wrrWatCourDrain = wrrWatCourDrain
         Dim retVal As insertWRRWatCourDrainPwResponse1 = CType(Me, JupiterWrite).insertWRRWatCourDrainPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -525,7 +525,7 @@ Public Class JupiterWriteClient
         Dim inValue As insertWRRWatCourInfluPwRequest = New insertWRRWatCourInfluPwRequest()
         inValue.wrrWatCourInflu = wrrWatCourInflu
         Dim retVal As insertWRRWatCourInfluPwResponse = CType(Me, JupiterWrite).insertWRRWatCourInfluPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -541,7 +541,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateAdministratorPwRequest = New updateAdministratorPwRequest()
         inValue.administrator = administrator
         Dim retVal As updateAdministratorPwResponse = CType(Me, JupiterWrite).updateAdministratorPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -557,7 +557,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateDRWPlantPwRequest = New updateDRWPlantPwRequest()
         inValue.plant = plant
         Dim retVal As updateDRWPlantPwResponse = CType(Me, JupiterWrite).updateDRWPlantPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -569,7 +569,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateDRWPlantCompanyTypePwRequest = New updateDRWPlantCompanyTypePwRequest()
         inValue.plantCompanyType = plantCompanyType
         Dim retVal As updateDRWPlantCompanyTypePwResponse = CType(Me, JupiterWrite).updateDRWPlantCompanyTypePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -581,7 +581,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateDRWChemSamplePwRequest = New updateDRWChemSamplePwRequest()
         inValue.sample = sample
         Dim retVal As updateDRWChemSamplePwResponse = CType(Me, JupiterWrite).updateDRWChemSamplePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -593,7 +593,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateDRWChemAnalysisPwRequest = New updateDRWChemAnalysisPwRequest()
         inValue.analysis = analysis
         Dim retVal As updateDRWChemAnalysisPwResponse = CType(Me, JupiterWrite).updateDRWChemAnalysisPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -605,7 +605,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateWatLevelPwRequest = New updateWatLevelPwRequest()
         inValue.watLevel = watLevel
         Dim retVal As updateWatLevelPwResponse = CType(Me, JupiterWrite).updateWatLevelPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -617,7 +617,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateWatLevMpPwRequest = New updateWatLevMpPwRequest()
         inValue.watLevMp = watLevMp
         Dim retVal As updateWatLevMpPwResponse = CType(Me, JupiterWrite).updateWatLevMpPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -629,7 +629,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateBoreCatchCondPwRequest = New updateBoreCatchCondPwRequest()
         inValue.boreCatchCond = boreCatchCond
         Dim retVal As updateBoreCatchCondPwResponse = CType(Me, JupiterWrite).updateBoreCatchCondPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -645,7 +645,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateCatchPermPwRequest = New updateCatchPermPwRequest()
         inValue.catchPerm = catchPerm
         Dim retVal As updateCatchPermPwResponse = CType(Me, JupiterWrite).updateCatchPermPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -657,7 +657,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateDRWFirmPwRequest = New updateDRWFirmPwRequest()
         inValue.drwFirm = drwFirm
         Dim retVal As updateDRWFirmPwResponse = CType(Me, JupiterWrite).updateDRWFirmPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -669,7 +669,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateDRWFirmRefPwRequest = New updateDRWFirmRefPwRequest()
         inValue.drwFirmRef = drwFirmRef
         Dim retVal As updateDRWFirmRefPwResponse = CType(Me, JupiterWrite).updateDRWFirmRefPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -681,7 +681,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateDRWPlantLandRegPwRequest = New updateDRWPlantLandRegPwRequest()
         inValue.drwPlantLandReg = drwPlantLandReg
         Dim retVal As updateDRWPlantLandRegPwResponse = CType(Me, JupiterWrite).updateDRWPlantLandRegPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -693,7 +693,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateDRWPlantIntakePwRequest = New updateDRWPlantIntakePwRequest()
         inValue.drwPlantIntake = drwPlantIntake
         Dim retVal As updateDRWPlantIntakePwResponse = CType(Me, JupiterWrite).updateDRWPlantIntakePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -705,7 +705,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateDRWSampleRemarkPwRequest = New updateDRWSampleRemarkPwRequest()
         inValue.drwSampleRemark = drwSampleRemark
         Dim retVal As updateDRWSampleRemarkPwResponse = CType(Me, JupiterWrite).updateDRWSampleRemarkPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -717,7 +717,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateFieldWatCondPwRequest = New updateFieldWatCondPwRequest()
         inValue.fieldWatCond = fieldWatCond
         Dim retVal As updateFieldWatCondPwResponse = CType(Me, JupiterWrite).updateFieldWatCondPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -729,7 +729,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateFieldWatSoilTypePwRequest = New updateFieldWatSoilTypePwRequest()
         inValue.fieldWatSoilType = fieldWatSoilType
         Dim retVal As updateFieldWatSoilTypePwResponse = CType(Me, JupiterWrite).updateFieldWatSoilTypePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -741,7 +741,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateGRWChemAnalysisPwRequest = New updateGRWChemAnalysisPwRequest()
         inValue.grwChemAnalysis = grwChemAnalysis
         Dim retVal As updateGRWChemAnalysisPwResponse = CType(Me, JupiterWrite).updateGRWChemAnalysisPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -753,7 +753,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateGRWChemSamplePwRequest = New updateGRWChemSamplePwRequest()
         inValue.grwChemSample = grwChemSample
         Dim retVal As updateGRWChemSamplePwResponse = CType(Me, JupiterWrite).updateGRWChemSamplePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -765,7 +765,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateGRWSampleRemarkPwRequest = New updateGRWSampleRemarkPwRequest()
         inValue.grwSampleRemark = grwSampleRemark
         Dim retVal As updateGRWSampleRemarkPwResponse = CType(Me, JupiterWrite).updateGRWSampleRemarkPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -777,7 +777,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateIntakeCatchmentPwRequest = New updateIntakeCatchmentPwRequest()
         inValue.intakeCatchment = intakeCatchment
         Dim retVal As updateIntakeCatchmentPwResponse = CType(Me, JupiterWrite).updateIntakeCatchmentPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -789,7 +789,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateMeasuringStationPwRequest = New updateMeasuringStationPwRequest()
         inValue.measuringStation = measuringStation
         Dim retVal As updateMeasuringStationPwResponse = CType(Me, JupiterWrite).updateMeasuringStationPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -801,7 +801,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateSupplAnalysesParamPwRequest = New updateSupplAnalysesParamPwRequest()
         inValue.supplantAnalyseParam = supplantAnalyseParam
         Dim retVal As updateSupplAnalysesParamPwResponse = CType(Me, JupiterWrite).updateSupplAnalysesParamPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -813,7 +813,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateTreatmentPlantPwRequest = New updateTreatmentPlantPwRequest()
         inValue.treatmentPlant = treatmentPlant
         Dim retVal As updateTreatmentPlantPwResponse = CType(Me, JupiterWrite).updateTreatmentPlantPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -825,7 +825,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateWRRCatchmentPwRequest = New updateWRRCatchmentPwRequest()
         inValue.wrrCatchment = wrrCatchment
         Dim retVal As updateWRRCatchmentPwResponse = CType(Me, JupiterWrite).updateWRRCatchmentPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -837,7 +837,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateWRRExportPwRequest = New updateWRRExportPwRequest()
         inValue.wrrExport = wrrExport
         Dim retVal As updateWRRExportPwResponse = CType(Me, JupiterWrite).updateWRRExportPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -849,7 +849,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateWRRFeeBillPwRequest = New updateWRRFeeBillPwRequest()
         inValue.wrrFeeBill = wrrFeeBill
         Dim retVal As updateWRRFeeBillPwResponse = CType(Me, JupiterWrite).updateWRRFeeBillPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -861,7 +861,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateWRRSupplyPwRequest = New updateWRRSupplyPwRequest()
         inValue.wrrSupply = wrrSupply
         Dim retVal As updateWRRSupplyPwResponse = CType(Me, JupiterWrite).updateWRRSupplyPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -873,7 +873,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateWRRWatCourDrainPwRequest = New updateWRRWatCourDrainPwRequest()
         inValue.wrrWatCourDrain = wrrWatCourDrain
         Dim retVal As updateWRRWatCourDrainPwResponse = CType(Me, JupiterWrite).updateWRRWatCourDrainPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -885,7 +885,7 @@ Public Class JupiterWriteClient
         Dim inValue As updateWRRWatCourInfluPwRequest = New updateWRRWatCourInfluPwRequest()
         inValue.wrrWatCourInflu = wrrWatCourInflu
         Dim retVal As updateWRRWatCourInfluPwResponse = CType(Me, JupiterWrite).updateWRRWatCourInfluPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -901,7 +901,7 @@ Public Class JupiterWriteClient
         Dim inValue As deleteAdministratorPwRequest = New deleteAdministratorPwRequest()
         inValue.administratorid = administratorid
         Dim retVal As deleteAdministratorPwResponse = CType(Me, JupiterWrite).deleteAdministratorPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -918,7 +918,7 @@ Public Class JupiterWriteClient
         inValue.boreholeNo = boreholeNo
         inValue.permissionid = permissionid
         Dim retVal As deleteBoreCatchCondPwResponse = CType(Me, JupiterWrite).deleteBoreCatchCondPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -930,7 +930,7 @@ Public Class JupiterWriteClient
         Dim inValue As deleteCatchPermPwRequest = New deleteCatchPermPwRequest()
         inValue.permissionid = permissionid
         Dim retVal As deleteCatchPermPwResponse = CType(Me, JupiterWrite).deleteCatchPermPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -949,7 +949,7 @@ Public Class JupiterWriteClient
         inValue.compoundno = compoundno
         inValue.analysisno = analysisno
         Dim retVal As deleteDRWChemAnalysisPwResponse = CType(Me, JupiterWrite).deleteDRWChemAnalysisPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -961,7 +961,7 @@ Public Class JupiterWriteClient
         Dim inValue As deleteDRWChemSamplePwRequest = New deleteDRWChemSamplePwRequest()
         inValue.sampleid = sampleid
         Dim retVal As deleteDRWChemSamplePwResponse = CType(Me, JupiterWrite).deleteDRWChemSamplePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -973,7 +973,7 @@ Public Class JupiterWriteClient
         Dim inValue As deleteDRWFirmPwRequest = New deleteDRWFirmPwRequest()
         inValue.firmid = firmid
         Dim retVal As deleteDRWFirmPwResponse = CType(Me, JupiterWrite).deleteDRWFirmPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -991,7 +991,7 @@ Public Class JupiterWriteClient
         inValue.contacttypeid = contacttypeid
         inValue.firmid = firmid
         Dim retVal As deleteDRWFirmRefPwResponse = CType(Me, JupiterWrite).deleteDRWFirmRefPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1003,7 +1003,7 @@ Public Class JupiterWriteClient
         Dim inValue As deleteDRWPlantPwRequest = New deleteDRWPlantPwRequest()
         inValue.plantid = plantid
         Dim retVal As deleteDRWPlantPwResponse = CType(Me, JupiterWrite).deleteDRWPlantPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1019,7 +1019,7 @@ Public Class JupiterWriteClient
         inValue.plantid = plantid
         inValue.companytype = companytype
         Dim retVal As deleteDRWPlantCompanyTypePwResponse = CType(Me, JupiterWrite).deleteDRWPlantCompanyTypePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1031,7 +1031,7 @@ Public Class JupiterWriteClient
         Dim inValue As deleteDRWPlantIntakePwRequest = New deleteDRWPlantIntakePwRequest()
         inValue.intakeplantid = intakeplantid
         Dim retVal As deleteDRWPlantIntakePwResponse = CType(Me, JupiterWrite).deleteDRWPlantIntakePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1043,7 +1043,7 @@ Public Class JupiterWriteClient
         Dim inValue As deleteDRWPlantLandRegPwRequest = New deleteDRWPlantLandRegPwRequest()
         inValue.landregid = landregid
         Dim retVal As deleteDRWPlantLandRegPwResponse = CType(Me, JupiterWrite).deleteDRWPlantLandRegPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1060,7 +1060,7 @@ Public Class JupiterWriteClient
         inValue.sampleid = sampleid
         inValue.remarkid = remarkid
         Dim retVal As deleteDRWSampleRemarkPwResponse = CType(Me, JupiterWrite).deleteDRWSampleRemarkPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1076,7 +1076,7 @@ Public Class JupiterWriteClient
         inValue.boreholeNo = boreholeNo
         inValue.permissionid = permissionid
         Dim retVal As deleteFieldWatCondPwResponse = CType(Me, JupiterWrite).deleteFieldWatCondPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1095,7 +1095,7 @@ Public Class JupiterWriteClient
         inValue.boreholeNo = boreholeNo
         inValue.permissionid = permissionid
         Dim retVal As deleteFieldWatSoilTypePwResponse = CType(Me, JupiterWrite).deleteFieldWatSoilTypePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1112,7 +1112,7 @@ Public Class JupiterWriteClient
         inValue.compoundno = compoundno
         inValue.analysisno = analysisno
         Dim retVal As deleteGRWChemAnalysisPwResponse = CType(Me, JupiterWrite).deleteGRWChemAnalysisPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1124,7 +1124,7 @@ Public Class JupiterWriteClient
         Dim inValue As deleteGRWChemSamplePwRequest = New deleteGRWChemSamplePwRequest()
         inValue.sampleid = sampleid
         Dim retVal As deleteGRWChemSamplePwResponse = CType(Me, JupiterWrite).deleteGRWChemSamplePw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1140,7 +1140,7 @@ Public Class JupiterWriteClient
         inValue.sampleid = sampleid
         inValue.remarkid = remarkid
         Dim retVal As deleteGRWSampleRemarkPwResponse = CType(Me, JupiterWrite).deleteGRWSampleRemarkPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1158,7 +1158,7 @@ Public Class JupiterWriteClient
         inValue.startdate = startdate
         inValue.intakeplantid = intakeplantid
         Dim retVal As deleteIntakeCatchmentPwResponse = CType(Me, JupiterWrite).deleteIntakeCatchmentPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1170,7 +1170,7 @@ Public Class JupiterWriteClient
         Dim inValue As deleteMeasuringStationPwRequest = New deleteMeasuringStationPwRequest()
         inValue.measuringstationid = measuringstationid
         Dim retVal As deleteMeasuringStationPwResponse = CType(Me, JupiterWrite).deleteMeasuringStationPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     ''' <summary>
@@ -1192,7 +1192,7 @@ Public Class JupiterWriteClient
         inValue.permissionid = permissionid
         inValue.parameter = parameter
         Dim retVal As deleteSupplAnalyseParamPwResponse = CType(Me, JupiterWrite).deleteSupplAnalyseParamPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1209,7 +1209,7 @@ Public Class JupiterWriteClient
         inValue.plantid = plantid
         inValue.treatmentplantno = treatmentplantno
         Dim retVal As deleteTreatmentPlantPwResponse = CType(Me, JupiterWrite).deleteTreatmentPlantPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1225,7 +1225,7 @@ Public Class JupiterWriteClient
         inValue.boreholeNo = boreholeNo
         inValue.watlevelNo = watlevelNo
         Dim retVal As deleteWatlevelPwResponse = CType(Me, JupiterWrite).deleteWatlevelPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1241,7 +1241,7 @@ Public Class JupiterWriteClient
         inValue.boreholeNo = boreholeNo
         inValue.watlevmpNo = watlevmpNo
         Dim retVal As deleteWatlevMpPwResponse = CType(Me, JupiterWrite).deleteWatlevMpPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1253,7 +1253,7 @@ Public Class JupiterWriteClient
         Dim inValue As deleteWRRCatchmentPwRequest = New deleteWRRCatchmentPwRequest()
         inValue.plantcatchmentid = plantcatchmentid
         Dim retVal As deleteWRRCatchmentPwResponse = CType(Me, JupiterWrite).deleteWRRCatchmentPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1265,7 +1265,7 @@ Public Class JupiterWriteClient
         Dim inValue As deleteWRRExportPwRequest = New deleteWRRExportPwRequest()
         inValue.expid = expid
         Dim retVal As deleteWRRExportPwResponse = CType(Me, JupiterWrite).deleteWRRExportPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1282,7 +1282,7 @@ Public Class JupiterWriteClient
         inValue.year = year
         inValue.plantid = plantid
         Dim retVal As deleteWRRFeeBillPwResponse = CType(Me, JupiterWrite).deleteWRRFeeBillPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1300,7 +1300,7 @@ Public Class JupiterWriteClient
         inValue.startdate = startdate
         inValue.supplytype = supplytype
         Dim retVal As deleteWRRSupplyPwResponse = CType(Me, JupiterWrite).deleteWRRSupplyPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1312,7 +1312,7 @@ Public Class JupiterWriteClient
         Dim inValue As deleteWRRWatCourDrainPwRequest = New deleteWRRWatCourDrainPwRequest()
         inValue.drainageareaid = drainageareaid
         Dim retVal As deleteWRRWatCourDrainPwResponse = CType(Me, JupiterWrite).deleteWRRWatCourDrainPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1324,7 +1324,7 @@ Public Class JupiterWriteClient
         Dim inValue As deleteWRRWatCourInfluPwRequest = New deleteWRRWatCourInfluPwRequest()
         inValue.watercourseinfluenceid = watercourseinfluenceid
         Dim retVal As deleteWRRWatCourInfluPwResponse = CType(Me, JupiterWrite).deleteWRRWatCourInfluPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1339,7 +1339,7 @@ Public Class JupiterWriteClient
     Public Function getDRWFirmPw() As drwFirm()
         Dim inValue As getDRWFirmPwRequest = New getDRWFirmPwRequest()
         Dim retVal As getDRWFirmPwResponse = CType(Me, JupiterWrite).getDRWFirmPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
     <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
@@ -1356,7 +1356,7 @@ Public Class JupiterWriteClient
         Dim inValue As selectPwRequest = New selectPwRequest()
         inValue.sql = sql
         Dim retVal As selectPwResponse1 = CType(Me, JupiterWrite).selectPw(inValue)
-        Return retVal.@return
+        Return retVal.[return]
     End Function
 
 End Class

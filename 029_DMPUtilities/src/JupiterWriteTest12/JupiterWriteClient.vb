@@ -83,7 +83,7 @@ Namespace JupiterWriteTest12
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertDRWPlantCompanyTypePwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertDRWPlantCompanyTypePw(inValue)
             ' @return is the escaped member name, needed because Return is a keyword. If the reply
             ' carried no return element, this is Nothing, and Nothing reaches the caller as is.
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -100,7 +100,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertDRWPlantPwRequest = New DMPUtilities.JupiterWriteTest12.insertDRWPlantPwRequest()
             inValue.plant = plant
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertDRWPlantPwResponse1 = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertDRWPlantPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -116,7 +116,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertAdministratorPwRequest = New DMPUtilities.JupiterWriteTest12.insertAdministratorPwRequest()
             inValue.admin = admin
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertAdministratorPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertAdministratorPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -133,7 +133,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.getSingleDRWFirmPwRequest = New DMPUtilities.JupiterWriteTest12.getSingleDRWFirmPwRequest()
             inValue.firmId = firmId
             Dim retVal As DMPUtilities.JupiterWriteTest12.getSingleDRWFirmPwResponse1 = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).getSingleDRWFirmPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -150,7 +150,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.getDRWFirmInMunicipalityPwRequest = New DMPUtilities.JupiterWriteTest12.getDRWFirmInMunicipalityPwRequest()
             inValue.municipalityno2007 = municipalityno2007
             Dim retVal As DMPUtilities.JupiterWriteTest12.getDRWFirmInMunicipalityPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).getDRWFirmInMunicipalityPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -166,7 +166,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertBoreCatchCondPwRequest = New DMPUtilities.JupiterWriteTest12.insertBoreCatchCondPwRequest()
             inValue.boreCatchCond = boreCatchCond
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertBoreCatchCondPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertBoreCatchCondPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -182,7 +182,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertWatLevelPwRequest = New DMPUtilities.JupiterWriteTest12.insertWatLevelPwRequest()
             inValue.watLevel = watLevel
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertWatLevelPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertWatLevelPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -197,7 +197,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertWatLevMpPwRequest = New DMPUtilities.JupiterWriteTest12.insertWatLevMpPwRequest()
             inValue.watLevMp = watLevMp
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertWatLevMpPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertWatLevMpPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         ''' <summary>
@@ -217,7 +217,7 @@ Namespace JupiterWriteTest12
         Public Function userPriviledges() As DMPUtilities.JupiterWriteTest12.userPriviledgesRet
             Dim inValue As DMPUtilities.JupiterWriteTest12.userPriviledgesRequest = New DMPUtilities.JupiterWriteTest12.userPriviledgesRequest()
             Dim retVal As DMPUtilities.JupiterWriteTest12.userPriviledgesResponse1 = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).userPriviledges(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -233,7 +233,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertDRWChemAnalysisPwRequest = New DMPUtilities.JupiterWriteTest12.insertDRWChemAnalysisPwRequest()
             inValue.analysis = analysis
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertDRWChemAnalysisPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertDRWChemAnalysisPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -249,7 +249,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertDRWChemSamplePwRequest = New DMPUtilities.JupiterWriteTest12.insertDRWChemSamplePwRequest()
             inValue.sample = sample
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertDRWChemSamplePwResponse1 = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertDRWChemSamplePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -265,7 +265,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertCatchPermPwRequest = New DMPUtilities.JupiterWriteTest12.insertCatchPermPwRequest()
             inValue.catchPerm = catchPerm
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertCatchPermPwResponse1 = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertCatchPermPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -281,7 +281,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertDRWFirmPwRequest = New DMPUtilities.JupiterWriteTest12.insertDRWFirmPwRequest()
             inValue.drwFirm = drwFirm
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertDRWFirmPwResponse1 = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertDRWFirmPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -297,7 +297,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertDRWFirmRefPwRequest = New DMPUtilities.JupiterWriteTest12.insertDRWFirmRefPwRequest()
             inValue.drwFirmRef = drwFirmRef
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertDRWFirmRefPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertDRWFirmRefPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -313,7 +313,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertDRWPlantLandRegPwRequest = New DMPUtilities.JupiterWriteTest12.insertDRWPlantLandRegPwRequest()
             inValue.drwPlantLandReg = drwPlantLandReg
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertDRWPlantLandRegPwResponse1 = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertDRWPlantLandRegPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -329,7 +329,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertDRWPlantIntakePwRequest = New DMPUtilities.JupiterWriteTest12.insertDRWPlantIntakePwRequest()
             inValue.drwPlantIntake = drwPlantIntake
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertDRWPlantIntakePwResponse1 = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertDRWPlantIntakePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -344,7 +344,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertDRWSampleRemarkPwRequest = New DMPUtilities.JupiterWriteTest12.insertDRWSampleRemarkPwRequest()
             inValue.drwSampleRemark = drwSampleRemark
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertDRWSampleRemarkPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertDRWSampleRemarkPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -359,7 +359,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertFieldWatCondPwRequest = New DMPUtilities.JupiterWriteTest12.insertFieldWatCondPwRequest()
             inValue.fieldWatCond = fieldWatCond
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertFieldWatCondPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertFieldWatCondPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -375,7 +375,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertFieldWatSoilTypePwRequest = New DMPUtilities.JupiterWriteTest12.insertFieldWatSoilTypePwRequest()
             inValue.fieldWatSoilType = fieldWatSoilType
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertFieldWatSoilTypePwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertFieldWatSoilTypePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -391,7 +391,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertGRWChemAnalysisPwRequest = New DMPUtilities.JupiterWriteTest12.insertGRWChemAnalysisPwRequest()
             inValue.grwChemAnalysis = grwChemAnalysis
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertGRWChemAnalysisPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertGRWChemAnalysisPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -407,7 +407,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertGRWChemSamplePwRequest = New DMPUtilities.JupiterWriteTest12.insertGRWChemSamplePwRequest()
             inValue.grwChemSample = grwChemSample
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertGRWChemSamplePwResponse1 = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertGRWChemSamplePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -422,7 +422,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertGRWSampleRemarkPwRequest = New DMPUtilities.JupiterWriteTest12.insertGRWSampleRemarkPwRequest()
             inValue.grwSampleRemark = grwSampleRemark
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertGRWSampleRemarkPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertGRWSampleRemarkPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -438,7 +438,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertIntakeCatchmentPwRequest = New DMPUtilities.JupiterWriteTest12.insertIntakeCatchmentPwRequest()
             inValue.intakeCatchment = intakeCatchment
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertIntakeCatchmentPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertIntakeCatchmentPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -454,7 +454,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertMeasuringStationPwRequest = New DMPUtilities.JupiterWriteTest12.insertMeasuringStationPwRequest()
             inValue.measuringStation = measuringStation
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertMeasuringStationPwResponse1 = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertMeasuringStationPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -471,7 +471,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertSupplAnalysesParamPwRequest = New DMPUtilities.JupiterWriteTest12.insertSupplAnalysesParamPwRequest()
             inValue.supplantAnalyseParam = supplantAnalyseParam
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertSupplAnalysesParamPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertSupplAnalysesParamPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -486,7 +486,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertTreatmentPlantPwRequest = New DMPUtilities.JupiterWriteTest12.insertTreatmentPlantPwRequest()
             inValue.treatmentPlant = treatmentPlant
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertTreatmentPlantPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertTreatmentPlantPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -502,7 +502,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertWRRCatchmentPwRequest = New DMPUtilities.JupiterWriteTest12.insertWRRCatchmentPwRequest()
             inValue.wrrCatchment = wrrCatchment
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertWRRCatchmentPwResponse1 = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertWRRCatchmentPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -517,7 +517,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertWRRExportPwRequest = New DMPUtilities.JupiterWriteTest12.insertWRRExportPwRequest()
             inValue.wrrExport = wrrExport
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertWRRExportPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertWRRExportPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -532,7 +532,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertWRRFeeBillPwRequest = New DMPUtilities.JupiterWriteTest12.insertWRRFeeBillPwRequest()
             inValue.wrrFeeBill = wrrFeeBill
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertWRRFeeBillPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertWRRFeeBillPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -547,7 +547,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertWRRSupplyPwRequest = New DMPUtilities.JupiterWriteTest12.insertWRRSupplyPwRequest()
             inValue.wrrSupply = wrrSupply
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertWRRSupplyPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertWRRSupplyPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -563,7 +563,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertWRRWatCourDrainPwRequest = New DMPUtilities.JupiterWriteTest12.insertWRRWatCourDrainPwRequest()
             inValue.wrrWatCourDrain = wrrWatCourDrain
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertWRRWatCourDrainPwResponse1 = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertWRRWatCourDrainPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -578,7 +578,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.insertWRRWatCourInfluPwRequest = New DMPUtilities.JupiterWriteTest12.insertWRRWatCourInfluPwRequest()
             inValue.wrrWatCourInflu = wrrWatCourInflu
             Dim retVal As DMPUtilities.JupiterWriteTest12.insertWRRWatCourInfluPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).insertWRRWatCourInfluPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -594,7 +594,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateAdministratorPwRequest = New DMPUtilities.JupiterWriteTest12.updateAdministratorPwRequest()
             inValue.administrator = administrator
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateAdministratorPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateAdministratorPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -610,7 +610,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateDRWPlantPwRequest = New DMPUtilities.JupiterWriteTest12.updateDRWPlantPwRequest()
             inValue.plant = plant
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateDRWPlantPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateDRWPlantPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -626,7 +626,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateDRWPlantCompanyTypePwRequest = New DMPUtilities.JupiterWriteTest12.updateDRWPlantCompanyTypePwRequest()
             inValue.plantCompanyType = plantCompanyType
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateDRWPlantCompanyTypePwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateDRWPlantCompanyTypePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -642,7 +642,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateDRWChemSamplePwRequest = New DMPUtilities.JupiterWriteTest12.updateDRWChemSamplePwRequest()
             inValue.sample = sample
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateDRWChemSamplePwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateDRWChemSamplePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -658,7 +658,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateDRWChemAnalysisPwRequest = New DMPUtilities.JupiterWriteTest12.updateDRWChemAnalysisPwRequest()
             inValue.analysis = analysis
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateDRWChemAnalysisPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateDRWChemAnalysisPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -674,7 +674,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateWatLevelPwRequest = New DMPUtilities.JupiterWriteTest12.updateWatLevelPwRequest()
             inValue.watLevel = watLevel
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateWatLevelPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateWatLevelPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -689,7 +689,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateWatLevMpPwRequest = New DMPUtilities.JupiterWriteTest12.updateWatLevMpPwRequest()
             inValue.watLevMp = watLevMp
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateWatLevMpPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateWatLevMpPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -704,7 +704,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateBoreCatchCondPwRequest = New DMPUtilities.JupiterWriteTest12.updateBoreCatchCondPwRequest()
             inValue.boreCatchCond = boreCatchCond
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateBoreCatchCondPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateBoreCatchCondPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -720,7 +720,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateCatchPermPwRequest = New DMPUtilities.JupiterWriteTest12.updateCatchPermPwRequest()
             inValue.catchPerm = catchPerm
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateCatchPermPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateCatchPermPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -735,7 +735,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateDRWFirmPwRequest = New DMPUtilities.JupiterWriteTest12.updateDRWFirmPwRequest()
             inValue.drwFirm = drwFirm
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateDRWFirmPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateDRWFirmPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -750,7 +750,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateDRWFirmRefPwRequest = New DMPUtilities.JupiterWriteTest12.updateDRWFirmRefPwRequest()
             inValue.drwFirmRef = drwFirmRef
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateDRWFirmRefPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateDRWFirmRefPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -765,7 +765,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateDRWPlantLandRegPwRequest = New DMPUtilities.JupiterWriteTest12.updateDRWPlantLandRegPwRequest()
             inValue.drwPlantLandReg = drwPlantLandReg
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateDRWPlantLandRegPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateDRWPlantLandRegPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -780,7 +780,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateDRWPlantIntakePwRequest = New DMPUtilities.JupiterWriteTest12.updateDRWPlantIntakePwRequest()
             inValue.drwPlantIntake = drwPlantIntake
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateDRWPlantIntakePwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateDRWPlantIntakePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -795,7 +795,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateDRWSampleRemarkPwRequest = New DMPUtilities.JupiterWriteTest12.updateDRWSampleRemarkPwRequest()
             inValue.drwSampleRemark = drwSampleRemark
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateDRWSampleRemarkPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateDRWSampleRemarkPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -810,7 +810,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateFieldWatCondPwRequest = New DMPUtilities.JupiterWriteTest12.updateFieldWatCondPwRequest()
             inValue.fieldWatCond = fieldWatCond
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateFieldWatCondPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateFieldWatCondPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -825,7 +825,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateFieldWatSoilTypePwRequest = New DMPUtilities.JupiterWriteTest12.updateFieldWatSoilTypePwRequest()
             inValue.fieldWatSoilType = fieldWatSoilType
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateFieldWatSoilTypePwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateFieldWatSoilTypePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -840,7 +840,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateGRWChemAnalysisPwRequest = New DMPUtilities.JupiterWriteTest12.updateGRWChemAnalysisPwRequest()
             inValue.grwChemAnalysis = grwChemAnalysis
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateGRWChemAnalysisPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateGRWChemAnalysisPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -856,7 +856,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateGRWChemSamplePwRequest = New DMPUtilities.JupiterWriteTest12.updateGRWChemSamplePwRequest()
             inValue.grwChemSample = grwChemSample
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateGRWChemSamplePwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateGRWChemSamplePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -871,7 +871,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateGRWSampleRemarkPwRequest = New DMPUtilities.JupiterWriteTest12.updateGRWSampleRemarkPwRequest()
             inValue.grwSampleRemark = grwSampleRemark
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateGRWSampleRemarkPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateGRWSampleRemarkPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -886,7 +886,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateIntakeCatchmentPwRequest = New DMPUtilities.JupiterWriteTest12.updateIntakeCatchmentPwRequest()
             inValue.intakeCatchment = intakeCatchment
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateIntakeCatchmentPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateIntakeCatchmentPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -901,7 +901,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateMeasuringStationPwRequest = New DMPUtilities.JupiterWriteTest12.updateMeasuringStationPwRequest()
             inValue.measuringStation = measuringStation
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateMeasuringStationPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateMeasuringStationPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -917,7 +917,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateSupplAnalysesParamPwRequest = New DMPUtilities.JupiterWriteTest12.updateSupplAnalysesParamPwRequest()
             inValue.supplantAnalyseParam = supplantAnalyseParam
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateSupplAnalysesParamPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateSupplAnalysesParamPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -932,7 +932,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateTreatmentPlantPwRequest = New DMPUtilities.JupiterWriteTest12.updateTreatmentPlantPwRequest()
             inValue.treatmentPlant = treatmentPlant
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateTreatmentPlantPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateTreatmentPlantPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -947,7 +947,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateWRRCatchmentPwRequest = New DMPUtilities.JupiterWriteTest12.updateWRRCatchmentPwRequest()
             inValue.wrrCatchment = wrrCatchment
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateWRRCatchmentPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateWRRCatchmentPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -962,7 +962,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateWRRExportPwRequest = New DMPUtilities.JupiterWriteTest12.updateWRRExportPwRequest()
             inValue.wrrExport = wrrExport
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateWRRExportPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateWRRExportPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -977,7 +977,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateWRRFeeBillPwRequest = New DMPUtilities.JupiterWriteTest12.updateWRRFeeBillPwRequest()
             inValue.wrrFeeBill = wrrFeeBill
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateWRRFeeBillPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateWRRFeeBillPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -992,7 +992,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateWRRSupplyPwRequest = New DMPUtilities.JupiterWriteTest12.updateWRRSupplyPwRequest()
             inValue.wrrSupply = wrrSupply
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateWRRSupplyPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateWRRSupplyPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1007,7 +1007,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateWRRWatCourDrainPwRequest = New DMPUtilities.JupiterWriteTest12.updateWRRWatCourDrainPwRequest()
             inValue.wrrWatCourDrain = wrrWatCourDrain
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateWRRWatCourDrainPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateWRRWatCourDrainPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1022,7 +1022,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.updateWRRWatCourInfluPwRequest = New DMPUtilities.JupiterWriteTest12.updateWRRWatCourInfluPwRequest()
             inValue.wrrWatCourInflu = wrrWatCourInflu
             Dim retVal As DMPUtilities.JupiterWriteTest12.updateWRRWatCourInfluPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).updateWRRWatCourInfluPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1038,7 +1038,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.deleteAdministratorPwRequest = New DMPUtilities.JupiterWriteTest12.deleteAdministratorPwRequest()
             inValue.administratorid = administratorid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteAdministratorPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteAdministratorPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         ''' <summary>
@@ -1060,7 +1060,7 @@ Namespace JupiterWriteTest12
             inValue.boreholeNo = boreholeNo
             inValue.permissionid = permissionid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteBoreCatchCondPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteBoreCatchCondPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1076,7 +1076,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.deleteCatchPermPwRequest = New DMPUtilities.JupiterWriteTest12.deleteCatchPermPwRequest()
             inValue.permissionid = permissionid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteCatchPermPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteCatchPermPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1095,7 +1095,7 @@ Namespace JupiterWriteTest12
             inValue.compoundno = compoundno
             inValue.analysisno = analysisno
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteDRWChemAnalysisPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteDRWChemAnalysisPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1111,7 +1111,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.deleteDRWChemSamplePwRequest = New DMPUtilities.JupiterWriteTest12.deleteDRWChemSamplePwRequest()
             inValue.sampleid = sampleid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteDRWChemSamplePwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteDRWChemSamplePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1127,7 +1127,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.deleteDRWFirmPwRequest = New DMPUtilities.JupiterWriteTest12.deleteDRWFirmPwRequest()
             inValue.firmid = firmid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteDRWFirmPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteDRWFirmPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1145,7 +1145,7 @@ Namespace JupiterWriteTest12
             inValue.contacttypeid = contacttypeid
             inValue.firmid = firmid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteDRWFirmRefPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteDRWFirmRefPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1160,7 +1160,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.deleteDRWPlantPwRequest = New DMPUtilities.JupiterWriteTest12.deleteDRWPlantPwRequest()
             inValue.plantid = plantid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteDRWPlantPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteDRWPlantPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1177,7 +1177,7 @@ Namespace JupiterWriteTest12
             inValue.plantid = plantid
             inValue.companytype = companytype
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteDRWPlantCompanyTypePwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteDRWPlantCompanyTypePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1192,7 +1192,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.deleteDRWPlantIntakePwRequest = New DMPUtilities.JupiterWriteTest12.deleteDRWPlantIntakePwRequest()
             inValue.intakeplantid = intakeplantid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteDRWPlantIntakePwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteDRWPlantIntakePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1207,7 +1207,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.deleteDRWPlantLandRegPwRequest = New DMPUtilities.JupiterWriteTest12.deleteDRWPlantLandRegPwRequest()
             inValue.landregid = landregid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteDRWPlantLandRegPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteDRWPlantLandRegPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1224,7 +1224,7 @@ Namespace JupiterWriteTest12
             inValue.sampleid = sampleid
             inValue.remarkid = remarkid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteDRWSampleRemarkPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteDRWSampleRemarkPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1241,7 +1241,7 @@ Namespace JupiterWriteTest12
             inValue.boreholeNo = boreholeNo
             inValue.permissionid = permissionid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteFieldWatCondPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteFieldWatCondPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1259,7 +1259,7 @@ Namespace JupiterWriteTest12
             inValue.boreholeNo = boreholeNo
             inValue.permissionid = permissionid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteFieldWatSoilTypePwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteFieldWatSoilTypePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1277,7 +1277,7 @@ Namespace JupiterWriteTest12
             inValue.compoundno = compoundno
             inValue.analysisno = analysisno
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteGRWChemAnalysisPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteGRWChemAnalysisPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1293,7 +1293,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.deleteGRWChemSamplePwRequest = New DMPUtilities.JupiterWriteTest12.deleteGRWChemSamplePwRequest()
             inValue.sampleid = sampleid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteGRWChemSamplePwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteGRWChemSamplePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1309,7 +1309,7 @@ Namespace JupiterWriteTest12
             inValue.sampleid = sampleid
             inValue.remarkid = remarkid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteGRWSampleRemarkPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteGRWSampleRemarkPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1328,7 +1328,7 @@ Namespace JupiterWriteTest12
             inValue.startdate = startdate
             inValue.intakeplantid = intakeplantid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteIntakeCatchmentPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteIntakeCatchmentPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1343,7 +1343,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.deleteMeasuringStationPwRequest = New DMPUtilities.JupiterWriteTest12.deleteMeasuringStationPwRequest()
             inValue.measuringstationid = measuringstationid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteMeasuringStationPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteMeasuringStationPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1361,7 +1361,7 @@ Namespace JupiterWriteTest12
             inValue.permissionid = permissionid
             inValue.parameter = parameter
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteSupplAnalyseParamPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteSupplAnalyseParamPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1377,7 +1377,7 @@ Namespace JupiterWriteTest12
             inValue.plantid = plantid
             inValue.treatmentplantno = treatmentplantno
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteTreatmentPlantPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteTreatmentPlantPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1394,7 +1394,7 @@ Namespace JupiterWriteTest12
             inValue.boreholeNo = boreholeNo
             inValue.watlevelNo = watlevelNo
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteWatlevelPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteWatlevelPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1410,7 +1410,7 @@ Namespace JupiterWriteTest12
             inValue.boreholeNo = boreholeNo
             inValue.watlevmpNo = watlevmpNo
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteWatlevMpPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteWatlevMpPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1425,7 +1425,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.deleteWRRCatchmentPwRequest = New DMPUtilities.JupiterWriteTest12.deleteWRRCatchmentPwRequest()
             inValue.plantcatchmentid = plantcatchmentid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteWRRCatchmentPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteWRRCatchmentPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1440,7 +1440,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.deleteWRRExportPwRequest = New DMPUtilities.JupiterWriteTest12.deleteWRRExportPwRequest()
             inValue.expid = expid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteWRRExportPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteWRRExportPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1458,7 +1458,7 @@ Namespace JupiterWriteTest12
             inValue.year = year
             inValue.plantid = plantid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteWRRFeeBillPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteWRRFeeBillPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1477,7 +1477,7 @@ Namespace JupiterWriteTest12
             inValue.startdate = startdate
             inValue.supplytype = supplytype
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteWRRSupplyPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteWRRSupplyPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1492,7 +1492,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.deleteWRRWatCourDrainPwRequest = New DMPUtilities.JupiterWriteTest12.deleteWRRWatCourDrainPwRequest()
             inValue.drainageareaid = drainageareaid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteWRRWatCourDrainPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteWRRWatCourDrainPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1507,7 +1507,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.deleteWRRWatCourInfluPwRequest = New DMPUtilities.JupiterWriteTest12.deleteWRRWatCourInfluPwRequest()
             inValue.watercourseinfluenceid = watercourseinfluenceid
             Dim retVal As DMPUtilities.JupiterWriteTest12.deleteWRRWatCourInfluPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).deleteWRRWatCourInfluPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1524,7 +1524,7 @@ Namespace JupiterWriteTest12
             inValue.municipalityno2007 = municipalityno2007
             inValue.contactTypeId = contactTypeId
             Dim retVal As DMPUtilities.JupiterWriteTest12.getDRWFirmInMunicipalityByContactTypePwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).getDRWFirmInMunicipalityByContactTypePw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         ''' <summary>
@@ -1543,7 +1543,7 @@ Namespace JupiterWriteTest12
         Public Function getDRWFirmPw() As DMPUtilities.JupiterWriteTest12.drwFirm()
             Dim inValue As DMPUtilities.JupiterWriteTest12.getDRWFirmPwRequest = New DMPUtilities.JupiterWriteTest12.getDRWFirmPwRequest()
             Dim retVal As DMPUtilities.JupiterWriteTest12.getDRWFirmPwResponse = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).getDRWFirmPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1560,7 +1560,7 @@ Namespace JupiterWriteTest12
             Dim inValue As DMPUtilities.JupiterWriteTest12.selectPwRequest = New DMPUtilities.JupiterWriteTest12.selectPwRequest()
             inValue.sql = sql
             Dim retVal As DMPUtilities.JupiterWriteTest12.selectPwResponse1 = CType(Me, DMPUtilities.JupiterWriteTest12.JupiterWrite).selectPw(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
     End Class
     

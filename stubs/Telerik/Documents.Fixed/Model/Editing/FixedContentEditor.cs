@@ -65,11 +65,11 @@ namespace Telerik.Windows.Documents.Fixed.Model.Editing
             page.Content.Add(new ImageElement(Position.Matrix, data.ToArray(), size.Width, size.Height));
         }
 
-        // What is drawn after PushClipping shows only inside the rectangle (taken at the current
+        // What is drawn after PushClipping shows only inside the rectangle (in page units, whatever the
         // Position) until the matching PopClipping.
         public void PushClipping(Rect clip)
         {
-            page.Content.Add(new ClipElement(Position.Matrix, clip));
+            page.Content.Add(new ClipElement(clip));
         }
 
         public void PopClipping()

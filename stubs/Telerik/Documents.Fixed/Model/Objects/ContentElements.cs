@@ -105,13 +105,14 @@ namespace Telerik.Windows.Documents.Fixed.Model.Objects
         }
     }
 
-    // Starts a clipping region: PDFsharp keeps a clip in the graphics state, so the state saved here is
-    // restored by the matching PopClipElement.
+    // Starts a clipping region, given in page units (the editor's Position does not apply to it).
+    // PDFsharp keeps a clip in the graphics state, so the state saved here is restored by the matching
+    // PopClipElement.
     internal sealed class ClipElement : ContentElementBase
     {
         private readonly System.Windows.Rect clip;
 
-        internal ClipElement(Matrix position, System.Windows.Rect clip) : base(position)
+        internal ClipElement(System.Windows.Rect clip) : base(Matrix.Identity)
         {
             this.clip = clip;
         }
@@ -119,21 +120,11 @@ namespace Telerik.Windows.Documents.Fixed.Model.Objects
         internal override void Paint(XGraphics gfx, System.Collections.Generic.Stack<XGraphicsState> clips)
         {
             clips.Push(gfx.Save());
-            gfx.MultiplyTransform(new XMatrix(Position.M11, Position.M12, Position.M21, Position.M22, Position.OffsetX, Position.OffsetY));
             gfx.IntersectClip(new XRect(clip.X, clip.Y, clip.Width, clip.Height));
-            // The clip stays; the position does not carry over to what is drawn next.
-            gfx.MultiplyTransform(InverseOf(Position));
         }
 
         protected override void PaintAtPosition(XGraphics gfx)
         {
-        }
-
-        private static XMatrix InverseOf(Matrix m)
-        {
-            var x = new XMatrix(m.M11, m.M12, m.M21, m.M22, m.OffsetX, m.OffsetY);
-            x.Invert();
-            return x;
         }
     }
 
