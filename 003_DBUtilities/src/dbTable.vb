@@ -26,10 +26,6 @@ Public Class dbTable
     ''' Rows that the last Save or BulkSave could not store.
     ''' </summary>
     Public ErrCount As Integer
-    ''' <summary>
-    ''' The flag the callers pass after Reload; kept like dbSet's Log flag, which nothing reads.
-    ''' </summary>
-    Public Log As Boolean
     Public Reload As Boolean
     Public MaxCacheTime As Integer
 
@@ -67,7 +63,6 @@ Public Class dbTable
         Me.TableName = TableName
         Me.Reload = Reload
         Me.MaxCacheTime = MaxCacheTime
-        Me.Log = Log
         Me.LogFile = LogFile
 
         Read(ErrMessage)
@@ -146,6 +141,14 @@ Public Class dbTable
     End Function
 
     Public Function Save() As Boolean
+        Return Save(ErrMessage)
+    End Function
+
+    ''' <summary>
+    ''' Save with the caller's log file: errors go to LogFile as well as ErrMessage.
+    ''' </summary>
+    Public Function Save(ByVal LogFile As LogFile, ByRef ErrMessage As String) As Boolean
+        If Not LogFile Is Nothing Then Me.LogFile = LogFile
         Return Save(ErrMessage)
     End Function
 

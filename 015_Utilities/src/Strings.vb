@@ -10,16 +10,16 @@ Imports System.IO.Compression
 
 ''' <summary>
 ''' Option Compare Text applies to the whole file, so every string =, Like and InStr without its own
-''' compare argument in this class is case-insensitive; "YES" and "yes" compare equal.
+''' compare argument in this module is case-insensitive; "YES" and "yes" compare equal.
 ''' </summary>
-Public Class Strings
+Public Module Strings
 
 
     ''' <summary>
     ''' Replaces every case-insensitive occurrence of s1 in strg in place and returns the new
     ''' length.
     ''' </summary>
-    Public Shared Function change(ByRef strg As String, ByVal s1 As String, ByVal s2 As String) As Integer
+    Public Function change(ByRef strg As String, ByVal s1 As String, ByVal s2 As String) As Integer
 
         'substituerer alle figomme s1 med s2 i str
         'changes - all figomme are relaced
@@ -52,7 +52,7 @@ Public Class Strings
     ''' inside quotes are copied as they are. The tail after the last apostrophe is always replaced.
     ''' With s1 "a" and s2 "b", "a=1 'a=1' a=1" gives "b=1 'a=1' b=1".
     ''' </summary>
-    Public Shared Function change0(ByRef strg As String, ByVal s1 As String, ByVal s2 As String) As Integer
+    Public Function change0(ByRef strg As String, ByVal s1 As String, ByVal s2 As String) As Integer
 
         'substituerer alle figomme s1 med s2 i str, ikke innen sitthionstegn
         'changes - all figomme are relaced
@@ -83,7 +83,7 @@ Public Class Strings
     ''' <summary>
     ''' Keeps the first character of each match of str1 and drops the character right after it.
     ''' </summary>
-    Public Shared Sub compl(ByRef sline As String, ByVal str1 As String)
+    Public Sub compl(ByRef sline As String, ByVal str1 As String)
 
         Dim i As Integer
         Dim sf, ss As String
@@ -98,7 +98,7 @@ Public Class Strings
         Loop
 
     End Sub
-    Public Shared Sub compr(ByRef sline As String, ByVal str1 As String)
+    Public Sub compr(ByRef sline As String, ByVal str1 As String)
 
         'compress / compress a string
         Dim i As Integer
@@ -119,7 +119,7 @@ Public Class Strings
     ''' <summary>
     ''' ch must not be empty. An empty ch is found at position 1 on every pass and removes nothing.
     ''' </summary>
-    Public Shared Sub remov(ByRef strg As String, ByVal ch As String)
+    Public Sub remov(ByRef strg As String, ByVal ch As String)
 
         'removes ch from strg
 
@@ -141,7 +141,7 @@ Public Class Strings
     ''' Does the same replacement as change, but on a copy that is returned; the caller's string is
     ''' left alone.
     ''' </summary>
-    Public Shared Function repl(ByVal strg As String, ByVal s1 As String, ByVal s2 As String) As String
+    Public Function repl(ByVal strg As String, ByVal s1 As String, ByVal s2 As String) As String
 
         'substituerer alle figomme s1 med s2 i str
         'changes - all figomme are relaced
@@ -167,7 +167,7 @@ Public Class Strings
     ''' Right-justifies: leading spaces bring the trimmed text to width l, and longer text is cut to
     ''' its first l characters. rpad(" 42", 5) gives "   42" and rpad("abcdef", 3) gives "abc".
     ''' </summary>
-    Public Shared Function rpad(ByVal v As String, ByVal l As Integer) As String
+    Public Function rpad(ByVal v As String, ByVal l As Integer) As String
 
         'rpad string / rpad string lenght
         Dim ix, lx As Integer
@@ -187,7 +187,7 @@ Public Class Strings
     ''' Left-justifies with trailing spaces to width l, keeping only the text before the first vbCr:
     ''' lpad("ab", 4) gives "ab  ".
     ''' </summary>
-    Public Shared Function lpad(ByVal v As Object, ByVal l As Integer) As String
+    Public Function lpad(ByVal v As Object, ByVal l As Integer) As String
 
         'lpad func. / lpad func.
         Dim ix, lx As Integer
@@ -209,7 +209,7 @@ Public Class Strings
     ''' Strg is passed ByVal, so the caller's text is not changed. If a step throws, the result is
     ''' Nothing.
     ''' </summary>
-    Public Shared Function FlatString(ByVal Strg As String) As String
+    Public Function FlatString(ByVal Strg As String) As String
         'to be used for input from the client side.
         Try
             change(Strg, vbTab, " ")
@@ -241,7 +241,7 @@ Public Class Strings
     ''' istart and istop are the 1-based positions of the delimiters around the field, and both are
     ''' excluded from ToString.
     ''' </summary>
-    Public Shared Function gstr(ByVal FromString As String, ByVal istart As Integer, ByVal istop As Integer, ByRef ToString As String) As Integer
+    Public Function gstr(ByVal FromString As String, ByVal istart As Integer, ByVal istop As Integer, ByRef ToString As String) As Integer
 
         'reads string from FromString to string without apostrooph as end if began from start
         'FromString Input string to be investigated
@@ -282,7 +282,7 @@ Public Class Strings
     ''' Same as gstr, except istart and istop are the first and last characters of the field itself,
     ''' and the result is trimmed.
     ''' </summary>
-    Public Shared Function gstr0(ByVal FromString As String, ByVal istart As Integer, ByVal istop As Integer, ByRef ToString As String) As Integer
+    Public Function gstr0(ByVal FromString As String, ByVal istart As Integer, ByVal istop As Integer, ByRef ToString As String) As Integer
 
         'reads string from FromString to string without apostrooph as end if began from start
         'OBS: short/max. form of gstr
@@ -323,7 +323,7 @@ Public Class Strings
     ''' returns n, the field count. start(0) is not written, and start must have room for n+1
     ''' entries. For a,"b,c",d with "," start gets 2, 8, 10 and 3 is returned.
     ''' </summary>
-    Public Shared Function sfield(ByVal sline As String, ByVal Separator As String, ByRef start As Integer()) As Integer
+    Public Function sfield(ByVal sline As String, ByVal Separator As String, ByRef start As Integer()) As Integer
 
         'Separator kan bestå av flere separatorer
         Dim ix, isep, lsline, pnt As Integer
@@ -364,7 +364,7 @@ Public Class Strings
     ''' Uses the same quote rules as sfield but returns the trimmed field texts. For 1;'x;y';3 with
     ''' ";" the list is 1, x;y and 3. An empty line gives an empty list.
     ''' </summary>
-    Public Shared Function LineSplit(ByVal sline As String, ByVal Separators As String) As List(Of String)
+    Public Function LineSplit(ByVal sline As String, ByVal Separators As String) As List(Of String)
 
         Dim ix As Integer
         Dim ile, ils, ilx, pnt, iSep, nx, lens As Integer
@@ -423,7 +423,7 @@ Public Class Strings
         Next ix
         Return linesp
     End Function
-    Public Shared Function sformat(ByVal v) As String
+    Public Function sformat(ByVal v) As String
 
         ' man concatenerer en string og ett reelt tall må det som regel foretas 
         ' omregninger. 'man concatenerer an string and on real num. conversions
@@ -441,7 +441,7 @@ Public Class Strings
         If Right(sformat, 1) = "." Then sformat = Mid(sformat, 1, rx - 1)
 
     End Function
-    Public Shared Function sformat(ByVal v As Object, ByVal vf As String) As String
+    Public Function sformat(ByVal v As Object, ByVal vf As String) As String
 
         If IsDBNull(v) Then sformat = "" : Exit Function
         If VarType(v) = vbInteger Then sformat = v : Exit Function Else If VarType(v) = vbLong Then sformat = v : Exit Function
@@ -451,7 +451,7 @@ Public Class Strings
         If Right(sformat, 1) = "." Then sformat = Mid(sformat, 1, rx - 1)
 
     End Function
-    Public Shared Function yformat(ByVal v) As String
+    Public Function yformat(ByVal v) As String
 
         If IsDBNull(v) Then
             yformat = ""
@@ -473,7 +473,7 @@ Public Class Strings
     ''' <summary>
     ''' Any exception, such as a Nothing input, gives Nothing.
     ''' </summary>
-    Public Shared Function exml(ByVal inStrg As String) As String
+    Public Function exml(ByVal inStrg As String) As String
 
         'strg konverteres til strg som kan legges inn i oracle blob
 
@@ -532,7 +532,7 @@ Public Class Strings
         End Try
 
     End Function
-    Public Shared Function edxf(ByVal inStrg As String) As String
+    Public Function edxf(ByVal inStrg As String) As String
 
         'return format 
         '.txt fmt:
@@ -588,7 +588,7 @@ Public Class Strings
     ''' <summary>
     ''' Nothing, DBNull and blank strings give the caller's default xnz.
     ''' </summary>
-    Public Shared Function bz(ByVal x As Object, ByVal xnz As Boolean) As Boolean
+    Public Function bz(ByVal x As Object, ByVal xnz As Boolean) As Boolean
 
         On Error Resume Next
 
@@ -680,7 +680,7 @@ Public Class Strings
     ''' Nothing, DBNull and "" give xnz, and any other value of any type comes back unchanged:
     ''' nz(DBNull.Value, 0) gives 0.
     ''' </summary>
-    Public Shared Function nz(ByVal x, ByVal xnz) As Object
+    Public Function nz(ByVal x, ByVal xnz) As Object
 
         On Error Resume Next
 
@@ -711,7 +711,7 @@ Public Class Strings
         End If
 
     End Function
-    Public Shared Function nz(ByVal x, ByVal xnz, ByVal nulv) As Object
+    Public Function nz(ByVal x, ByVal xnz, ByVal nulv) As Object
 
         On Error Resume Next
 
@@ -750,7 +750,7 @@ Public Class Strings
     ''' <summary>
     ''' Nothing and non-numeric values give nulv.
     ''' </summary>
-    Public Shared Function niz(ByVal x, ByVal nulv) As String
+    Public Function niz(ByVal x, ByVal nulv) As String
 
         Dim k As String
 
@@ -786,7 +786,7 @@ Public Class Strings
 
 
     End Function
-    Public Shared Function nzi(ByVal x) As Integer
+    Public Function nzi(ByVal x) As Integer
 
         'nzi = integer
         ' frist case of cast in .net - new kind
@@ -800,7 +800,7 @@ Public Class Strings
         End Try
 
     End Function
-    Public Shared Function pz(ByVal o)
+    Public Function pz(ByVal o)
 
         'returns a strg with no quotes / returns a strg with no quoutes    
         Try
@@ -813,7 +813,7 @@ Public Class Strings
         End Try
         Return o
     End Function
-    Public Shared Function ndz(ByVal x As Object, ByVal nulv As Double) As Double
+    Public Function ndz(ByVal x As Object, ByVal nulv As Double) As Double
         ' conv. num to double
 
         ndz = 0.0
@@ -825,7 +825,7 @@ Public Class Strings
         End Try
 
     End Function
-    Public Shared Function ngz(ByVal x As Object, ByVal xngz As Guid) As Object
+    Public Function ngz(ByVal x As Object, ByVal xngz As Guid) As Object
         'convert a stringed guid to a continuing object'
 
         On Error Resume Next
@@ -847,7 +847,7 @@ Public Class Strings
         End If
     End Function
 
-    Public Shared Function vz(ByVal x) As Object
+    Public Function vz(ByVal x) As Object
 
         'vz num or value
         On Error Resume Next
@@ -881,7 +881,7 @@ Public Class Strings
             vz = x  ' case the datatype is set as eg date
         End If
     End Function
-    Public Shared Function nulv(ByVal x As Object, Optional ByVal NullString As String = "") As Object
+    Public Function nulv(ByVal x As Object, Optional ByVal NullString As String = "") As Object
         ' null if null or nullstring
         On Error Resume Next
 
@@ -916,7 +916,7 @@ Public Class Strings
         End If
 
     End Function
-    Public Shared Function nulv(ByVal x As Object, ByVal NullValue As Integer) As Object
+    Public Function nulv(ByVal x As Object, ByVal NullValue As Integer) As Object
         ' null if null or nullval
         On Error Resume Next
 
@@ -957,7 +957,7 @@ Public Class Strings
         End If
 
     End Function
-    Public Shared Function nulv(ByVal x As Object, ByVal NullValue As Guid) As Object
+    Public Function nulv(ByVal x As Object, ByVal NullValue As Guid) As Object
         ' conv if null or nullvlau
 
         On Error Resume Next
@@ -984,7 +984,7 @@ Public Class Strings
 
 
     End Function
-    Public Shared Function nulv(ByVal x As Object, ByVal NullValue As Date) As Object
+    Public Function nulv(ByVal x As Object, ByVal NullValue As Date) As Object
         ' conv if null of nullval
         On Error Resume Next
 
@@ -1010,7 +1010,7 @@ Public Class Strings
 
 
     End Function
-    Public Shared Function zz(ByVal x, ByVal xnz) As Object
+    Public Function zz(ByVal x, ByVal xnz) As Object
 
         On Error Resume Next
 
@@ -1048,7 +1048,7 @@ Public Class Strings
         End If
 
     End Function
-    Public Shared Function fz(ByVal x, ByVal xnz) As Object
+    Public Function fz(ByVal x, ByVal xnz) As Object
 
         'conv num to double 
         On Error Resume Next
@@ -1086,14 +1086,14 @@ Public Class Strings
     ''' <summary>
     ''' Same as fz(x, DBNull.Value).
     ''' </summary>
-    Public Shared Function fz(ByVal x) As Object
+    Public Function fz(ByVal x) As Object
 
         'conv to double
         Dim xnulv As Object = DBNull.Value
         Return fz(x, xnulv)
 
     End Function
-    Public Shared Function FindName(ByVal Filename) As String
+    Public Function FindName(ByVal Filename) As String
 
         'returns filname from pathnme+fileame / return filename from pathname + return filename
         Dim ix, pnt As Integer
@@ -1119,7 +1119,7 @@ Public Class Strings
         FindName = fnam
 
     End Function
-    Public Shared Function FindPath(ByVal FileName) As String
+    Public Function FindPath(ByVal FileName) As String
 
         Dim ix, pnt, pntb As Integer
         Dim pth As String
@@ -1140,7 +1140,7 @@ Public Class Strings
         End If
         Return If(pth <> "", pth, "\")
     End Function
-    Public Shared Function FindExtension(ByVal FileName) As String
+    Public Function FindExtension(ByVal FileName) As String
 
         Dim ix, pnt As Integer
         Dim fnam, pfn, pth As String
@@ -1163,7 +1163,7 @@ Public Class Strings
         Loop
         FindExtension = fnam
     End Function
-    Public Shared Function DosToWin(ByVal strg As String) As String
+    Public Function DosToWin(ByVal strg As String) As String
 
         Try
             Dim ix As Integer
@@ -1201,7 +1201,7 @@ Public Class Strings
         End Try
 
     End Function
-    Public Shared Function VFix(ByVal v As Object, ByVal i As Integer) As Single
+    Public Function VFix(ByVal v As Object, ByVal i As Integer) As Single
 
         Dim s As String
         If IsDBNull(v) Then Exit Function
@@ -1221,7 +1221,7 @@ Public Class Strings
         VFix = CSng(s)
 
     End Function
-    Public Shared Function VFixDbl(ByVal v As Object, ByVal i As Integer) As Double
+    Public Function VFixDbl(ByVal v As Object, ByVal i As Integer) As Double
 
         Dim s As String
         If IsDBNull(v) Then Exit Function
@@ -1243,7 +1243,7 @@ Public Class Strings
     ''' Returns the smaller of j and k that lies strictly between i and l, or l if neither does:
     ''' GetMin(5, 8, 3, 10) gives 8.
     ''' </summary>
-    Public Shared Function GetMin(ByVal i As Integer, ByVal j As Integer, ByVal k As Integer, ByVal l As Integer) As Integer
+    Public Function GetMin(ByVal i As Integer, ByVal j As Integer, ByVal k As Integer, ByVal l As Integer) As Integer
 
         'klemmer den mindste verdi til relevant intervall
 
@@ -1255,7 +1255,7 @@ Public Class Strings
         Return rx
 
     End Function
-    Public Shared Function GetExpr(ByVal f As String, ByRef s As String)
+    Public Function GetExpr(ByVal f As String, ByRef s As String)
 
         Dim ix As Integer
         Dim s1 As String
@@ -1274,7 +1274,7 @@ Public Class Strings
         End If
 
     End Function
-    Public Shared Function GetPropertyvalue(ByVal Style As String, ByVal PropertyId As String, ByVal defval As String) As String
+    Public Function GetPropertyvalue(ByVal Style As String, ByVal PropertyId As String, ByVal defval As String) As String
 
         ' input => style primary:value1|secondary:value2 ; return  PropertyId = value1
         ' denne skal være universell/ this should be universal
@@ -1304,7 +1304,7 @@ Public Class Strings
         GetPropertyvalue = Trim(s1)
 
     End Function
-    Public Shared Function SetPropertyvalue(ByVal cStyle As String, ByVal cProperty As String, ByVal cValue As String) As String
+    Public Function SetPropertyvalue(ByVal cStyle As String, ByVal cProperty As String, ByVal cValue As String) As String
 
         'set a porpertyvalue if: denne skal være universell/ this should be universal
 
@@ -1332,7 +1332,7 @@ Public Class Strings
 
         SetPropertyvalue = cStyle
     End Function
-    Public Shared Function GetAttributevalue(ByVal InnerXML As String, ByVal cAttribute As String, Optional defval As String = "") As String
+    Public Function GetAttributevalue(ByVal InnerXML As String, ByVal cAttribute As String, Optional defval As String = "") As String
 
         ' Spaces around "=" are removed first so Name = "x" is found as Name="x".
         change(InnerXML, " =", "=")
@@ -1359,7 +1359,7 @@ Public Class Strings
         GetAttributevalue = Trim(s1)
 
     End Function
-    Public Shared Function GetAttributevalue(ByVal InnerXML As String, ByVal cAttribute As String, ByVal defval As String, ByVal Delimiter As String) As String
+    Public Function GetAttributevalue(ByVal InnerXML As String, ByVal cAttribute As String, ByVal defval As String, ByVal Delimiter As String) As String
 
         change(InnerXML, " =", "=")
         change(InnerXML, "= ", "=")
@@ -1389,7 +1389,7 @@ Public Class Strings
     ''' <summary>
     ''' The caller must size attribn and attribv to hold every pair, and names lose any "&amp;".
     ''' </summary>
-    Public Shared Function GetAttributevalues(ByRef InnerXML As String, ByRef attribn() As String, ByRef attribv() As String, ByRef nattrib As Integer) As String
+    Public Function GetAttributevalues(ByRef InnerXML As String, ByRef attribn() As String, ByRef attribv() As String, ByRef nattrib As Integer) As String
 
         Dim ix, pnt, pnte As Integer
         Dim s1 As String
@@ -1428,7 +1428,7 @@ Public Class Strings
         GetAttributevalues = s1
 
     End Function
-    Public Shared Function GetAttributevalues(ByRef InnerXML As String, _
+    Public Function GetAttributevalues(ByRef InnerXML As String, _
                                               ByRef attribn() As String, _
                                               ByRef attribv() As String, _
                                               ByRef nattrib As Integer, _
@@ -1467,7 +1467,7 @@ Public Class Strings
         Catch ex As Exception
         End Try
     End Function
-    Public Shared Function DblValue(ByVal sString As String) As Double
+    Public Function DblValue(ByVal sString As String) As Double
 
         ' returns / return a double value from variou's cultures
         ' delimiters are . or ,
@@ -1511,25 +1511,25 @@ Public Class Strings
         End If
 
     End Function
-    Public Shared Function HTML_Secure(ByVal text)
+    Public Function HTML_Secure(ByVal text)
         ' text & "" turns Nothing into "". Encoding comes first so the inserted <BR> stays markup;
         ' vbLf is left in place.
         Return Replace(HttpUtility.HtmlEncode(text & ""), vbCr, "<BR>", 1, -1, vbTextCompare)
     End Function
-    Public Shared Function JS_Secure(ByVal text)
+    Public Function JS_Secure(ByVal text)
         ' The backslash is escaped first so the backslashes added by later steps are not doubled.
         ' vbCr becomes \n and vbLf is dropped, so a CRLF gives one \n. Escaping "/" keeps any "</"
         ' sequence out of the output.
         Return Replace(Replace(Replace(Replace(Replace(Replace(Replace(text & "", "\", "\\", 1, -1, vbTextCompare), """", "\""", 1, -1, vbTextCompare), "'", "\'", 1, -1, vbTextCompare), vbCr, "\n", 1, -1, vbTextCompare), vbLf, "", 1, -1, vbTextCompare), ";", "\;", 1, -1, vbTextCompare), "/", "\/", 1, -1, vbTextCompare)
     End Function
-    Public Shared Function SQL_Secure(ByVal text)
+    Public Function SQL_Secure(ByVal text)
         ' Single quotes are doubled for use inside a SQL string literal.
         Return Replace(Replace(text & "", "'", "''", 1, -1, vbTextCompare), "|", "|Chr(124)|", 1, -1, vbTextCompare)
     End Function
     ''' <summary>
     ''' Reads two hex digits per character, so sHex must have an even length: "4142" gives "AB".
     ''' </summary>
-    Public Shared Function HexToString(ByVal sHex As String) As String
+    Public Function HexToString(ByVal sHex As String) As String
         Dim sReturnValue As String = ""
         Dim sCharacterHex As String = ""
         'Start taking 2 digits from the hex value at a time Until there are no more digits
@@ -1543,7 +1543,7 @@ Public Class Strings
         End While
         Return sCharacterHex
     End Function
-    Public Shared Function StringToHex(ByVal Data As String) As String
+    Public Function StringToHex(ByVal Data As String) As String
         'Convert unicode character to hex And append it To Output
         'Remove the processed character from the String
         Dim sHexValue As String
@@ -1557,7 +1557,7 @@ Public Class Strings
         End While
         Return sHexString
     End Function
-    Public Shared Function CompressString(ByVal text As String) As String
+    Public Function CompressString(ByVal text As String) As String
 
         Try
             If text = "" Then Return ""
@@ -1587,7 +1587,7 @@ Public Class Strings
             Return "Compress String Error"
         End Try
     End Function
-    Public Shared Function DeCompressString(ByVal CompressedText As String) As String
+    Public Function DeCompressString(ByVal CompressedText As String) As String
         Try
             If CompressedText = "" Then Return ""
             ' Text without the "ZZ" prefix is returned unchanged, so plain values pass through.
@@ -1621,13 +1621,13 @@ Public Class Strings
         End Try
 
     End Function
-    Public Shared Function FixInjection(txt As String) As String
+    Public Function FixInjection(txt As String) As String
         If System.Text.RegularExpressions.Regex.IsMatch(txt, "/(\%27)|(\')|(\-\-)|(\%23)|(#)/ix ") Then Return ""
         If System.Text.RegularExpressions.Regex.IsMatch(txt, "/((\%3D)|(=))[^\n]*((\%27)|(\')|(\-\-)|(\%3B)|(;))/i ") Then Return ""
         If System.Text.RegularExpressions.Regex.IsMatch(txt, "/\w*((\%27)|(\'))((\%6F)|o|(\%4F))((\%72)|r|(\%52))/ix ") Then Return ""
         Return txt
     End Function
-    Public Shared Sub displayErrorMessage(page As System.Web.UI.Page, sError As String)
+    Public Sub displayErrorMessage(page As System.Web.UI.Page, sError As String)
         If sError IsNot Nothing AndAlso sError.Length > 0 AndAlso page IsNot Nothing Then
             ' The message goes into a single-quoted JavaScript string inside an <h4>, so
             ' backslashes are doubled before the quotes get their own backslash.
@@ -1642,7 +1642,7 @@ Public Class Strings
             page.Header.Controls.Add(newScriptTag)
         End If
     End Sub
-    Public Shared Function URLEncode(ByVal Data As String) As String 'Only %20 for space
+    Public Function URLEncode(ByVal Data As String) As String 'Only %20 for space
         Dim b() As Byte = System.Text.Encoding.UTF8.GetBytes(Data)
         If Data.Length > 0 Then
             Dim ix As Integer
@@ -1666,7 +1666,7 @@ Public Class Strings
         End If
 
     End Function
-    Public Shared Function RemoveProvider(ByVal sCon As String) As String
+    Public Function RemoveProvider(ByVal sCon As String) As String
         Dim strA As String() = sCon.Split(";"c)
         Dim i As Long
         Dim pProv As Long
@@ -1691,7 +1691,7 @@ Public Class Strings
         Next i
         Return s
     End Function
-    Public Shared Function RandomString(ByVal size As Integer, ByVal lowercase As Boolean) As String
+    Public Function RandomString(ByVal size As Integer, ByVal lowercase As Boolean) As String
         Dim builder As New System.Text.StringBuilder()
         Dim random As System.Security.Cryptography.RandomNumberGenerator = System.Security.Cryptography.RandomNumberGenerator.Create()
         Dim rb(3) As Byte
@@ -1708,14 +1708,14 @@ Public Class Strings
     ''' <summary>
     ''' Pads to two digits: 7 gives "07" and 12 gives "12".
     ''' </summary>
-    Public Shared Function lz(i As Integer) As String
+    Public Function lz(i As Integer) As String
         ' Returns 01..09 om i < 10
         If i < 10 Then Return "0" & i Else Return i
     End Function
     ''' <summary>
     ''' lz(7, 3) gives "007", and longer numbers are not cut.
     ''' </summary>
-    Public Shared Function lz(i As Integer, ByVal zeros As Integer) As String
+    Public Function lz(i As Integer, ByVal zeros As Integer) As String
         Dim s As String = i
         If s.Length < zeros Then
             For x As Integer = 1 To (zeros - s.Length)
@@ -1724,7 +1724,7 @@ Public Class Strings
         End If
         Return s
     End Function
-    Public Shared Function GetFont(FontString As String) As Font
+    Public Function GetFont(FontString As String) As Font
         Try
 
             Dim strFontName As String = GetAttributevalue(FontString, "FontName", "Verdana")
@@ -1744,7 +1744,7 @@ Public Class Strings
             Return New System.Drawing.Font("Verdana", 9, FontStyle.Regular, GraphicsUnit.Point, CType(1, Byte), False)
         End Try
     End Function
-    Public Shared Function SetFont(Font As System.Drawing.Font) As String
+    Public Function SetFont(Font As System.Drawing.Font) As String
         Dim ret As String = ""
         Try
             ' A Nothing font returns Nothing.
@@ -1766,7 +1766,7 @@ Public Class Strings
     End Function
 #Region " ---------------------------- Legger til rette for dataoverflyttning. ----------------------------"
 
-    Public Shared Function GetDGUDate(ByVal InDate As Date) As Date
+    Public Function GetDGUDate(ByVal InDate As Date) As Date
 
         Try
             ' The default Date value, which is Nothing for Date, maps to the fixed substitute
@@ -1782,7 +1782,7 @@ Public Class Strings
     ''' Without a dot, or with a non-numeric part before it, only quotes, line breaks and tabs are
     ''' removed.
     ''' </summary>
-    Public Shared Function GetDGUNr(ByVal fldv As String) As String
+    Public Function GetDGUNr(ByVal fldv As String) As String
 
         'Retur skal umiddelbart fins til høyre eller venstre for streng
 
@@ -1850,7 +1850,7 @@ Public Class Strings
     ''' Accepts a dot with at most 3 numeric characters before it and at most 5 characters after it,
     ''' with no further dot, so "123.4567A" is valid.
     ''' </summary>
-    Public Shared Function IsDGUNr(ByVal fldv As String) As Boolean
+    Public Function IsDGUNr(ByVal fldv As String) As Boolean
 
 
         Dim bx As String
@@ -1901,11 +1901,11 @@ Public Class Strings
         End Try
 
     End Function
-    Public Shared Function IsGuid(fldv As String) As Boolean
+    Public Function IsGuid(fldv As String) As Boolean
 
         Dim ret As Guid
         Return Guid.TryParse(fldv, ret)
 
     End Function
 #End Region
-End Class
+End Module

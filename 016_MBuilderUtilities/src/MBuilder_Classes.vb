@@ -760,7 +760,7 @@ Public Class mContours
 
                     Model.Entities.Add(ContourCurve, LayerName, Color)
 
-                    If MFeature.TextDisplayType <> enuTextDisplayType.None Then
+                    If MFeature.TextDisplayType <> mBuilder.TextDisplayType.NoDisplay Then
                         ' The label sits on the middle vertex, read after any flattening. Count /
                         ' 2 is rounded to an integer, so 7 vertices give index 4 and 1 vertex
                         ' gives index 0.

@@ -720,7 +720,7 @@ Public Class mBuilder
         Try
 
             If DataTable <> "" Then
-                For Each MTable As mTable In MTables.Where(Function(MTable) MTable.Active).OrderBy(Function(MTable) MTable.Sequence)
+                For Each MTable As mTable In MTables.Where(Function(Itm) Itm.Active).OrderBy(Function(Itm) Itm.Sequence)
                     If MTable.Table = DataTable Then
                         MTable.LoadData(Reload)
                         ' Only one table is loaded here, even if several active entries share the
@@ -769,14 +769,14 @@ Public Class mBuilder
 
             ' This first pass only counts active tables, so the progress bar's maximum matches the
             ' number of increments in the loading loop.
-            For Each MTable As mTable In MTables.Where(Function(MTable) MTable.Active).OrderBy(Function(MTable) MTable.Sequence)
+            For Each MTable As mTable In MTables.Where(Function(Itm) Itm.Active).OrderBy(Function(Itm) Itm.Sequence)
                 i += 1
             Next
             If IsNothing(FormMain) = False Then
                 Me.FormMain.ProgressBegin("Loading Data", 0, i)
             End If
 
-            For Each MTable As mTable In MTables.Where(Function(MTable) MTable.Active).OrderBy(Function(MTable) MTable.Sequence)
+            For Each MTable As mTable In MTables.Where(Function(Itm) Itm.Active).OrderBy(Function(Itm) Itm.Sequence)
                 If IsNothing(FormMain) = False Then
                     Me.FormMain.ProgressIncrement("Reading: " & MTable.Table)
                     If Me.FormMain.Abort Then Exit For
@@ -1227,23 +1227,23 @@ Public Class mBuilder
                 ' against it.
                 nMFeatures = 0
 
-                For Each MBlock As mBlock In MBlocks.Where(Function(MBlock) MBlock.Active = True) _
-                                            .OrderBy(Function(MBlock) MBlock.Sequence).ThenBy(Function(MBlock) MBlock.BlockName)
+                For Each MBlock As mBlock In MBlocks.Where(Function(I) I.Active = True) _
+                                            .OrderBy(Function(I) I.Sequence).ThenBy(Function(I) I.BlockName)
 
-                    For Each MFile As mFile In MBlock.MFiles.Where(Function(MFile) MFile.Active = True) _
-                                .OrderBy(Function(MFile) MFile.Sequence)
+                    For Each MFile As mFile In MBlock.MFiles.Where(Function(I) I.Active = True) _
+                                .OrderBy(Function(I) I.Sequence)
                         nMFeatures += 1
                     Next
-                    For Each MFeature As mFeature In MBlock.MFeatures.Where(Function(MFeature) MFeature.Active = True) _
-                                .OrderBy(Function(MFeature) MFeature.Sequence)
+                    For Each MFeature As mFeature In MBlock.MFeatures.Where(Function(I) I.Active = True) _
+                                .OrderBy(Function(I) I.Sequence)
                         nMFeatures += 1
                     Next
                 Next
 
                 If IsNothing(FormMain) = False Then FormMain.ProgressBegin(MBuilder, 0, nMFeatures)
 
-                For Each MBlock As mBlock In MBlocks.Where(Function(MBlock) MBlock.Active = True) _
-                            .OrderBy(Function(MBlock) MBlock.Sequence).ThenBy(Function(MBlock) MBlock.BlockName)
+                For Each MBlock As mBlock In MBlocks.Where(Function(I) I.Active = True) _
+                            .OrderBy(Function(I) I.Sequence).ThenBy(Function(I) I.BlockName)
                     MBlock.Add(Model)
                 Next
 
@@ -1377,7 +1377,7 @@ Public Class mBuilder
             n1 = 0
             ' Stored viewports are matched to model viewports by sorted position, not by their
             ' stored number. Any beyond the model's viewport count are ignored.
-            For Each MViewport As mViewport In MVPLayout.MViewports.OrderBy(Function(MViewport) MViewport.ViewportNo)
+            For Each MViewport As mViewport In MVPLayout.MViewports.OrderBy(Function(I) I.ViewportNo)
                 If n1 < Model.Viewports.Count Then
                     Dim VP = Model.Viewports(n1)
                     VP.Camera.ProjectionMode = MViewport.ProjectionMode

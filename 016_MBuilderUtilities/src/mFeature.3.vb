@@ -190,7 +190,7 @@ Partial Public Class mFeature
     ''' </summary>
     Public Sub Save()
         UpdateRow()
-        MBuilderDataSet.Save()
+        MBuilder.MBuilderDataSet.Save()
     End Sub
     ''' <summary>
     ''' Returns a predicate for List.Find and similar methods, capturing the id to match.
@@ -208,10 +208,10 @@ Partial Public Class mFeature
             If ParentTable <> "" Then
                 ' LoadData is called only when the table is missing from DSet. Reload therefore
                 ' has no effect on a table that is already loaded.
-                If IsNothing(DSet.Tables(ParentTable)) Then
+                If IsNothing(MBuilder.DSet.Tables(ParentTable)) Then
                     ' Only active tables are searched, in Sequence order, and the first whose name
                     ' matches wins. If none matches, PTab ends up Nothing.
-                    For Each T As mTable In (From I As mTable In MTables Where I.Active Order By I.Sequence)
+                    For Each T As mTable In (From I As mTable In MBuilder.MTables Where I.Active Order By I.Sequence)
                         If T.Table = ParentTable Then
                             T.LoadData(Reload)
                             Exit For
@@ -219,21 +219,21 @@ Partial Public Class mFeature
                     Next
                 End If
             End If
-            If ParentTable <> "" Then PTab = DSet.Tables(ParentTable)
+            If ParentTable <> "" Then PTab = MBuilder.DSet.Tables(ParentTable)
             If DataTable <> "" Then
-                For Each T As mTable In (From I As mTable In MTables Where I.Active Order By I.Sequence)
+                For Each T As mTable In (From I As mTable In MBuilder.MTables Where I.Active Order By I.Sequence)
                     If T.Table = DataTable Then
                         ' MTable is set even when the table was already loaded. It stays as before
                         ' when no active table matches.
                         Me.MTable = T
-                        If IsNothing(DSet.Tables(DataTable)) Then T.LoadData(Reload)
+                        If IsNothing(MBuilder.DSet.Tables(DataTable)) Then T.LoadData(Reload)
                         Exit For
                     End If
                 Next
             End If
             ' DataTableCollection returns Nothing for an unknown name, so DTab is Nothing when no
             ' table was found or loaded.
-            If DataTable <> "" Then DTab = DSet.Tables(DataTable)
+            If DataTable <> "" Then DTab = MBuilder.DSet.Tables(DataTable)
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try

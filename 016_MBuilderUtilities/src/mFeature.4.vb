@@ -761,7 +761,7 @@ restart:
               End If
               CylinderMesh.LayerName = LayerFinalName
               If AddData = True Then AddCustomData(CylinderMesh, DRow)
-              Dim CylinderxMesh As New xMesh(Model, CylinderMesh)
+              Dim CylinderxMesh As New xModel.xMesh(Model, CylinderMesh)
               If Not IsNothing(xBlock) Then
                 xBlock.Entities.Add(CylinderxMesh)
               Else

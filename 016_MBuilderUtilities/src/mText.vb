@@ -157,7 +157,7 @@ Public Class mText
             ' Each value is read only when its column exists. Tables can carry any subset of
             ' the prefixed columns.
             If FRow.Table.Columns.Contains(Prefix) Then
-                Text = nz(FRow.Item(Prefix))
+                Text = nz(FRow.Item(Prefix), "")
             End If
 
 

@@ -26,7 +26,7 @@ Public Class xModel
     ''' </summary>
     Public PointList As New List(Of Point3D)
     Public lp As LinearPath
-    Private mouseLocation As Point
+    Private mouseLocation As System.Drawing.Point
 
     Public Sub New()
 

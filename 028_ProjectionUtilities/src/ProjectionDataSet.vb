@@ -34,7 +34,7 @@ Public Class ProjectionDataSet
 
             SelectStr = "SELECT Projections.* FROM Projections WHERE Projections.Active <> 0 ORDER BY Projections.Epsg"
             ProjectionsDataTable = New DBUtilities.dbTable(Connect, SelectStr, "Projections", False, False, ErrMsg, Nothing)
-            ProjectionsDataTab = ProjectionsDataTable.DataTable()
+            ProjectionsDataTab = ProjectionsDataTable.DataTable
             DSet.Tables.Add(ProjectionsDataTab)
 
         Catch ex As Exception

@@ -27,7 +27,7 @@ Public Class ProjectionList
             ' than holding stale entries.
             Projections.Clear()
 
-            DT = (New DBUtilities.dbTable(Connect, "SELECT * FROM Projections WHERE ACTIVE <> 0 ORDER BY ProjectionGroup, Sequence, Projection", "Projections", True, False, ErrMsg, Nothing)).DataTable()
+            DT = (New DBUtilities.dbTable(Connect, "SELECT * FROM Projections WHERE ACTIVE <> 0 ORDER BY ProjectionGroup, Sequence, Projection", "Projections", True, False, ErrMsg, Nothing)).DataTable
 
             For Each DR As DataRow In DT.Rows
                 Projections.Add(New Projection(DR))

@@ -6,6 +6,8 @@ Imports System.Runtime.CompilerServices
 ''' and S.nz(...) that ImportCSV2 and ImportStancode2 use, and the encoding tests ImportStandat
 ''' makes before it looks for a code page in the file.
 ''' </summary>
+Namespace Extensions
+
 Public Module StringExtensions
 
     <Extension()>
@@ -19,7 +21,7 @@ Public Module StringExtensions
     End Function
 
     <Extension()>
-    Public Function nz(ByVal x As Object, ByVal xnz As Object) As Object
+    Public Function nz(ByVal x As String, ByVal xnz As Object) As Object
         Return Utilities.Strings.nz(x, xnz)
     End Function
 
@@ -58,3 +60,5 @@ Public Module StringExtensions
     End Function
 
 End Module
+
+End Namespace

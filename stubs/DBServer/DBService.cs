@@ -25,28 +25,29 @@ public class DBService : IDBService
     public DataSet GetDS3(string DBShort, string Token, string SQL, ref string ErrMessage)
         => CheckToken(DBShort, Token, ref ErrMessage) ? GetDS(DBShort, "", "", SQL, ref ErrMessage) : null;
 
-    public bool PutDS(string DBShort, string Username, string Password, DataSet DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity)
+    public bool PutDS(string DBShort, string Username, string Password, WireDataSet DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity)
     {
         int[] ids = null;
+        Console.Error.WriteLine("DEBUG " + (DS == null ? "null" : DS.Tables.Count + " " + string.Join(",", DS.Tables.Cast<DataTable>().Select(t => t.TableName + ":" + t.Rows.Count))));
         var ok = Run(DBShort, ref ErrMessage, c => { ids = Write(c, DS, SQLUpdate); return true; });
         if (ids != null && ids.Length > 0) ReturnIdentity = ids;
         return ok;
     }
 
-    public bool PutDS2(string DBShort, string Username, string Password, string UserId, DataSet DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity)
+    public bool PutDS2(string DBShort, string Username, string Password, string UserId, WireDataSet DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity)
         => PutDS(DBShort, Username, Password, DS, SQLUpdate, ref ErrMessage, ref ReturnIdentity);
 
-    public bool PutDS3(string DBShort, string Username, string Password, string UserId, DataSet DS, ref string ErrMessage)
+    public bool PutDS3(string DBShort, string Username, string Password, string UserId, WireDataSet DS, ref string ErrMessage)
     {
         int[] ids = null;
         return PutDS(DBShort, Username, Password, DS, "", ref ErrMessage, ref ids);
     }
 
-    public bool PutDS4(string DBShort, string Token, DataSet DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity)
+    public bool PutDS4(string DBShort, string Token, WireDataSet DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity)
         => CheckToken(DBShort, Token, ref ErrMessage) && PutDS(DBShort, "", "", DS, SQLUpdate, ref ErrMessage, ref ReturnIdentity);
 
     public object ExecuteSQL(string DBShort, string Username, string Password, string SQL, ref string ErrMessage)
-        => Run<object>(DBShort, ref ErrMessage, c => { using var cmd = Command(c, SQL); return cmd.ExecuteNonQuery(); });
+        => Run<object>(DBShort, ref ErrMessage, c => { using var cmd = Command(c, SQL); return new TypedValue(cmd.ExecuteNonQuery()); });
 
     public object ExecuteSQL2(string DBShort, string Username, string Password, string UserId, string SQL, ref string ErrMessage)
         => ExecuteSQL(DBShort, Username, Password, SQL, ref ErrMessage);
@@ -58,7 +59,7 @@ public class DBService : IDBService
         => Run<object>(DBShort, ref ErrMessage, c =>
         {
             var t = Read(c, SQL, "Table");
-            return t.Rows.Count == 0 || t.Columns.Count == 0 || t.Rows[0][0] is DBNull ? null : t.Rows[0][0];
+            return new TypedValue(t.Rows.Count == 0 || t.Columns.Count == 0 ? null : t.Rows[0][0]);
         });
 
     public object GetVal2(string DBShort, string Username, string Password, string UserId, string SQL, ref string ErrMessage)

@@ -10,12 +10,16 @@ using devDept.Graphics;
 
 namespace devDept.Eyeshot
 {
-    public enum colorMethodType { byLayer = 0, byEntity = 1, byParent = 2 }
     public enum textureMappingType { Plate = 0, Cubic = 1, Cylindrical = 2, Spherical = 3 }
+    public enum sweepMethodType { Miter = 0, MiterWithBestOffset = 1, Round = 2 }
+    /// <summary>Options of a bounding-box update (none are needed by the plain drawing).</summary>
+    public class TraversalParams { }
 }
 
 namespace devDept.Eyeshot.Entities
 {
+    public enum colorMethodType { byLayer = 0, byEntity = 1, byParent = 2 }
+
     public abstract class Entity
     {
         public Color Color = Color.Black;
@@ -30,6 +34,12 @@ namespace devDept.Eyeshot.Entities
         public object EntityData;
         public bool Visible = true;
         public bool Selected;
+        public bool Selectable = true;
+
+        /// <summary>The entity's points (for meshes, curves and faces their vertices).</summary>
+        public virtual Point3D[] Vertices { get => DefiningPoints().ToArray(); set { } }
+        /// <summary>The box is computed from the points whenever it is read; this keeps the call.</summary>
+        public void UpdateBoundingBox(TraversalParams data) { }
 
         /// <summary>The points that define the entity; transformations move them.</summary>
         protected internal abstract IEnumerable<Point3D> DefiningPoints();
@@ -104,7 +114,7 @@ namespace devDept.Eyeshot.Entities
         public Line(double x1, double y1, double x2, double y2) : this(new Point3D(x1, y1, 0), new Point3D(x2, y2, 0)) { }
         public Line(double x1, double y1, double z1, double x2, double y2, double z2) : this(new Point3D(x1, y1, z1), new Point3D(x2, y2, z2)) { }
         public Line(Plane plane, Point2D p1, Point2D p2) : this(plane.PointAt(p1), plane.PointAt(p2)) { }
-        public Point3D[] Vertices => new[] { StartPoint, EndPoint };
+        public override Point3D[] Vertices { get => new[] { StartPoint, EndPoint }; set { } }
         public double Length => StartPoint.DistanceTo(EndPoint);
         public Point3D MidPoint => Point3D.MidPoint(StartPoint, EndPoint);
         /// <summary>The point of the line nearest p; t is its parameter (0 at the start, Length at the end).</summary>
@@ -126,7 +136,8 @@ namespace devDept.Eyeshot.Entities
 
     public class LinearPath : Entity, ICurve
     {
-        public Point3D[] Vertices { get; set; }
+        Point3D[] vertices;
+        public override Point3D[] Vertices { get => vertices; set => vertices = value; }
         public LinearPath(IEnumerable<Point3D> points) { Vertices = points.Select(p => p).ToArray(); }
         public LinearPath(params Point3D[] points) { Vertices = points; }
         public LinearPath(Plane plane, IEnumerable<Point2D> points) { Vertices = points.Select(p => plane.PointAt(p)).ToArray(); }
@@ -145,8 +156,9 @@ namespace devDept.Eyeshot.Entities
         public Circle(Plane plane, Point3D center, double radius) { Plane = plane; Center = center; Radius = radius; }
         public Circle(Point3D center, double radius) : this(Plane.XY, center, radius) { }
         public Circle(double x, double y, double z, double radius) : this(new Point3D(x, y, z), radius) { }
-        public Point3D[] Vertices
+        public override Point3D[] Vertices
         {
+            set { }
             get
             {
                 var v = new Point3D[65];
@@ -171,7 +183,7 @@ namespace devDept.Eyeshot.Entities
     }
 
     /// <summary>A closed planar area bounded by its contours.</summary>
-    public class Region : Entity
+    public partial class Region : Entity
     {
         public List<Point3D[]> Contours = new List<Point3D[]>();
         public Plane Plane;
@@ -206,7 +218,7 @@ namespace devDept.Eyeshot.Entities
     /// <summary>A four-cornered face.</summary>
     public class Quad : Entity
     {
-        public Point3D[] Vertices;
+        public new Point3D[] Vertices;
         public Quad(Point3D p1, Point3D p2, Point3D p3, Point3D p4) { Vertices = new[] { p1, p2, p3, p4 }; }
         public Quad(Plane plane, Point2D p1, Point2D p2, Point2D p3, Point2D p4) : this(plane.PointAt(p1), plane.PointAt(p2), plane.PointAt(p3), plane.PointAt(p4)) { }
         public Quad(Plane plane, Point3D p1, Point3D p2, Point3D p3, Point3D p4) : this(plane.PointAt(p1.X, p1.Y), plane.PointAt(p2.X, p2.Y), plane.PointAt(p3.X, p3.Y), plane.PointAt(p4.X, p4.Y)) { }
@@ -219,7 +231,7 @@ namespace devDept.Eyeshot.Entities
 
     public class Triangle : Entity
     {
-        public Point3D[] Vertices;
+        public new Point3D[] Vertices;
         public Triangle(Point3D p1, Point3D p2, Point3D p3) { Vertices = new[] { p1, p2, p3 }; }
         public double Area => 0.5 * Vector3D.Cross(new Vector3D(Vertices[0], Vertices[1]), new Vector3D(Vertices[0], Vertices[2])).Length;
         protected internal override IEnumerable<Point3D> DefiningPoints() => Vertices;
@@ -228,7 +240,7 @@ namespace devDept.Eyeshot.Entities
 
     public class PointCloud : Entity
     {
-        public Point3D[] Vertices;
+        public new Point3D[] Vertices;
         public PointCloud(IEnumerable<Point3D> points) { Vertices = points.ToArray(); }
         protected internal override IEnumerable<Point3D> DefiningPoints() => Vertices;
         protected internal override IEnumerable<Point3D[]> Wires() => Vertices.Select(v => new[] { v, v });
@@ -253,7 +265,7 @@ namespace devDept.Eyeshot.Entities
         public enum alignmentType { TopLeft, TopCenter, TopRight, MiddleLeft, MiddleCenter, MiddleRight, BaselineLeft, BaselineCenter, BaselineRight, BottomLeft, BottomCenter, BottomRight }
         public string TextString; public double Height; public alignmentType Alignment = alignmentType.BaselineLeft;
         public string StyleName; public double WidthFactor = 1;
-        public Point3D InsertionPoint; public Plane Plane;
+        public Point3D InsertionPoint; public Plane Plane; public bool Billboard;
         public Text(Plane plane, string text, double height) { Plane = (Plane)plane.Clone(); InsertionPoint = plane.Origin; TextString = text; Height = height; }
         public Text(Point3D insertion, string text, double height) : this(new Plane(insertion, Vector3D.AxisZ), text, height) { }
         public Text(Plane plane, Point2D insertion, string text, double height) : this(plane, text, height) { InsertionPoint = plane.PointAt(insertion); Plane.Origin = InsertionPoint; }
@@ -275,7 +287,7 @@ namespace devDept.Eyeshot.Entities
 
     public class MultilineText : Text
     {
-        public double Width, LineSpacing;
+        public double Width, LineSpacing, LineSpaceDistance; public bool Wrap;
         public MultilineText(Point3D insertion, string text, double width, double height, double lineSpacing, double textHeight) : base(insertion, text, textHeight) { Width = width; LineSpacing = lineSpacing; }
     }
 
@@ -288,7 +300,12 @@ namespace devDept.Eyeshot.Entities
             Transformation = new Translation(insertion.X, insertion.Y, insertion.Z) * new Rotation(rotationInRadians, Vector3D.AxisZ);
         }
         public BlockReference(double x, double y, double z, string blockName, double rotationInRadians) : this(new Point3D(x, y, z), blockName, rotationInRadians) { }
-        public Point3D InsertionPoint => Transformation.Apply(new Point3D(0, 0, 0));
+        /// <summary>Where the block's origin lands; setting it moves the reference there.</summary>
+        public Point3D InsertionPoint
+        {
+            get => Transformation.Apply(new Point3D(0, 0, 0));
+            set { var p = InsertionPoint; Transformation = new Translation(value.X - p.X, value.Y - p.Y, value.Z - p.Z) * Transformation; }
+        }
         public override void TransformBy(Transformation t) { Transformation = t * Transformation; }
         protected internal override IEnumerable<Point3D> DefiningPoints() { yield return InsertionPoint; }
         protected internal override IEnumerable<Point3D[]> Wires() { yield break; }
@@ -305,8 +322,25 @@ namespace devDept.Eyeshot.Entities
     {
         public enum natureType { Plain = 0, Smooth = 1, RichPlain = 2, RichSmooth = 3, MulticolorPlain = 4, MulticolorSmooth = 5 }
         public enum normalAveragingType { None = 0, Averaged = 1, AveragedByAngle = 2 }
+        public enum edgeStyleType { None = 0, Sharp = 1, HardOnly = 2, Free = 3 }
 
-        public Point3D[] Vertices;
+        /// <summary>Merges vertices closer than tolerance and drops the triangles that collapse.</summary>
+        public void Weld(double tolerance)
+        {
+            var map = new int[Vertices.Length]; var kept = new List<Point3D>();
+            for (int i = 0; i < Vertices.Length; i++)
+            {
+                int found = -1;
+                for (int j = 0; j < kept.Count; j++) if (kept[j].DistanceTo(Vertices[i]) <= tolerance) { found = j; break; }
+                if (found < 0) { kept.Add(Vertices[i]); found = kept.Count - 1; }
+                map[i] = found;
+            }
+            Vertices = kept.ToArray();
+            Triangles = Triangles.Select(t => new IndexTriangle(map[t.V1], map[t.V2], map[t.V3])).Where(t => t.V1 != t.V2 && t.V2 != t.V3 && t.V1 != t.V3).ToArray();
+        }
+        public void FlipNormal() { foreach (var t in Triangles) { int v = t.V2; t.V2 = t.V3; t.V3 = v; } }
+
+        public new Point3D[] Vertices;
         public IndexTriangle[] Triangles;
         public natureType MeshNature;
         public normalAveragingType NormalAveragingMode;
@@ -464,12 +498,17 @@ namespace devDept.Eyeshot.Entities
         }
     }
 
+    public class SolidPortion { internal Mesh Shell; internal SolidPortion(Mesh m) { Shell = m; } public int VertexCount => Shell.Vertices.Length; }
+
     /// <summary>A closed body, held as the mesh that bounds it. Boolean operations need the CAD engine
     /// and are not available here.</summary>
     public class Solid : Entity
     {
         internal Mesh Shell;
         public Solid(Mesh shell) { Shell = shell; }
+        public void FlipNormal() => Shell.FlipNormal();
+        /// <summary>The solid's separate bodies (here the one shell it holds).</summary>
+        public List<SolidPortion> Portions => new List<SolidPortion> { new SolidPortion(Shell) };
         public Mesh ConvertToMesh(bool weldVertices = false)
         {
             var m = (Mesh)Shell.Clone();

@@ -31,6 +31,10 @@ namespace devDept.Geometry
         public double DistanceTo(Point3D p) => Math.Sqrt((X - p.X) * (X - p.X) + (Y - p.Y) * (Y - p.Y) + (Z - p.Z) * (Z - p.Z));
         public static double Distance(Point3D a, Point3D b) => a.DistanceTo(b);
         public static Point3D MidPoint(Point3D a, Point3D b) => new Point3D((a.X + b.X) / 2, (a.Y + b.Y) / 2, (a.Z + b.Z) / 2);
+        public static bool operator ==(Point3D a, Point3D b) => ReferenceEquals(a, b) || (!(a is null) && !(b is null) && a.X == b.X && a.Y == b.Y && a.Z == b.Z);
+        public static bool operator !=(Point3D a, Point3D b) => !(a == b);
+        public override bool Equals(object obj) => obj is Point3D p && this == p;
+        public override int GetHashCode() => X.GetHashCode() ^ (Y.GetHashCode() * 397) ^ (Z.GetHashCode() * 7919);
         public static Point3D operator +(Point3D a, Vector3D v) => new Point3D(a.X + v.X, a.Y + v.Y, a.Z + v.Z);
         public static Point3D operator +(Point3D a, Point3D b) => new Point3D(a.X + b.X, a.Y + b.Y, a.Z + b.Z);
         public static Point3D operator -(Point3D a, Point3D b) => new Point3D(a.X - b.X, a.Y - b.Y, a.Z - b.Z);
@@ -58,6 +62,14 @@ namespace devDept.Geometry
         public Vector3D(double x, double y) : base(x, y, 0) { }
         /// <summary>The vector from p1 to p2.</summary>
         public Vector3D(Point3D p1, Point3D p2) : base(p2.X - p1.X, p2.Y - p1.Y, p2.Z - p1.Z) { }
+        /// <summary>The normal of the plane through three points: (p2 - p1) x (p3 - p1), made unit.</summary>
+        public Vector3D(Point3D p1, Point3D p2, Point3D p3)
+        {
+            var n = Cross(new Vector3D(p1, p2), new Vector3D(p1, p3)); n.Normalize();
+            X = n.X; Y = n.Y; Z = n.Z;
+        }
+        /// <summary>The angle (radians) between the vector and the XY plane.</summary>
+        public double AngleFromXY => Math.Atan2(Z, Math.Sqrt(X * X + Y * Y));
         public static Vector3D AxisX => new Vector3D(1, 0, 0);
         public static Vector3D AxisY => new Vector3D(0, 1, 0);
         public static Vector3D AxisZ => new Vector3D(0, 0, 1);
@@ -249,6 +261,12 @@ namespace devDept.Geometry
         public override string ToString() => X + ", " + Y + ", " + Z + ", " + W;
     }
 
+    public class Vector2D : Point2D
+    {
+        public Vector2D() { }
+        public Vector2D(double x, double y) : base(x, y) { }
+    }
+
     public class Segment2D
     {
         public Point2D P0, P1;
@@ -276,8 +294,9 @@ namespace devDept.Geometry
         public double Length => P0.DistanceTo(P1);
         public Point3D MidPoint => Point3D.MidPoint(P0, P1);
         /// <summary>Where the segment meets the plane, or false where it doesn't.</summary>
-        public bool IntersectWith(Plane plane, bool extend, out Point3D p)
+        public bool IntersectWith(Plane plane, out Point3D p)
         {
+            const bool extend = false;
             p = null;
             double d0 = plane.DistanceTo(P0), d1 = plane.DistanceTo(P1);
             if (d0 == d1) return false;

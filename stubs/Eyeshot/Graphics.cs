@@ -7,12 +7,15 @@ namespace devDept.Graphics
     public enum depthStencilStateType { None = 0, DepthTestLessEqual = 1 }
     public enum backgroundStyleType { Solid, LinearGradient, CubicGradient, Image }
     public enum colorThemeType { Default, Auto }
+    public enum silhouettesDrawingType { Never = 0, LastFrame = 1, Always = 2 }
+    public enum textureFilteringFunctionType { Nearest = 0, Linear = 1, NearestMipmapNearest = 2, LinearMipmapLinear = 3 }
 
     /// <summary>A named material: colours and an optional texture image.</summary>
     public class Material
     {
         public string Name; public Image TextureImage; public Color Diffuse = Color.Gray, Ambient = Color.Gray, Specular = Color.White, Emission = Color.Black;
         public float Shininess; public float Transparency;
+        public textureFilteringFunctionType MinifyingFunction = textureFilteringFunctionType.LinearMipmapLinear;
         public Material(string name) { Name = name; }
         public Material(string name, Image texture) : this(name) { TextureImage = texture; }
         public Material(string name, Color ambient, Color diffuse, Color specular, float shininess, float transparency) : this(name)

@@ -36,6 +36,7 @@ namespace devDept.Eyeshot
     {
         public string Name; public EntityList Entities = new EntityList();
         public Point3D BasePoint = new Point3D(0, 0, 0);
+        public string Description;
         public Block() { }
         public Block(string name) { Name = name; }
     }
@@ -67,7 +68,28 @@ namespace devDept.Eyeshot
         public TextStyleKeyedCollection() : base(t => t.Name) { }
         public void Add(string name, TextStyle style) { style.Name = name; if (Contains(name)) Remove(name); Add(style); }
     }
-    public class BlockKeyedCollection : NamedCollection<Block> { public BlockKeyedCollection() : base(b => b.Name) { } }
+    public class BlockKeyedCollection : NamedCollection<Block>
+    {
+        public BlockKeyedCollection() : base(b => b.Name) { }
+        public void Add(string name, Block block) { block.Name = name; if (Contains(name)) Remove(name); Add(block); }
+    }
+    /// <summary>A dash pattern: lengths of drawn (positive) and skipped (negative) pieces.</summary>
+    public class LinePattern
+    {
+        public string Name; public float[] Pattern; public string Description;
+        public LinePattern(float[] pattern, string description) { Pattern = pattern; Description = description; }
+    }
+    public class LineTypeKeyedCollection : NamedCollection<LinePattern>
+    {
+        public LineTypeKeyedCollection() : base(l => l.Name) { }
+        public void Add(string name, LinePattern pattern) { pattern.Name = name; if (Contains(name)) Remove(name); Add(pattern); }
+    }
+    public class BoundingBox
+    {
+        public Point3D Min, Max;
+        public BoundingBox(Point3D min, Point3D max) { Min = min; Max = max; }
+    }
+    public class RenderedSettings { public silhouettesDrawingType SilhouettesDrawingMode; public bool EnvironmentMapping; }
     public class MaterialKeyedCollection : NamedCollection<Material> { public MaterialKeyedCollection() : base(m => m.Name) { } }
 
     public class EntityList : List<Entity>
@@ -85,11 +107,11 @@ namespace devDept.Eyeshot
         public IEnumerable<Entity> Selected => this.Where(e => e.Selected);
         public Point3D BoxMin
         {
-            get { var p = this.Select(e => e.BoxMin).Where(b => b != null).ToList(); return p.Count == 0 ? null : new Point3D(p.Min(q => q.X), p.Min(q => q.Y), p.Min(q => q.Z)); }
+            get { var p = this.Select(e => e.BoxMin).Where(b => !(b is null)).ToList(); return p.Count == 0 ? null : new Point3D(p.Min(q => q.X), p.Min(q => q.Y), p.Min(q => q.Z)); }
         }
         public Point3D BoxMax
         {
-            get { var p = this.Select(e => e.BoxMax).Where(b => b != null).ToList(); return p.Count == 0 ? null : new Point3D(p.Max(q => q.X), p.Max(q => q.Y), p.Max(q => q.Z)); }
+            get { var p = this.Select(e => e.BoxMax).Where(b => !(b is null)).ToList(); return p.Count == 0 ? null : new Point3D(p.Max(q => q.X), p.Max(q => q.Y), p.Max(q => q.Z)); }
         }
     }
 
@@ -109,6 +131,7 @@ namespace devDept.Eyeshot
         public Point3D Location
         {
             get { var z = Rotation.Rotate(new Point3D(0, 0, 1)); return new Point3D(Target.X + z.X * Distance, Target.Y + z.Y * Distance, Target.Z + z.Z * Distance); }
+            set { Distance = Math.Max(1e-9, value.DistanceTo(Target)); }
         }
         /// <summary>The point in camera axes (X right, Y up, Z towards the viewer).</summary>
         internal Point3D ToView(Point3D p)
@@ -127,7 +150,9 @@ namespace devDept.Eyeshot
         public List<ToolBar> ToolBars = new List<ToolBar> { new ToolBar() };
         public Legend[] Legends = new Legend[0];
         public Point Location; public Size Size;
+        internal Model Owner;
         public Viewport() { }
+        public void ZoomFit() { if (Owner != null) Owner.ZoomFit(this); }
         public Viewport(Point location, Size size) { Location = location; Size = size; }
         public Grid Grid => Grids.Count > 0 ? Grids[0] : null;
         public ToolBar ToolBar => ToolBars.Count > 0 ? ToolBars[0] : null;
@@ -200,7 +225,7 @@ namespace devDept.Eyeshot
 
     /// <summary>The viewport control: keeps entities, layers, blocks, materials and labels and draws them
     /// as a wireframe seen through the active viewport's camera.</summary>
-    public class Model : UserControl
+    public partial class Model : UserControl
     {
         public EntityList Entities = new EntityList();
         public LayerKeyedCollection Layers = new LayerKeyedCollection();
@@ -218,9 +243,27 @@ namespace devDept.Eyeshot
         public LightSettings Light1 = new LightSettings { Active = true }, Light2 = new LightSettings(), Light3 = new LightSettings(),
                              Light4 = new LightSettings(), Light5 = new LightSettings(), Light6 = new LightSettings();
         public TextStyleKeyedCollection TextStyles = new TextStyleKeyedCollection();
+        public LineTypeKeyedCollection LineTypes = new LineTypeKeyedCollection();
+        public RenderedSettings Rendered = new RenderedSettings();
+        public BoundingBox BoundingBox => new BoundingBox(Entities.BoxMin, Entities.BoxMax);
+        public List<Grid> Grids => ActiveViewport.Grids;
+        /// <summary>Makes one viewport per pane of LayoutMode, each with its own camera.</summary>
+        public void UpdateViewportsSizeAndLocation()
+        {
+            int n = LayoutMode == viewportLayoutType.SingleViewport ? 1 : LayoutMode == viewportLayoutType.ThreeViewports ? 3 : LayoutMode == viewportLayoutType.FourViewports ? 4 : 2;
+            while (Viewports.Count < n) Viewports.Add(new Viewport { Owner = this });
+            while (Viewports.Count > n) Viewports.RemoveAt(Viewports.Count - 1);
+            foreach (var v in Viewports) v.Owner = this;
+            Invalidate();
+        }
+        public void AdjustNearAndFarPlanes() { }
+        /// <summary>Draws the scene now (the plain drawing has no separate back buffer).</summary>
+        public void PaintBackBuffer() { Invalidate(); }
+        public void SwapBuffers() { Update(); }
 
         public Model()
         {
+            Viewports[0].Owner = this;
             Entities.Owner = this;
             Layers.Add(new Layer("0"));
             DoubleBuffered = true;
@@ -234,13 +277,14 @@ namespace devDept.Eyeshot
         public void SetView(viewType view) => ActiveViewport.SetView(view);
 
         /// <summary>Camera looking at the middle of the entities from far enough to see them all.</summary>
-        public void ZoomFit()
+        public void ZoomFit() => ZoomFit(ActiveViewport);
+        internal void ZoomFit(Viewport viewport)
         {
             var min = Entities.BoxMin; var max = Entities.BoxMax;
-            if (min == null) return;
-            Camera.Target = Point3D.MidPoint(min, max);
-            Camera.Distance = Math.Max(1, min.DistanceTo(max)) * 2;
-            Camera.ZoomFactor = 1;
+            if (min is null) return;
+            viewport.Camera.Target = Point3D.MidPoint(min, max);
+            viewport.Camera.Distance = Math.Max(1, min.DistanceTo(max)) * 2;
+            viewport.Camera.ZoomFactor = 1;
             Invalidate();
         }
         public void ZoomFit(IList<Entity> entities, bool selectedOnly) => ZoomFit();
@@ -267,7 +311,7 @@ namespace devDept.Eyeshot
             var near = Camera.FromView(new Point3D((location.X - Width / 2.0) / s, (Height / 2.0 - location.Y) / s, 0));
             var far = Camera.FromView(new Point3D((location.X - Width / 2.0) / s, (Height / 2.0 - location.Y) / s, -1));
             point = plane.IntersectLine(near, far);
-            return point != null;
+            return !(point is null);
         }
 
         /// <summary>Writes a text at a screen position (Y up from the bottom).</summary>

@@ -128,7 +128,7 @@ Public Class ChartTests
         Dim seriesId = Guid.NewGuid()
         Add(store, "ChartSeries", "SeriesId", seriesId, "AreaId", AreaId, "Series", yColumn, "ChartType", CInt(Chart.ChartType.Scatter),
             "TableId", TableId, "PrimaryColumn", "X", "DependentColumn1", yColumn, "Marker", "Square", "PointColor", color.ToArgb(),
-            "FillColor", color.ToArgb(), "PointSize", 4, "Sequence", sequence, "XAxisDisplayMarker", False, "YAxisDisplayMarker", False)
+            "FillColor", color.ToArgb(), "PointSize", 10, "Sequence", sequence, "XAxisDisplayMarker", False, "YAxisDisplayMarker", False)
         Add(store, "ChartSeriesReferences", "ChartId", ChartId, "SeriesId", seriesId, "Visible", True, "Sequence", sequence)
     End Sub
 
@@ -179,8 +179,8 @@ Public Class ChartTests
     Private Shared Sub AssertCorners(bmp As Bitmap)
         Dim red = Blobs(bmp, Color.Red)
         Dim blue = Blobs(bmp, Color.Blue)
-        Assert.Equal(2, red.Count)
-        Assert.Equal(2, blue.Count)
+        Assert.True(red.Count = 2, "red " & String.Join(";", red))
+        Assert.True(blue.Count = 2, "blue " & String.Join(";", blue))
         Dim origin = red(0), topRight = red(1), topLeft = blue(0), bottomRight = blue(1)
         Assert.True(topRight.X - origin.X > 50 AndAlso origin.Y - topRight.Y > 50)
         Assert.InRange(topLeft.X, origin.X - 2, origin.X + 2)
@@ -219,12 +219,12 @@ Public Class ChartTests
     <Fact>
     Public Sub TwoSeriesAreDrawnOnAPdfPageWhereTheirDataPutsThem()
         Dim file = PdfFile(TwoSeriesChart(Points({0, 0, 10}, {10, 10, 0})))
-        Dim start As New ProcessStartInfo("pdftoppm", "-r 50 -png -singlefile """ & file & """ """ & file & """") With {.UseShellExecute = False}
+        Dim start As New ProcessStartInfo("pdftoppm", "-r 100 -png -singlefile """ & file & """ """ & file & """") With {.UseShellExecute = False}
         Process.Start(start).WaitForExit()
         Using page As New Bitmap(file & ".png")
             ' The page is the chart's A4 page size.
-            Assert.InRange(page.Width, 411, 415)
-            Assert.InRange(page.Height, 583, 587)
+            Assert.InRange(page.Width, 825, 829)
+            Assert.InRange(page.Height, 1167, 1171)
             AssertCorners(page)
         End Using
         Assert.Empty(MessageBoxes.Shown)
