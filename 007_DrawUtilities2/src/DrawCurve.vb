@@ -163,79 +163,79 @@ Public Class DrawCurve
 			Me.DrawArea = DrawArea
 			Me.Draw = DrawArea.Draw
 
-			CurveId = DirectCast(Utilities.Strings.nz(CRow("CurveId"), Guid.Empty), System.Guid)
-			CurveName = Utilities.Strings.nz(CRow("CurveName"), "")
-			Sequence = Utilities.Strings.nz(CRow("Sequence"), 0)
+			CurveId = DirectCast(Utilities.nz(CRow("CurveId"), Guid.Empty), System.Guid)
+			CurveName = Utilities.nz(CRow("CurveName"), "")
+			Sequence = Utilities.nz(CRow("Sequence"), 0)
 			DesignTitle = New DrawTxt(DrawArea, CRow, "DesignTitle", 0)
-			CurveType = Utilities.Strings.nz(CRow("CurveTypeId"), 1)
-			Table = Utilities.Strings.nz(CRow("Table"), "")
-			Filter = Utilities.Strings.nz(CRow("Filter"), "")
+			CurveType = Utilities.nz(CRow("CurveTypeId"), 1)
+			Table = Utilities.nz(CRow("Table"), "")
+			Filter = Utilities.nz(CRow("Filter"), "")
 			Values = New DrawValues(CRow, "")
-			PrimaryExpr = Utilities.Strings.nz(CRow("PrimaryExpr"), "")
-			StepExpr = Utilities.Strings.nz(CRow("StepExpr"), "")
-			DependentExpr1 = Utilities.Strings.nz(CRow("DependentExpr1"), "")
-			DependentExpr2 = Utilities.Strings.nz(CRow("DependentExpr2"), "")
-			DependentExpr3 = Utilities.Strings.nz(CRow("DependentExpr3"), "")
-			DependentExpr4 = Utilities.Strings.nz(CRow("DependentExpr4"), "")
-			ValueExpr = Utilities.Strings.nz(CRow("ValueExpr"), "")
-			WKTExpr = Utilities.Strings.nz(CRow("WKTExpr"), "")
-			TextExpr1 = Utilities.Strings.nz(CRow("TextExpr1"), "")
-			TextExpr2 = Utilities.Strings.nz(CRow("TextExpr2"), "")
-			TextExpr3 = Utilities.Strings.nz(CRow("TextExpr3"), "")
-			TextExpr4 = Utilities.Strings.nz(CRow("TextExpr4"), "")
-			TextExpr5 = Utilities.Strings.nz(CRow("TextExpr5"), "")
-			TextExpr6 = Utilities.Strings.nz(CRow("TextExpr6"), "")
-			ColorExpr = Utilities.Strings.nz(CRow("ColorExpr"), "")
-			MarkerExpr = Utilities.Strings.nz(CRow("MarkerExpr"), "")
-			ClassExpr = Utilities.Strings.nz(CRow("ClassExpr"), "")
-			ClassId = DirectCast(Utilities.Strings.nz(CRow("ClassId"), System.Guid.Empty), System.Guid)
-			IgnoreSize = Utilities.Strings.nz(CRow("IgnoreSize"), False)
-			StyleId = Utilities.Strings.nz(CRow("StyleId"), 0)
-			DisplayBubble = Utilities.Strings.nz(CRow("DisplayBubble"), False)
-			BubbleScaleType = Utilities.Strings.nz(CRow("BubbleScaleTypeId"), 0)
-			BubbleScale = Utilities.Strings.nz(CRow("BubbleScale"), 0)
-			BubbleStyleId = Utilities.Strings.nz(CRow("BubbleStyleId"), 0)
-			DisplayMarker = Utilities.Strings.nz(CRow("DisplayMarker"), False)
+			PrimaryExpr = Utilities.nz(CRow("PrimaryExpr"), "")
+			StepExpr = Utilities.nz(CRow("StepExpr"), "")
+			DependentExpr1 = Utilities.nz(CRow("DependentExpr1"), "")
+			DependentExpr2 = Utilities.nz(CRow("DependentExpr2"), "")
+			DependentExpr3 = Utilities.nz(CRow("DependentExpr3"), "")
+			DependentExpr4 = Utilities.nz(CRow("DependentExpr4"), "")
+			ValueExpr = Utilities.nz(CRow("ValueExpr"), "")
+			WKTExpr = Utilities.nz(CRow("WKTExpr"), "")
+			TextExpr1 = Utilities.nz(CRow("TextExpr1"), "")
+			TextExpr2 = Utilities.nz(CRow("TextExpr2"), "")
+			TextExpr3 = Utilities.nz(CRow("TextExpr3"), "")
+			TextExpr4 = Utilities.nz(CRow("TextExpr4"), "")
+			TextExpr5 = Utilities.nz(CRow("TextExpr5"), "")
+			TextExpr6 = Utilities.nz(CRow("TextExpr6"), "")
+			ColorExpr = Utilities.nz(CRow("ColorExpr"), "")
+			MarkerExpr = Utilities.nz(CRow("MarkerExpr"), "")
+			ClassExpr = Utilities.nz(CRow("ClassExpr"), "")
+			ClassId = DirectCast(Utilities.nz(CRow("ClassId"), System.Guid.Empty), System.Guid)
+			IgnoreSize = Utilities.nz(CRow("IgnoreSize"), False)
+			StyleId = Utilities.nz(CRow("StyleId"), 0)
+			DisplayBubble = Utilities.nz(CRow("DisplayBubble"), False)
+			BubbleScaleType = Utilities.nz(CRow("BubbleScaleTypeId"), 0)
+			BubbleScale = Utilities.nz(CRow("BubbleScale"), 0)
+			BubbleStyleId = Utilities.nz(CRow("BubbleStyleId"), 0)
+			DisplayMarker = Utilities.nz(CRow("DisplayMarker"), False)
 			Marker = New DrawSym(Draw, CRow, "Marker")
-			DisplayMinMarker = Utilities.Strings.nz(CRow("DisplayMinMarker"), False)
+			DisplayMinMarker = Utilities.nz(CRow("DisplayMinMarker"), False)
 			MinMarker = New DrawSym(Draw, CRow, "MinMarker")
-			DisplayMaxMarker = Utilities.Strings.nz(CRow("DisplayMaxMarker"), False)
+			DisplayMaxMarker = Utilities.nz(CRow("DisplayMaxMarker"), False)
 			MaxMarker = New DrawSym(Draw, CRow, "MaxMarker")
-			SaveExtents = Utilities.Strings.nz(CRow("SaveExtents"), False)
-			ExtentWidth = Utilities.Strings.nz(CRow("ExtentWidth"), 1.6)
-			ExtentHeight = Utilities.Strings.nz(CRow("ExtentHeight"), 1.6)
+			SaveExtents = Utilities.nz(CRow("SaveExtents"), False)
+			ExtentWidth = Utilities.nz(CRow("ExtentWidth"), 1.6)
+			ExtentHeight = Utilities.nz(CRow("ExtentHeight"), 1.6)
 			Caption1 = New DrawTxt(DrawArea, CRow, "Caption1", 0)
 			Caption2 = New DrawTxt(DrawArea, CRow, "Caption2", 0)
-			DisplayCurveCaption = Utilities.Strings.nz(CRow("DisplayCurveCaption"), False)
+			DisplayCurveCaption = Utilities.nz(CRow("DisplayCurveCaption"), False)
 			CurveCaption = New DrawTxt(DrawArea, CRow, "CurveCaption", 0)
 			' Unrotated curve captions default to bottom-centre alignment.
 			If CurveCaption.Angle = 0 Then
 				CurveCaption.SetAlign(Draw.Align.BottomCenter)
 			End If
-			DisplayText = Utilities.Strings.nz(CRow("DisplayText"), False)
+			DisplayText = Utilities.nz(CRow("DisplayText"), False)
 			Text1 = New DrawTxt(DrawArea, CRow, "Text1", 0)
 			Text2 = New DrawTxt(DrawArea, CRow, "Text2", 0)
 			Text3 = New DrawTxt(DrawArea, CRow, "Text3", 0)
 			Text4 = New DrawTxt(DrawArea, CRow, "Text4", 0)
 			Text5 = New DrawTxt(DrawArea, CRow, "Text5", 0)
 			Text6 = New DrawTxt(DrawArea, CRow, "Text6", 0)
-			DisplayMinText = Utilities.Strings.nz(CRow("DisplayMinText"), False)
+			DisplayMinText = Utilities.nz(CRow("DisplayMinText"), False)
 			MinText = New DrawTxt(DrawArea, CRow, "MinText", 0)
-			DisplayMaxText = Utilities.Strings.nz(CRow("DisplayMaxText"), False)
+			DisplayMaxText = Utilities.nz(CRow("DisplayMaxText"), False)
 			MaxText = New DrawTxt(DrawArea, CRow, "MaxText", 0)
-			DisplayExtremeTextOnly = Utilities.Strings.nz(CRow("DisplayExtremeTextOnly"), False)
+			DisplayExtremeTextOnly = Utilities.nz(CRow("DisplayExtremeTextOnly"), False)
 
-			DisplayTextBoxes = Utilities.Strings.nz(CRow("DisplayTextBoxes"), False)
-			TextBoxFixedWidth = Utilities.Strings.nz(CRow("TextBoxFixedWidth"), False)
-			TextBoxWidth = Utilities.Strings.nz(CRow("TextBoxWidth"), 20)
-			TextBoxFixedHeight = Utilities.Strings.nz(CRow("TextBoxFixedHeight"), False)
-			TextBoxHeight = Utilities.Strings.nz(CRow("TextBoxHeight"), 20)
-			TextBoxDistance = Utilities.Strings.nz(CRow("TextBoxDistance"), 5)
+			DisplayTextBoxes = Utilities.nz(CRow("DisplayTextBoxes"), False)
+			TextBoxFixedWidth = Utilities.nz(CRow("TextBoxFixedWidth"), False)
+			TextBoxWidth = Utilities.nz(CRow("TextBoxWidth"), 20)
+			TextBoxFixedHeight = Utilities.nz(CRow("TextBoxFixedHeight"), False)
+			TextBoxHeight = Utilities.nz(CRow("TextBoxHeight"), 20)
+			TextBoxDistance = Utilities.nz(CRow("TextBoxDistance"), 5)
 
 			DataFilter = New DrawDataFilter(CRow)
-			Clip = Utilities.Strings.nz(CRow("Clip"), False)
-			UsePrimaryAreaAxis = Utilities.Strings.nz(CRow("UsePrimaryAreaAxis"), False)
-			DisplayPrimaryAxis = Utilities.Strings.nz(CRow("DisplayPrimaryAxis"), False)
+			Clip = Utilities.nz(CRow("Clip"), False)
+			UsePrimaryAreaAxis = Utilities.nz(CRow("UsePrimaryAreaAxis"), False)
+			DisplayPrimaryAxis = Utilities.nz(CRow("DisplayPrimaryAxis"), False)
 
 			' With UsePrimaryAreaAxis the area's axis object is shared, not copied. Otherwise the
 			' last matching child row wins.
@@ -256,8 +256,8 @@ Public Class DrawCurve
 				SaveFlag = True
 			End If
 
-			UsePrimaryAreaAxis2 = Utilities.Strings.nz(CRow("UsePrimaryAreaAxis2"), False)
-			DisplayPrimaryAxis2 = Utilities.Strings.nz(CRow("DisplayPrimaryAxis2"), False)
+			UsePrimaryAreaAxis2 = Utilities.nz(CRow("UsePrimaryAreaAxis2"), False)
+			DisplayPrimaryAxis2 = Utilities.nz(CRow("DisplayPrimaryAxis2"), False)
 			If UsePrimaryAreaAxis2 Then
 				PrimaryAxis2 = Me.DrawArea.PrimaryAxis2
 			Else
@@ -272,8 +272,8 @@ Public Class DrawCurve
 				SaveFlag = True
 			End If
 
-			UseDependentAreaAxis = Utilities.Strings.nz(CRow("UseDependentAreaAxis"), False)
-			DisplayDependentAxis = Utilities.Strings.nz(CRow("DisplayDependentAxis"), False)
+			UseDependentAreaAxis = Utilities.nz(CRow("UseDependentAreaAxis"), False)
+			DisplayDependentAxis = Utilities.nz(CRow("DisplayDependentAxis"), False)
 			If UseDependentAreaAxis Then
 				DependentAxis = Me.DrawArea.DependentAxis
 			Else
@@ -288,8 +288,8 @@ Public Class DrawCurve
 				SaveFlag = True
 			End If
 
-			UseDependentAreaAxis2 = Utilities.Strings.nz(CRow("UseDependentAreaAxis2"), False)
-			DisplayDependentAxis2 = Utilities.Strings.nz(CRow("DisplayDependentAxis2"), False)
+			UseDependentAreaAxis2 = Utilities.nz(CRow("UseDependentAreaAxis2"), False)
+			DisplayDependentAxis2 = Utilities.nz(CRow("DisplayDependentAxis2"), False)
 			If UseDependentAreaAxis2 Then
 				DependentAxis2 = Me.DrawArea.DependentAxis2
 			Else
@@ -305,15 +305,15 @@ Public Class DrawCurve
 			End If
 
 			FormData = New DrawForm(Me, CRow)
-			Hyperlink = Utilities.Strings.nz(CRow("Hyperlink"), "")
-			Tooltip = Utilities.Strings.nz(CRow("Tooltip"), "")
-			CADLayer = Utilities.Strings.nz(CRow("CADLayer"), "")
-			CADLayerC = Utilities.Strings.nz(CADLayer, CurveName)
+			Hyperlink = Utilities.nz(CRow("Hyperlink"), "")
+			Tooltip = Utilities.nz(CRow("Tooltip"), "")
+			CADLayer = Utilities.nz(CRow("CADLayer"), "")
+			CADLayerC = Utilities.nz(CADLayer, CurveName)
 
-			SkipIfNoData = Utilities.Strings.nz(CRow("SkipIfNoData"), False)
+			SkipIfNoData = Utilities.nz(CRow("SkipIfNoData"), False)
 
-			Visible = Utilities.Strings.nz(CRow("Visible"), False)
-			Active = Utilities.Strings.nz(CRow("Active"), False)
+			Visible = Utilities.nz(CRow("Visible"), False)
+			Active = Utilities.nz(CRow("Active"), False)
 
 			For Each Row As DataRow In CRow.GetChildRows("DrawingCurves")
 				LoadReference(Row)
@@ -402,30 +402,30 @@ Public Class DrawCurve
 
 			For Each r In DTab.Rows
 				r("AreaId") = DrawArea.AreaId
-				r("CurveName") = Utilities.Strings.nulv(CurveName, "")
+				r("CurveName") = Utilities.nulv(CurveName, "")
 				r("Sequence") = Sequence
 				DesignTitle.Save(r)
 				r("CurveTypeId") = CurveType
-				r("Table") = Utilities.Strings.nulv(Table, "")
-				r("Filter") = Utilities.Strings.nulv(Filter, "")
+				r("Table") = Utilities.nulv(Table, "")
+				r("Filter") = Utilities.nulv(Filter, "")
 				Values.Save(r)
-				r("PrimaryExpr") = Utilities.Strings.nulv(PrimaryExpr, "")
-				r("StepExpr") = Utilities.Strings.nulv(StepExpr, "")
-				r("DependentExpr1") = Utilities.Strings.nulv(DependentExpr1, "")
-				r("DependentExpr2") = Utilities.Strings.nulv(DependentExpr2, "")
-				r("DependentExpr3") = Utilities.Strings.nulv(DependentExpr3, "")
-				r("DependentExpr4") = Utilities.Strings.nulv(DependentExpr4, "")
-				r("ValueExpr") = Utilities.Strings.nulv(ValueExpr, "")
-				r("WKTExpr") = Utilities.Strings.nulv(WKTExpr, "")
-				r("TextExpr1") = Utilities.Strings.nulv(TextExpr1, "")
-				r("TextExpr2") = Utilities.Strings.nulv(TextExpr2, "")
-				r("TextExpr3") = Utilities.Strings.nulv(TextExpr3, "")
-				r("TextExpr4") = Utilities.Strings.nulv(TextExpr4, "")
-				r("TextExpr5") = Utilities.Strings.nulv(TextExpr5, "")
-				r("TextExpr6") = Utilities.Strings.nulv(TextExpr6, "")
-				r("ColorExpr") = Utilities.Strings.nulv(ColorExpr, "")
-				r("MarkerExpr") = Utilities.Strings.nulv(MarkerExpr, "")
-				r("ClassExpr") = Utilities.Strings.nulv(ClassExpr, "")
+				r("PrimaryExpr") = Utilities.nulv(PrimaryExpr, "")
+				r("StepExpr") = Utilities.nulv(StepExpr, "")
+				r("DependentExpr1") = Utilities.nulv(DependentExpr1, "")
+				r("DependentExpr2") = Utilities.nulv(DependentExpr2, "")
+				r("DependentExpr3") = Utilities.nulv(DependentExpr3, "")
+				r("DependentExpr4") = Utilities.nulv(DependentExpr4, "")
+				r("ValueExpr") = Utilities.nulv(ValueExpr, "")
+				r("WKTExpr") = Utilities.nulv(WKTExpr, "")
+				r("TextExpr1") = Utilities.nulv(TextExpr1, "")
+				r("TextExpr2") = Utilities.nulv(TextExpr2, "")
+				r("TextExpr3") = Utilities.nulv(TextExpr3, "")
+				r("TextExpr4") = Utilities.nulv(TextExpr4, "")
+				r("TextExpr5") = Utilities.nulv(TextExpr5, "")
+				r("TextExpr6") = Utilities.nulv(TextExpr6, "")
+				r("ColorExpr") = Utilities.nulv(ColorExpr, "")
+				r("MarkerExpr") = Utilities.nulv(MarkerExpr, "")
+				r("ClassExpr") = Utilities.nulv(ClassExpr, "")
 				' An empty ClassId is stored as NULL.
 				If ClassId = System.Guid.Empty Then
 					r("ClassId") = System.DBNull.Value
@@ -492,9 +492,9 @@ Public Class DrawCurve
 					r("DependentAxisId2") = DependentAxis2.AxisId
 				End If
 				FormData.Save(r)
-				r("Hyperlink") = Utilities.Strings.nulv(Hyperlink, "")
-				r("Tooltip") = Utilities.Strings.nulv(Tooltip, "")
-				r("CADLayer") = Utilities.Strings.nulv(CADLayer, "")
+				r("Hyperlink") = Utilities.nulv(Hyperlink, "")
+				r("Tooltip") = Utilities.nulv(Tooltip, "")
+				r("CADLayer") = Utilities.nulv(CADLayer, "")
 				r("SkipIfNoData") = CBool(SkipIfNoData)
 				r("Visible") = Visible
 				r("Active") = Active
@@ -549,7 +549,7 @@ Public Class DrawCurve
 				' at the same axis records as the original.
 				TRow.ItemArray = SRow.ItemArray
 				TRow("CurveId") = System.Guid.NewGuid
-				TRow("CurveName") = Utilities.Strings.nz(TRow("CurveName"), "") + " Copy"
+				TRow("CurveName") = Utilities.nz(TRow("CurveName"), "") + " Copy"
 				TRow("DesignTitle") = TRow("CurveName")
 				DTab.Rows.Add(TRow)
 				dbTab.Save(e)
@@ -1075,7 +1075,7 @@ Public Class DrawCurve
 								Draw.AddSymbolDef(sd.Def)
 							End If
 
-							Marker.Symbol = Utilities.Strings.nz(sd.Def, AutoSymbol)
+							Marker.Symbol = Utilities.nz(sd.Def, AutoSymbol)
 							Marker.DScale = Marker.Scale * sd.Scale
 						Else
 							Marker.Symbol = m.Value
@@ -1244,7 +1244,7 @@ Public Class DrawCurve
 
 							If DisplayText Then
 								If (t1.HasValue Or Text1.HasText) And Text1.Align <> Draw.Align.None Then
-									TextFormatted = Text1.TextFormat2(Utilities.Strings.nz(t1.Value, ""), d1.Value, DataRow)
+									TextFormatted = Text1.TextFormat2(Utilities.nz(t1.Value, ""), d1.Value, DataRow)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(DependentPoint, Text1.p)
 										If DisplayTextBoxes Then
@@ -1267,7 +1267,7 @@ Public Class DrawCurve
 								End If
 
 								If (t2.HasValue Or Text2.HasText) And Text2.Align <> Draw.Align.None Then
-									TextFormatted = Text2.TextFormat2(Utilities.Strings.nz(t2.Value, ""), d2.Value, DataRow)
+									TextFormatted = Text2.TextFormat2(Utilities.nz(t2.Value, ""), d2.Value, DataRow)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(DependentPoint, Text2.p)
 										If DisplayTextBoxes Then
@@ -1286,7 +1286,7 @@ Public Class DrawCurve
 								End If
 
 								If (t3.HasValue Or Text3.HasText) And Text3.Align <> Draw.Align.None Then
-									TextFormatted = Text3.TextFormat2(Utilities.Strings.nz(t3.Value, ""), d3.Value, DataRow)
+									TextFormatted = Text3.TextFormat2(Utilities.nz(t3.Value, ""), d3.Value, DataRow)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(DependentPoint, Text3.p)
 										If DisplayTextBoxes Then
@@ -1301,7 +1301,7 @@ Public Class DrawCurve
 								End If
 
 								If (t4.HasValue Or Text4.HasText) And Text4.Align <> Draw.Align.None Then
-									TextFormatted = Text4.TextFormat2(Utilities.Strings.nz(t4.Value, ""), d4.Value, DataRow)
+									TextFormatted = Text4.TextFormat2(Utilities.nz(t4.Value, ""), d4.Value, DataRow)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(DependentPoint, Text4.p)
 										If DisplayTextBoxes Then
@@ -1316,7 +1316,7 @@ Public Class DrawCurve
 								End If
 
 								If (t5.HasValue Or Text5.HasText) And Text5.Align <> Draw.Align.None Then
-									TextFormatted = Text5.TextFormat2(Utilities.Strings.nz(t5.Value, ""), Nothing, DataRow)
+									TextFormatted = Text5.TextFormat2(Utilities.nz(t5.Value, ""), Nothing, DataRow)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(DependentPoint, Text5.p)
 										If DisplayTextBoxes Then
@@ -1331,7 +1331,7 @@ Public Class DrawCurve
 								End If
 
 								If (t6.HasValue Or Text6.HasText) And Text6.Align <> Draw.Align.None Then
-									TextFormatted = Text6.TextFormat2(Utilities.Strings.nz(t6.Value, ""), Nothing, DataRow)
+									TextFormatted = Text6.TextFormat2(Utilities.nz(t6.Value, ""), Nothing, DataRow)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(DependentPoint, Text6.p)
 										If DisplayTextBoxes Then
@@ -1662,7 +1662,7 @@ Public Class DrawCurve
 
 							If DisplayText Then
 								If (t1.HasValue Or Text1.HasText) And Text1.Align <> Draw.Align.None Then
-									TextFormatted = Text1.TextFormat2(Utilities.Strings.nz(t1.Value, ""), d1.Value, DataRow)
+									TextFormatted = Text1.TextFormat2(Utilities.nz(t1.Value, ""), d1.Value, DataRow)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(Draw.PointsAvg(DependentPoint, DependentPoint0), Text1.p)
 										If DisplayTextBoxes Then
@@ -1883,7 +1883,7 @@ Public Class DrawCurve
 							If DisplayText Then
 								If d1.HasValue Then
 									AnchorPoint = Draw.PointsAdd(PrevDependentPoint, Text1.p)
-									TextFormatted = Text1.TextFormat2(Utilities.Strings.nz(t1.Value, ""), d1.Value, Nothing)
+									TextFormatted = Text1.TextFormat2(Utilities.nz(t1.Value, ""), d1.Value, Nothing)
 									If TextFormatted <> "" Then
 										If SaveExtents Then
 											DrawArea.AddDrawTxt(Text1, AnchorPoint, TextFormatted)
@@ -1894,7 +1894,7 @@ Public Class DrawCurve
 								End If
 								If d1.HasValue And d2.HasValue Then
 									AnchorPoint = Draw.PointsAdd(DependentPoint0, Text3.p)
-									TextFormatted = Text3.TextFormat2(Utilities.Strings.nz(t3.Value, ""), d3.Value, Nothing)
+									TextFormatted = Text3.TextFormat2(Utilities.nz(t3.Value, ""), d3.Value, Nothing)
 									If TextFormatted <> "" Then
 										If SaveExtents Then
 											DrawArea.AddDrawTxt(Text3, AnchorPoint, TextFormatted)
@@ -1905,7 +1905,7 @@ Public Class DrawCurve
 								End If
 								If d2.HasValue Then
 									AnchorPoint = Draw.PointsAdd(DependentPoint, Text2.p)
-									TextFormatted = Text2.TextFormat2(Utilities.Strings.nz(t2.Value, ""), d2.Value, Nothing)
+									TextFormatted = Text2.TextFormat2(Utilities.nz(t2.Value, ""), d2.Value, Nothing)
 									If TextFormatted <> "" Then
 										If SaveExtents Then
 											DrawArea.AddDrawTxt(Text2, AnchorPoint, TextFormatted)
@@ -1915,7 +1915,7 @@ Public Class DrawCurve
 									End If
 								End If
 								AnchorPoint = Draw.PointsAdd(DependentPoint1, Text4.p)
-								TextFormatted = Text4.TextFormat2(Utilities.Strings.nz(t4.Value, ""), d4.Value, Nothing)
+								TextFormatted = Text4.TextFormat2(Utilities.nz(t4.Value, ""), d4.Value, Nothing)
 								If TextFormatted <> "" Then
 									If SaveExtents Then
 										DrawArea.AddDrawTxt(Text4, AnchorPoint, TextFormatted)
@@ -1940,10 +1940,10 @@ Public Class DrawCurve
 
 							If DrawArea.PrimaryAxisDirection = Draw.AxisDirection.Horizontal Then
 								DependentPoint.X = PrimaryAxis.ScaleValue(p.Value - DrawArea.OffsetValue + sp.Value)
-								DependentPoint.Y = DependentAxis.ScaleValue(Utilities.Strings.nz(d2.Value, d1.Value)) + sy
+								DependentPoint.Y = DependentAxis.ScaleValue(Utilities.nz(d2.Value, d1.Value)) + sy
 							Else
 								DependentPoint.Y = PrimaryAxis.ScaleValue(p.Value - DrawArea.OffsetValue + sp.Value)
-								DependentPoint.X = DependentAxis.ScaleValue(Utilities.Strings.nz(d2.Value, d1.Value)) + sx
+								DependentPoint.X = DependentAxis.ScaleValue(Utilities.nz(d2.Value, d1.Value)) + sx
 							End If
 
 							If DrawArea.PrimaryAxisDirection = Draw.AxisDirection.Horizontal Then
@@ -1985,7 +1985,7 @@ Public Class DrawCurve
 
 							If DisplayText Then
 								If (t1.HasValue Or Text1.HasText) And Text1.Align <> Draw.Align.None Then
-									TextFormatted = Text1.TextFormat2(Utilities.Strings.nz(t1.Value, ""), d1.Value, DataRow)
+									TextFormatted = Text1.TextFormat2(Utilities.nz(t1.Value, ""), d1.Value, DataRow)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(DependentPoint, Text1.p)
 										If DisplayTextBoxes Then
@@ -1999,7 +1999,7 @@ Public Class DrawCurve
 								End If
 
 								If (t2.HasValue Or Text2.HasText) And Text2.Align <> Draw.Align.None Then
-									TextFormatted = Text2.TextFormat2(Utilities.Strings.nz(t2.Value, ""), d2.Value, DataRow)
+									TextFormatted = Text2.TextFormat2(Utilities.nz(t2.Value, ""), d2.Value, DataRow)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(DependentPoint, Text2.p)
 										If DisplayTextBoxes Then
@@ -2073,7 +2073,7 @@ Public Class DrawCurve
 
 								If DisplayText Then
 									If (t1.HasValue Or Text1.HasText) And Text1.Align <> Draw.Align.None Then
-										TextFormatted = Text1.TextFormat2(Utilities.Strings.nz(t1.Value, ""), d1.Value, DataRow)
+										TextFormatted = Text1.TextFormat2(Utilities.nz(t1.Value, ""), d1.Value, DataRow)
 										If TextFormatted <> "" Then
 											AnchorPoint = New PointF((PrevDependentPoint.X + DependentPoint.X) / 2, PrevDependentPoint.Y)
 											AnchorPoint = Draw.PointsAdd(AnchorPoint, Text1.p)
@@ -2095,20 +2095,20 @@ Public Class DrawCurve
 								PrevDependentPoint.Y = DependentAxis.ScaleValue(d1.Value) + sy
 								If sp.HasValue Then
 									DependentPoint.X = PrimaryAxis.ScaleValue(p.Value - DrawArea.OffsetValue + sp.Value)
-									DependentPoint.Y = DependentAxis.ScaleValue(Utilities.Strings.nz(d2.Value, d1.Value)) + sy
+									DependentPoint.Y = DependentAxis.ScaleValue(Utilities.nz(d2.Value, d1.Value)) + sy
 								Else
 									DependentPoint.X = PrimaryAxis.ScaleValue(p.Value - DrawArea.OffsetValue)
-									DependentPoint.Y = DependentAxis.ScaleValue(Utilities.Strings.nz(d2.Value, d1.Value)) + sy
+									DependentPoint.Y = DependentAxis.ScaleValue(Utilities.nz(d2.Value, d1.Value)) + sy
 								End If
 							Else
 								PrevDependentPoint.Y = PrimaryAxis.ScaleValue(p.Value - DrawArea.OffsetValue)
 								PrevDependentPoint.X = DependentAxis.ScaleValue(d1.Value) + sx
 								If sp.HasValue Then
 									DependentPoint.Y = PrimaryAxis.ScaleValue(p.Value - DrawArea.OffsetValue + sp.Value)
-									DependentPoint.X = DependentAxis.ScaleValue(Utilities.Strings.nz(d2.Value, d1.Value)) + sx
+									DependentPoint.X = DependentAxis.ScaleValue(Utilities.nz(d2.Value, d1.Value)) + sx
 								Else
 									DependentPoint.Y = PrimaryAxis.ScaleValue(p.Value - DrawArea.OffsetValue)
-									DependentPoint.X = DependentAxis.ScaleValue(Utilities.Strings.nz(d2.Value, d1.Value)) + sx
+									DependentPoint.X = DependentAxis.ScaleValue(Utilities.nz(d2.Value, d1.Value)) + sx
 								End If
 							End If
 
@@ -2133,7 +2133,7 @@ Public Class DrawCurve
 
 							If DisplayText Then
 								If (t1.HasValue Or Text1.HasText) And Text1.Align <> Draw.Align.None Then
-									TextFormatted = Text1.TextFormat2(Utilities.Strings.nz(t1.Value, ""), d1.Value, Nothing)
+									TextFormatted = Text1.TextFormat2(Utilities.nz(t1.Value, ""), d1.Value, Nothing)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(PrevDependentPoint, Text1.p)
 										If SaveExtents Then
@@ -2147,7 +2147,7 @@ Public Class DrawCurve
 								End If
 
 								If (t2.HasValue Or Text2.HasText) And Text2.Align <> Draw.Align.None Then
-									TextFormatted = Text2.TextFormat2(Utilities.Strings.nz(t2.Value, ""), d2.Value, Nothing)
+									TextFormatted = Text2.TextFormat2(Utilities.nz(t2.Value, ""), d2.Value, Nothing)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(PrevDependentPoint, Text2.p)
 										If SaveExtents Then
@@ -2161,7 +2161,7 @@ Public Class DrawCurve
 								End If
 
 								If (t3.HasValue Or Text3.HasText) And Text3.Align <> Draw.Align.None Then
-									TextFormatted = Text3.TextFormat2(Utilities.Strings.nz(t3.Value, ""), d3.Value, Nothing)
+									TextFormatted = Text3.TextFormat2(Utilities.nz(t3.Value, ""), d3.Value, Nothing)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(PrevDependentPoint, Text3.p)
 										If SaveExtents Then
@@ -2175,7 +2175,7 @@ Public Class DrawCurve
 								End If
 
 								If (t4.HasValue Or Text4.HasText) And Text4.Align <> Draw.Align.None Then
-									TextFormatted = Text4.TextFormat2(Utilities.Strings.nz(t4.Value, ""), d4.Value, Nothing)
+									TextFormatted = Text4.TextFormat2(Utilities.nz(t4.Value, ""), d4.Value, Nothing)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(PrevDependentPoint, Text4.p)
 										If SaveExtents Then
@@ -2304,7 +2304,7 @@ Public Class DrawCurve
 								End If
 
 								If t1.HasValue And Text1.Align <> Draw.Align.None Then
-									TextFormatted = Text1.TextFormat2(Utilities.Strings.nz(t1.Value, ""), Nothing, Nothing)
+									TextFormatted = Text1.TextFormat2(Utilities.nz(t1.Value, ""), Nothing, Nothing)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(DependentPoint, Text1.p)
 										If SaveExtents Then
@@ -2317,7 +2317,7 @@ Public Class DrawCurve
 								End If
 
 								If t2.HasValue And Text2.Align <> Draw.Align.None Then
-									TextFormatted = Text2.TextFormat2(Utilities.Strings.nz(t2.Value, ""), Nothing, Nothing)
+									TextFormatted = Text2.TextFormat2(Utilities.nz(t2.Value, ""), Nothing, Nothing)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(DependentPoint, Text2.p)
 										If SaveExtents Then
@@ -2330,7 +2330,7 @@ Public Class DrawCurve
 								End If
 
 								If t3.HasValue And Text3.Align <> Draw.Align.None Then
-									TextFormatted = Text3.TextFormat2(Utilities.Strings.nz(t3.Value, ""), Nothing, Nothing)
+									TextFormatted = Text3.TextFormat2(Utilities.nz(t3.Value, ""), Nothing, Nothing)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(DependentPoint, Text3.p)
 										If SaveExtents Then
@@ -2343,7 +2343,7 @@ Public Class DrawCurve
 								End If
 
 								If t4.HasValue And Text4.Align <> Draw.Align.None Then
-									TextFormatted = Text4.TextFormat2(Utilities.Strings.nz(t4.Value, ""), Nothing, Nothing)
+									TextFormatted = Text4.TextFormat2(Utilities.nz(t4.Value, ""), Nothing, Nothing)
 									If TextFormatted <> "" Then
 										AnchorPoint = Draw.PointsAdd(DependentPoint, Text4.p)
 										If SaveExtents Then

@@ -74,12 +74,12 @@ Public Class ReportTableReference
 			Me.RRow = RRow
 			' Each step assigns in turn, so a failure partway (such as a column name not in the
 			' row's table) leaves the earlier properties loaded and the later ones unchanged.
-			ReportId = Utilities.Strings.nz(RRow("ReportId"), Guid.Empty)
-			ReportTableId = Utilities.Strings.nz(RRow("ReportTableId"), Guid.Empty)
-			TableId = Utilities.Strings.nz(RRow("TableId"), Guid.Empty)
-			sTableId = Utilities.Strings.nz(RRow("sTableId"), Guid.Empty)
-			Sequence = Utilities.Strings.nz(RRow("Sequence"), -999)
-			Active = Utilities.Strings.nz(RRow("Active"), False)
+			ReportId = Utilities.nz(RRow("ReportId"), Guid.Empty)
+			ReportTableId = Utilities.nz(RRow("ReportTableId"), Guid.Empty)
+			TableId = Utilities.nz(RRow("TableId"), Guid.Empty)
+			sTableId = Utilities.nz(RRow("sTableId"), Guid.Empty)
+			Sequence = Utilities.nz(RRow("Sequence"), -999)
+			Active = Utilities.nz(RRow("Active"), False)
 		Catch ex As Exception
 			MsgBox(ex.ToString)
 		End Try
@@ -91,13 +91,13 @@ Public Class ReportTableReference
 	''' </summary>
 	Public Sub UpdateReferenceRow()
 		Try
-			RRow("ReportId") = Utilities.Strings.nulv(ReportId, Guid.Empty)
-			RRow("ReportTableId") = Utilities.Strings.nulv(ReportTableId, Guid.Empty)
-			RRow("TableId") = Utilities.Strings.nulv(TableId, Guid.Empty)
-			RRow("sTableId") = Utilities.Strings.nulv(sTableId, Guid.Empty)
+			RRow("ReportId") = Utilities.nulv(ReportId, Guid.Empty)
+			RRow("ReportTableId") = Utilities.nulv(ReportTableId, Guid.Empty)
+			RRow("TableId") = Utilities.nulv(TableId, Guid.Empty)
+			RRow("sTableId") = Utilities.nulv(sTableId, Guid.Empty)
 			' This uses the same fallbacks as LoadReference, so keep the two in step when changing
 			' a default.
-			RRow("Sequence") = Utilities.Strings.nulv(Sequence, -999)
+			RRow("Sequence") = Utilities.nulv(Sequence, -999)
 			RRow("Active") = Active
 		Catch ex As Exception
 			MsgBox(ex.ToString)

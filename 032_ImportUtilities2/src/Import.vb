@@ -90,7 +90,7 @@ Public Class Import
             Me.DBFormats = DBFormats
             ConnectSystem = Sys.ConnectSystem
             ConnectImport = Sys.ConnectImport
-            Filename = FileName
+            Me.Filename = FileName
             Me.Type = Type
             Me.ParentForm = ParentForm
         Catch ex As Exception

@@ -25,25 +25,24 @@ public class DBService : IDBService
     public DataSet GetDS3(string DBShort, string Token, string SQL, ref string ErrMessage)
         => CheckToken(DBShort, Token, ref ErrMessage) ? GetDS(DBShort, "", "", SQL, ref ErrMessage) : null;
 
-    public bool PutDS(string DBShort, string Username, string Password, WireDataSet DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity)
+    public bool PutDS(string DBShort, string Username, string Password, DataSetParam DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity)
     {
         int[] ids = null;
-        Console.Error.WriteLine("DEBUG " + (DS == null ? "null" : DS.Tables.Count + " " + string.Join(",", DS.Tables.Cast<DataTable>().Select(t => t.TableName + ":" + t.Rows.Count))));
-        var ok = Run(DBShort, ref ErrMessage, c => { ids = Write(c, DS, SQLUpdate); return true; });
+        var ok = Run(DBShort, ref ErrMessage, c => { ids = Write(c, DS?.DataSet, SQLUpdate); return true; });
         if (ids != null && ids.Length > 0) ReturnIdentity = ids;
         return ok;
     }
 
-    public bool PutDS2(string DBShort, string Username, string Password, string UserId, WireDataSet DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity)
+    public bool PutDS2(string DBShort, string Username, string Password, string UserId, DataSetParam DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity)
         => PutDS(DBShort, Username, Password, DS, SQLUpdate, ref ErrMessage, ref ReturnIdentity);
 
-    public bool PutDS3(string DBShort, string Username, string Password, string UserId, WireDataSet DS, ref string ErrMessage)
+    public bool PutDS3(string DBShort, string Username, string Password, string UserId, DataSetParam DS, ref string ErrMessage)
     {
         int[] ids = null;
         return PutDS(DBShort, Username, Password, DS, "", ref ErrMessage, ref ids);
     }
 
-    public bool PutDS4(string DBShort, string Token, WireDataSet DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity)
+    public bool PutDS4(string DBShort, string Token, DataSetParam DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity)
         => CheckToken(DBShort, Token, ref ErrMessage) && PutDS(DBShort, "", "", DS, SQLUpdate, ref ErrMessage, ref ReturnIdentity);
 
     public object ExecuteSQL(string DBShort, string Username, string Password, string SQL, ref string ErrMessage)

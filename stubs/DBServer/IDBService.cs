@@ -22,19 +22,19 @@ public interface IDBService
 
     [OperationContract(Action = "http://tempuri.org/PutDS")]
     [return: XmlElement("PutDSResult")]
-    bool PutDS(string DBShort, string Username, string Password, WireDataSet DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity);
+    bool PutDS(string DBShort, string Username, string Password, DataSetParam DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity);
 
     [OperationContract(Action = "http://tempuri.org/PutDS2")]
     [return: XmlElement("PutDS2Result")]
-    bool PutDS2(string DBShort, string Username, string Password, string UserId, WireDataSet DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity);
+    bool PutDS2(string DBShort, string Username, string Password, string UserId, DataSetParam DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity);
 
     [OperationContract(Action = "http://tempuri.org/PutDS3")]
     [return: XmlElement("PutDS3Result")]
-    bool PutDS3(string DBShort, string Username, string Password, string UserId, WireDataSet DS, ref string ErrMessage);
+    bool PutDS3(string DBShort, string Username, string Password, string UserId, DataSetParam DS, ref string ErrMessage);
 
     [OperationContract(Action = "http://tempuri.org/PutDS4")]
     [return: XmlElement("PutDS4Result")]
-    bool PutDS4(string DBShort, string Token, WireDataSet DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity);
+    bool PutDS4(string DBShort, string Token, DataSetParam DS, string SQLUpdate, ref string ErrMessage, ref int[] ReturnIdentity);
 
     [OperationContract(Action = "http://tempuri.org/ExecuteSQL")]
     [return: XmlElement("ExecuteSQLResult")]

@@ -3,7 +3,6 @@
 // names (mscorlib) in msdata:DataType, which the program's client on .NET Framework/Mono can load.
 using System.Data;
 using System.Xml;
-using System.Xml.Linq;
 using System.Xml.Schema;
 using System.Xml.Serialization;
 
@@ -16,15 +15,7 @@ public class WireDataSet : DataSet, IXmlSerializable
 
     XmlSchema IXmlSerializable.GetSchema() => null;
 
-    void IXmlSerializable.ReadXml(XmlReader reader)
-    {
-        // The wrapper element holds the schema and the diffgram, as the client writes them.
-        var wrapper = (XElement)XNode.ReadFrom(reader);
-        var schema = wrapper.Element(XName.Get("schema", "http://www.w3.org/2001/XMLSchema"));
-        var diffgram = wrapper.Element(XName.Get("diffgram", "urn:schemas-microsoft-com:xml-diffgram-v1"));
-        if (schema != null) ReadXmlSchema(schema.CreateReader());
-        if (diffgram != null) ReadXml(diffgram.CreateReader(), XmlReadMode.DiffGram);
-    }
+    void IXmlSerializable.ReadXml(XmlReader reader) => throw new NotSupportedException();
 
     void IXmlSerializable.WriteXml(XmlWriter writer)
     {

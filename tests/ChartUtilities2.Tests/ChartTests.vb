@@ -108,7 +108,7 @@ Public Class ChartTests
         Add(store, "ChartPageSizes", "PageSizeId", pageSizeId, "PageSize", "A4", "PageWidth", 210, "PageHeight", 297)
         Add(store, "ChartBlocks", "BlockId", BlockId, "DBFormat", "", "BlockName", "Block", "Sequence", 1)
         Add(store, "ChartBlockReferences", "ChartId", ChartId, "BlockId", BlockId, "Active", True, "Sequence", 1)
-        Add(store, "ChartAreas", "AreaId", AreaId, "BlockId", BlockId, "Area", "Area 01", "Sequence", 1)
+        Add(store, "ChartAreas", "AreaId", AreaId, "BlockId", BlockId, "Area", "Area 01", "Sequence", 1, "EnableOutline", False)
         Add(store, "ChartAreaReferences", "ChartId", ChartId, "AreaId", AreaId, "Visible", True, "Sequence", 1)
         Add(store, "ChartTables", "TableId", TableId, "BlockId", BlockId, "Table", "Points", "SQL", "SELECT * FROM Points")
         Add(store, "ChartTableReferences", "ChartId", ChartId, "TableId", TableId, "Active", True)

@@ -24,7 +24,6 @@ Public Module MessageBoxes
                             ' Mono's message box draws its text itself and keeps it in a field.
                             Dim text = form.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                             Shown.Add(If(text Is Nothing, form.Text, CStr(text.GetValue(form))))
-                            IO.File.AppendAllText("/tmp/msgbox.txt", Shown.Last() & vbLf)
                         End SyncLock
                         form.BeginInvoke(New Action(AddressOf form.Close))
                     Next

@@ -156,6 +156,23 @@ Public Class FormatTests
     End Sub
 
     <Fact>
+    Public Sub AgsGroupsBecomeTables()
+        Dim FileName = WriteFile("site.ags",
+            """GROUP"",""PROJ""", """HEADING"",""PROJ_ID"",""PROJ_NAME""", """UNIT"","""",""""", """TYPE"",""ID"",""X""",
+            """DATA"",""P1"",""Harbour, east""", "",
+            """GROUP"",""LOCA""", """HEADING"",""LOCA_ID"",""LOCA_NATE""", """UNIT"","""",""m""", """TYPE"",""ID"",""2DP""",
+            """DATA"",""B1"",""1000.50""", """DATA"",""B2"",""1001.25""")
+        Dim Import As New Import(New SystemUtilities2.sysDefinition, New List(Of DBFormat), FileName, Import.ImportType.AGSImport, Nothing)
+        Import.DBFormat1 = Import.FileFormat.AgsFile40
+        Import.LoadData()
+        Assert.Equal("Harbour, east", Import.DSet1.Tables("PROJ").Rows(0)("PROJ_NAME"))
+        Dim Loca As DataTable = Import.DSet1.Tables("LOCA")
+        Assert.Equal(2, Loca.Rows.Count)
+        Assert.Equal("1001.25", Loca.Rows(1)("LOCA_NATE"))
+        Assert.Empty(MessageBoxes.Shown)
+    End Sub
+
+    <Fact>
     Public Sub StancodeFileGivesTheSampleItsPointAndMeasurements()
         Dim FileName = WriteFile("sample.json",
             "{""SubmitSampleRequest"": {""sampleId"": ""0b6f2a8e-4c1d-4e55-9a51-3f1c2d7e8a90"", ""observationFacilityId"": ""P100;B7;2;1.5;2.5"",",

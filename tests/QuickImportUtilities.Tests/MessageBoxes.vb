@@ -1,5 +1,8 @@
 Imports System.Windows.Forms
 
+' The boxes of one test must not be counted in another's.
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The parts report their errors in message boxes. A test would wait for ever on one, so this
 ''' notes each one shown (its text) and closes it; a test then asserts that none was shown.

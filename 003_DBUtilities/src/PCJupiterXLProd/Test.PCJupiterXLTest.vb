@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Xml.Serialization
 
-Namespace PCJupiterXLTest
+Namespace PCJupiterXLProd
     
     ''' <summary>
     ''' Request body that pairs an action string with the air-analysis record it applies to. The XML
@@ -94,76 +94,6 @@ Namespace PCJupiterXLTest
         End Sub
     End Class
     
-    '''<remarks/>
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9037.0"),  _
-     System.Xml.Serialization.XmlTypeAttribute(Namespace:="http://ws.pcjupiterxl/"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
-    Public Class getWRRSupply
-        Inherits Object
-        Implements System.ComponentModel.INotifyPropertyChanged
-        
-        ''' <summary>
-        ''' Integer is a value type, so an unset plantID is still written as 0 rather than left out
-        ''' of the request.
-        ''' </summary>
-        Private plantIDField As Integer
-        
-        '''<remarks/>
-        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
-        Public Property plantID() As Integer
-            Get
-                Return Me.plantIDField
-            End Get
-            Set
-                Me.plantIDField = value
-                Me.RaisePropertyChanged("plantID")
-            End Set
-        End Property
-        
-        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
-        
-        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
-            RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
-        End Sub
-    End Class
     
-    '''<remarks/>
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9037.0"),  _
-     System.Xml.Serialization.XmlTypeAttribute(Namespace:="http://ws.pcjupiterxl/"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
-    Public Class getWRRSupplyResponse
-        Inherits Object
-        Implements System.ComponentModel.INotifyPropertyChanged
-        
-        ''' <summary>
-        ''' The property carries a 1 suffix, but its attribute maps it to the element named
-        ''' getWRRSupplyResponse, so renaming the property leaves the XML unchanged.
-        ''' </summary>
-        Private getWRRSupplyResponse1Field As responseAll
-        
-        '''<remarks/>
-        <System.Xml.Serialization.XmlElementAttribute("getWRRSupplyResponse", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
-        Public Property getWRRSupplyResponse1() As responseAll
-            Get
-                Return Me.getWRRSupplyResponse1Field
-            End Get
-            Set
-                Me.getWRRSupplyResponse1Field = value
-                ' Listeners receive the property name here, not the XML element name, so the two
-                ' must not be confused when binding.
-                Me.RaisePropertyChanged("getWRRSupplyResponse1")
-            End Set
-        End Property
-        
-        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
-        
-        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
-            RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
-        End Sub
-    End Class
     
 End Namespace

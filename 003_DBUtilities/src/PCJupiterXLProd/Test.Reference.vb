@@ -6,7 +6,7 @@ Imports System.ComponentModel
 Imports System.Diagnostics
 Imports System.Xml.Serialization
 
-Namespace PCJupiterXLTest
+Namespace PCJupiterXLProd
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9037.0"),  _
      System.SerializableAttribute(),  _

@@ -8,8 +8,8 @@ Imports System.ServiceModel
 Namespace PCJupiterXLProd
     
     Partial Public Class PCJupiterXLClient
-        Inherits System.ServiceModel.ClientBase(Of JupiterUtilities3.PCJupiterXLProd.PCJupiterXL)
-        Implements JupiterUtilities3.PCJupiterXLProd.PCJupiterXL
+        Inherits System.ServiceModel.ClientBase(Of DBUtilities.PCJupiterXLProd.PCJupiterXL)
+        Implements DBUtilities.PCJupiterXLProd.PCJupiterXL
         
         ''' <summary>
         ''' Task form of the plant intake batch call. It returns the whole
