@@ -33,7 +33,7 @@ Public Class AnalysisGroup
             _Display = Value
         End Set
     End Property
-    Dim AnalysisGroupDataSet
+    Public AnalysisGroupDataSet
     Public DataRow As DataRow
     Public AnalysisMedium As AnalysisMedium
     Public AnalysisGroupParameters As New List(Of AnalysisGroupParameter)

@@ -17,6 +17,8 @@ Public Class AnalysisMedium
   Public _Active As Boolean
   Public PointDataSet As PointDataSet
   Public Index As Integer
+  ' Number of samples to take of this medium in one planning (Project.UpdateAnalysisPlanningSampling).
+  Public ns As Integer
 
   Public Property MediumId As Integer
     Get
