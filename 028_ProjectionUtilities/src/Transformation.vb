@@ -40,7 +40,7 @@ Public Class Transformation
         End Try
     End Sub
 
-    Public Function Transform(InEpsg As Integer, XIn As Double, YIn As Double, ZIn As Double, ByRef XOut As Double, ByRef YOut As Double, ByRef ZOut As Double, Optional ByRef ErrMessage As String = "") As Boolean
+    Public Function Transform(InEpsg As Integer, XIn As Double, YIn As Double, ZIn As Double, ByRef XOut As Double, ByRef YOut As Double, Optional ByRef ZOut As Double = 0, Optional ByRef ErrMessage As String = "") As Boolean
         Try
             ErrMessage = ""
             If IsNothing(OutProjection) Then
