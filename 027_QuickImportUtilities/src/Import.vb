@@ -1,5 +1,7 @@
 Option Compare Text
 
+Imports Utilities.Strings
+
 ''' <summary>
 ''' One quick import: a row of the Imports table and the column mappings (ImportColumns) under it.
 ''' </summary>

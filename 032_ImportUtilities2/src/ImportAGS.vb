@@ -2,6 +2,7 @@ Option Compare Text
 
 Imports System.IO
 Imports System.Text
+Imports Utilities
 Imports MetaDataUtilities2
 
 ''' <summary>

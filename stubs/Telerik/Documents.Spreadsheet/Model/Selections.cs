@@ -147,6 +147,11 @@ namespace Telerik.Windows.Documents.Spreadsheet.Model
         {
             column.Width = width.InCharacters;
         }
+
+        public void SetHidden(bool hidden)
+        {
+            if (hidden) column.Hide(); else column.Unhide();
+        }
     }
 
     public class RowSelection : SelectionBase

@@ -152,6 +152,9 @@ namespace Telerik.Windows.Documents.Spreadsheet.Model
         }
 
         public ColumnSelection this[int columnIndex] => new ColumnSelection(sheet.Column(columnIndex + 1));
+
+        /// <summary>Columns up to the last one in use (0 for an empty sheet), as the importers loop over them.</summary>
+        public int Count => sheet.LastColumnUsed()?.ColumnNumber() ?? 0;
     }
 
     public class Rows
@@ -164,5 +167,8 @@ namespace Telerik.Windows.Documents.Spreadsheet.Model
         }
 
         public RowSelection this[int rowIndex] => new RowSelection(sheet.Row(rowIndex + 1));
+
+        /// <summary>Rows up to the last one in use (0 for an empty sheet).</summary>
+        public int Count => sheet.LastRowUsed()?.RowNumber() ?? 0;
     }
 }
