@@ -267,11 +267,11 @@ Public Class dbSet
     ''' message into the ErrMessage field.
     ''' </summary>
     Public Function Save() As Boolean
-        Save(ErrMessage, Nothing, Nothing)
+        Return Save(ErrMessage, Nothing, Nothing)
     End Function
 
     Public Function Save(ByRef ErrMessage As String) As Boolean
-        Save(ErrMessage, Nothing, Nothing)
+        Return Save(ErrMessage, Nothing, Nothing)
     End Function
 
     Public Function Save(ByRef ErrMessage As String, ByRef ReturnIdentity() As Integer, Optional ByVal LogFile As LogFile = Nothing) As Boolean

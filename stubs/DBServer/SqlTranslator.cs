@@ -3,6 +3,7 @@
 //   SELECT [DISTINCT] TOP n ...      -> SELECT [DISTINCT] ... LIMIT n   (outermost select)
 //   {guid} '{guid}' {guid {guid}}    -> 'guid' (lower case, as the stand-in stores Guid columns)
 //   #MM/dd/yyyy [HH:mm[:ss]]#         -> 'yyyy-MM-dd HH:mm:ss' (as the stand-in stores dates)
+//   Tbl.Table, Tbl.Group ...          -> Tbl.[Table], Tbl.[Group] (keywords as qualified column names)
 //   Nz(), Now(), NEWID(), GETDATE()   -> functions registered on the connection
 using System.Globalization;
 using System.Text.RegularExpressions;
@@ -15,9 +16,12 @@ public static class SqlTranslator
     static readonly Regex DateLiteral = new(@"#(\d{1,2})/(\d{1,2})/(\d{4})(?:\s+(\d{1,2}):(\d{2})(?::(\d{2}))?)?#");
     static readonly Regex Top = new(@"^(\s*select\s+(?:distinct\s+)?)top\s+(\d+)\s+", RegexOptions.IgnoreCase);
 
+    static readonly Regex QualifiedKeyword = new(@"(?<=[A-Za-z_\]]\.)(Table|Group|Order|Index|Default|Check|Key|Values|Unique|References|Primary|Constraint|Transaction)\b", RegexOptions.IgnoreCase);
+
     public static string Translate(string sql)
     {
         if (string.IsNullOrEmpty(sql)) return sql;
+        sql = QualifiedKeyword.Replace(sql, "[$1]");
         sql = GuidLiteral.Replace(sql, m =>
         {
             var g = m.Groups[1].Success ? m.Groups[1].Value : m.Groups[2].Success ? m.Groups[2].Value : m.Groups[3].Success ? m.Groups[3].Value : m.Groups[4].Value;
