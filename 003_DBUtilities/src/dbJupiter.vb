@@ -92,7 +92,7 @@ Partial Public Module dbJupiter
             Dim Datotekst As String
             Dim Datoen As DateTime
             Dim c, r As Integer
-            Dim Jupiter As JupiterWrite = QUABETRO.GetJupiterServiceProd12(Username, Password, ErrMessage)
+            Dim Jupiter As JupiterWrite = DMP.GetJupiterServiceProd12(Username, Password, ErrMessage)
             ' On a cache miss Data is still Nothing at this point. The caller then gets Nothing
             ' plus whatever ErrMessage the service factory set.
             If Jupiter Is Nothing Then Return Data
@@ -234,7 +234,7 @@ Partial Public Module dbJupiter
             Dim Datotekst As String
             Dim Datoen As DateTime
             Dim c, r As Integer
-            Dim Jupiter As JupiterWriteTest12.JupiterWrite = QUABETRO.GetJupiterServiceTest12(Username, Password, ErrMessage)
+            Dim Jupiter As JupiterWriteTest12.JupiterWrite = DMP.GetJupiterServiceTest12(Username, Password, ErrMessage)
             ' Here the service is fetched before the cache check. If no service can be obtained,
             ' Nothing is returned even when a cached copy exists.
             If Jupiter Is Nothing Then Return Data

@@ -8,12 +8,6 @@ Imports LogUtilities
 Partial Public Class dbJupiter3
 
 
-  ''' <summary>
-  ''' Must be set before either Read function is called. Its column set decides which fields are
-  ''' filled, and the rows passed in must carry the same column names, since each Item lookup uses
-  ''' the name checked here.
-  ''' </summary>
-  Public DataTable As DataTable
 
 #Region " Read functions"
 

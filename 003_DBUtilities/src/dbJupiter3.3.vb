@@ -11,10 +11,7 @@ Imports System.Data.SqlClient
 
 Partial Public Class dbJupiter3
 
-    Public DBUsername As String
-    Public DBPassword As String
 
-    Public TableName As String
 
     Private Function GetJAction(ByVal DataRow As DataRow) As String
         ' Maps the row state to the service action code. Unchanged and Detached rows give an empty
@@ -342,41 +339,5 @@ Partial Public Class dbJupiter3
             MsgBox(ex.ToString)
         End Try
     End Sub
-
-    Public Function LocalityplantRead(ByVal DataRow As DataRow) As PCJupiterXLProd.localityplant
-        Dim Rec As New PCJupiterXLProd.localityplant
-        Try
-            Dim rv As DataRowVersion
-            ' Deleted rows expose only their Original values, so those are mapped for a delete
-            ' request.
-            If DataRow.RowState = DataRowState.Deleted Then rv = DataRowVersion.Original Else rv = DataRowVersion.Current
-
-            If DataTable.Columns.Contains("GUID_LOCALITY") AndAlso Not IsDBNull(DataRow("GUID_LOCALITY", rv)) Then Rec.guidLocality = DataRow("GUID_LOCALITY", rv).ToString
-            If DataTable.Columns.Contains("LOCALITYID") AndAlso Not IsDBNull(DataRow("LOCALITYID", rv)) Then
-                Rec.localityid = CLng(DataRow("LOCALITYID", rv))
-                Rec.localityidSpecified = True
-            End If
-            If DataTable.Columns.Contains("GUID") AndAlso Not IsDBNull(DataRow("GUID", rv)) Then Rec.guid = DataRow("GUID", rv).ToString
-            If DataTable.Columns.Contains("GUID_DRWPLANT") AndAlso Not IsDBNull(DataRow("GUID_DRWPLANT", rv)) Then Rec.guidDrwplant = DataRow("GUID_DRWPLANT", rv).ToString
-            If DataTable.Columns.Contains("PLANTID") AndAlso Not IsDBNull(DataRow("PLANTID", rv)) Then
-                Rec.plantid = CLng(DataRow("PLANTID", rv))
-                Rec.plantidSpecified = True
-            End If
-            If DataTable.Columns.Contains("INSERTDATE") AndAlso Not IsDBNull(DataRow("INSERTDATE", rv)) Then
-                Rec.insertdate = DataRow("INSERTDATE", rv)
-                Rec.insertdateSpecified = True
-            End If
-            If DataTable.Columns.Contains("UPDATEDATE") AndAlso Not IsDBNull(DataRow("UPDATEDATE", rv)) Then
-                Rec.updatedate = DataRow("UPDATEDATE", rv)
-                Rec.updatedateSpecified = True
-            End If
-            If DataTable.Columns.Contains("INSERTUSER") AndAlso Not IsDBNull(DataRow("INSERTUSER", rv)) Then Rec.insertuser = Trim(DataRow("INSERTUSER", rv))
-            If DataTable.Columns.Contains("UPDATEUSER") AndAlso Not IsDBNull(DataRow("UPDATEUSER", rv)) Then Rec.updateuser = Trim(DataRow("UPDATEUSER", rv))
-
-            Return Rec
-        Catch ex As Exception
-            Return Nothing
-        End Try
-    End Function
 
 End Class

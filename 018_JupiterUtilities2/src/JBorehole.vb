@@ -635,8 +635,8 @@ Public Class JBorehole
             If BoreholeNo = "" Then Return False
 
             If UseTestServices Then
-                Dim jupiterReadClient As New JupiterUtilities2.JupiterReadTest12.JupiterReadClient()
-                Dim tempReports As JupiterUtilities2.JupiterReadTest12.watlevel() = jupiterReadClient.getWatlevel(BoreholeNo)
+                Dim jupiterReadClient As New DBUtilities.JupiterReadTest12.JupiterReadClient()
+                Dim tempReports As DBUtilities.JupiterReadTest12.watlevel() = jupiterReadClient.getWatlevel(BoreholeNo)
                 ' When the service returns Nothing, Watlevels keeps what it held before.
                 If Not IsNothing(tempReports) Then
                     ReDim Watlevels(tempReports.Length - 1)
@@ -648,8 +648,8 @@ Public Class JBorehole
                     Next
                 End If
             Else
-                Dim jupiterReadClient As New JupiterUtilities2.JupiterRead12.JupiterReadClient()
-                Dim tempReports As JupiterUtilities2.JupiterRead12.watlevel() = jupiterReadClient.getWatlevel(BoreholeNo)
+                Dim jupiterReadClient As New DBUtilities.JupiterRead12.JupiterReadClient()
+                Dim tempReports As DBUtilities.JupiterRead12.watlevel() = jupiterReadClient.getWatlevel(BoreholeNo)
                 If Not IsNothing(tempReports) Then
                     ReDim Watlevels(tempReports.Length - 1)
                     For i = 0 To tempReports.Length - 1

@@ -292,6 +292,130 @@ Namespace PCJupiterXLProd
         
         <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
          System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function frequencymodificationCUD(ByVal request As frequencymodificationCUDRequest) As frequencymodificationCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function frequencymodificationCUDAsync(ByVal request As frequencymodificationCUDRequest) As System.Threading.Tasks.Task(Of frequencymodificationCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwairanalysisCUD(ByVal request As grwairanalysisCUDRequest) As grwairanalysisCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwairanalysisCUDAsync(ByVal request As grwairanalysisCUDRequest) As System.Threading.Tasks.Task(Of grwairanalysisCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwairsampledocCUD(ByVal request As grwairsampledocCUDRequest) As grwairsampledocCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwairsampledocCUDAsync(ByVal request As grwairsampledocCUDRequest) As System.Threading.Tasks.Task(Of grwairsampledocCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwairsampleremarkCUD(ByVal request As grwairsampleremarkCUDRequest) As grwairsampleremarkCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwairsampleremarkCUDAsync(ByVal request As grwairsampleremarkCUDRequest) As System.Threading.Tasks.Task(Of grwairsampleremarkCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwchemanalysisCUD(ByVal request As grwchemanalysisCUDRequest) As grwchemanalysisCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwchemanalysisCUDAsync(ByVal request As grwchemanalysisCUDRequest) As System.Threading.Tasks.Task(Of grwchemanalysisCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwchemsampledocCUD(ByVal request As grwchemsampledocCUDRequest) As grwchemsampledocCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwchemsampledocCUDAsync(ByVal request As grwchemsampledocCUDRequest) As System.Threading.Tasks.Task(Of grwchemsampledocCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwsampleremarkCUD(ByVal request As grwsampleremarkCUDRequest) As grwsampleremarkCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwsampleremarkCUDAsync(ByVal request As grwsampleremarkCUDRequest) As System.Threading.Tasks.Task(Of grwsampleremarkCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwsoilanalysisCUD(ByVal request As grwsoilanalysisCUDRequest) As grwsoilanalysisCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwsoilanalysisCUDAsync(ByVal request As grwsoilanalysisCUDRequest) As System.Threading.Tasks.Task(Of grwsoilanalysisCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwsoilsampledocCUD(ByVal request As grwsoilsampledocCUDRequest) As grwsoilsampledocCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwsoilsampledocCUDAsync(ByVal request As grwsoilsampledocCUDRequest) As System.Threading.Tasks.Task(Of grwsoilsampledocCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwsoilsampleremarkCUD(ByVal request As grwsoilsampleremarkCUDRequest) As grwsoilsampleremarkCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function grwsoilsampleremarkCUDAsync(ByVal request As grwsoilsampleremarkCUDRequest) As System.Threading.Tasks.Task(Of grwsoilsampleremarkCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function injunctionmeasureCUD(ByVal request As injunctionmeasureCUDRequest) As injunctionmeasureCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function injunctionmeasureCUDAsync(ByVal request As injunctionmeasureCUDRequest) As System.Threading.Tasks.Task(Of injunctionmeasureCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function intakecatchmentCUD(ByVal request As intakecatchmentCUDRequest) As intakecatchmentCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function intakecatchmentCUDAsync(ByVal request As intakecatchmentCUDRequest) As System.Threading.Tasks.Task(Of intakecatchmentCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function localityborholeCUD(ByVal request As localityborholeCUDRequest) As localityborholeCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function localityborholeCUDAsync(ByVal request As localityborholeCUDRequest) As System.Threading.Tasks.Task(Of localityborholeCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function localitygeotechdocCUD(ByVal request As localitygeotechdocCUDRequest) As localitygeotechdocCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function localitygeotechdocCUDAsync(ByVal request As localitygeotechdocCUDRequest) As System.Threading.Tasks.Task(Of localitygeotechdocCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function localitysamplesiteCUD(ByVal request As localitysamplesiteCUDRequest) As localitysamplesiteCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function localitysamplesiteCUDAsync(ByVal request As localitysamplesiteCUDRequest) As System.Threading.Tasks.Task(Of localitysamplesiteCUDResponse1)
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
+        Function measuringstationCUD(ByVal request As measuringstationCUDRequest) As measuringstationCUDResponse1
+        
+        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
+         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
         Function measuringstationCUDAsync(ByVal request As measuringstationCUDRequest) As System.Threading.Tasks.Task(Of measuringstationCUDResponse1)
         
         <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
@@ -761,130 +885,6 @@ Namespace PCJupiterXLProd
         <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
          System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
         Function userPriviledgesAsync(ByVal request As userPriviledgesRequest) As System.Threading.Tasks.Task(Of userPriviledgesResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function frequencymodificationCUD(ByVal request As frequencymodificationCUDRequest) As frequencymodificationCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function frequencymodificationCUDAsync(ByVal request As frequencymodificationCUDRequest) As System.Threading.Tasks.Task(Of frequencymodificationCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwairanalysisCUD(ByVal request As grwairanalysisCUDRequest) As grwairanalysisCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwairanalysisCUDAsync(ByVal request As grwairanalysisCUDRequest) As System.Threading.Tasks.Task(Of grwairanalysisCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwairsampledocCUD(ByVal request As grwairsampledocCUDRequest) As grwairsampledocCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwairsampledocCUDAsync(ByVal request As grwairsampledocCUDRequest) As System.Threading.Tasks.Task(Of grwairsampledocCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwairsampleremarkCUD(ByVal request As grwairsampleremarkCUDRequest) As grwairsampleremarkCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwairsampleremarkCUDAsync(ByVal request As grwairsampleremarkCUDRequest) As System.Threading.Tasks.Task(Of grwairsampleremarkCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwchemanalysisCUD(ByVal request As grwchemanalysisCUDRequest) As grwchemanalysisCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwchemanalysisCUDAsync(ByVal request As grwchemanalysisCUDRequest) As System.Threading.Tasks.Task(Of grwchemanalysisCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwchemsampledocCUD(ByVal request As grwchemsampledocCUDRequest) As grwchemsampledocCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwchemsampledocCUDAsync(ByVal request As grwchemsampledocCUDRequest) As System.Threading.Tasks.Task(Of grwchemsampledocCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwsampleremarkCUD(ByVal request As grwsampleremarkCUDRequest) As grwsampleremarkCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwsampleremarkCUDAsync(ByVal request As grwsampleremarkCUDRequest) As System.Threading.Tasks.Task(Of grwsampleremarkCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwsoilanalysisCUD(ByVal request As grwsoilanalysisCUDRequest) As grwsoilanalysisCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwsoilanalysisCUDAsync(ByVal request As grwsoilanalysisCUDRequest) As System.Threading.Tasks.Task(Of grwsoilanalysisCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwsoilsampledocCUD(ByVal request As grwsoilsampledocCUDRequest) As grwsoilsampledocCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwsoilsampledocCUDAsync(ByVal request As grwsoilsampledocCUDRequest) As System.Threading.Tasks.Task(Of grwsoilsampledocCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwsoilsampleremarkCUD(ByVal request As grwsoilsampleremarkCUDRequest) As grwsoilsampleremarkCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function grwsoilsampleremarkCUDAsync(ByVal request As grwsoilsampleremarkCUDRequest) As System.Threading.Tasks.Task(Of grwsoilsampleremarkCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function injunctionmeasureCUD(ByVal request As injunctionmeasureCUDRequest) As injunctionmeasureCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function injunctionmeasureCUDAsync(ByVal request As injunctionmeasureCUDRequest) As System.Threading.Tasks.Task(Of injunctionmeasureCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function intakecatchmentCUD(ByVal request As intakecatchmentCUDRequest) As intakecatchmentCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function intakecatchmentCUDAsync(ByVal request As intakecatchmentCUDRequest) As System.Threading.Tasks.Task(Of intakecatchmentCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function localityborholeCUD(ByVal request As localityborholeCUDRequest) As localityborholeCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function localityborholeCUDAsync(ByVal request As localityborholeCUDRequest) As System.Threading.Tasks.Task(Of localityborholeCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function localitygeotechdocCUD(ByVal request As localitygeotechdocCUDRequest) As localitygeotechdocCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function localitygeotechdocCUDAsync(ByVal request As localitygeotechdocCUDRequest) As System.Threading.Tasks.Task(Of localitygeotechdocCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function localitysamplesiteCUD(ByVal request As localitysamplesiteCUDRequest) As localitysamplesiteCUDResponse1
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function localitysamplesiteCUDAsync(ByVal request As localitysamplesiteCUDRequest) As System.Threading.Tasks.Task(Of localitysamplesiteCUDResponse1)
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="", ReplyAction:="*"),  _
-         System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=true)>  _
-        Function measuringstationCUD(ByVal request As measuringstationCUDRequest) As measuringstationCUDResponse1
     End Interface
     
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
@@ -2272,6 +2272,646 @@ Namespace PCJupiterXLProd
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="drwplantintakeCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
     Partial Public Class drwplantintakeCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="frequencymodificationCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class frequencymodificationCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("frequencymodificationRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public frequencymodificationRequest As frequencymodificationRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal frequencymodificationRequest As frequencymodificationRequest())
+            MyBase.New
+            Me.frequencymodificationRequest = frequencymodificationRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="frequencymodificationCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class frequencymodificationCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwairanalysisCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwairanalysisCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("grwairanalysisRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public grwairanalysisRequest As grwairanalysisRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal grwairanalysisRequest As grwairanalysisRequest())
+            MyBase.New
+            Me.grwairanalysisRequest = grwairanalysisRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwairanalysisCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwairanalysisCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwairsampledocCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwairsampledocCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("grwairsampledocRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public grwairsampledocRequest As grwairsampledocRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal grwairsampledocRequest As grwairsampledocRequest())
+            MyBase.New
+            Me.grwairsampledocRequest = grwairsampledocRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwairsampledocCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwairsampledocCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwairsampleremarkCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwairsampleremarkCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("grwairsampleremarkRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public grwairsampleremarkRequest As grwairsampleremarkRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal grwairsampleremarkRequest As grwairsampleremarkRequest())
+            MyBase.New
+            Me.grwairsampleremarkRequest = grwairsampleremarkRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwairsampleremarkCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwairsampleremarkCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwchemanalysisCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwchemanalysisCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("grwchemanalysisRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public grwchemanalysisRequest As grwchemanalysisRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal grwchemanalysisRequest As grwchemanalysisRequest())
+            MyBase.New
+            Me.grwchemanalysisRequest = grwchemanalysisRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwchemanalysisCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwchemanalysisCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwchemsampledocCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwchemsampledocCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("grwchemsampledocRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public grwchemsampledocRequest As grwchemsampledocRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal grwchemsampledocRequest As grwchemsampledocRequest())
+            MyBase.New
+            Me.grwchemsampledocRequest = grwchemsampledocRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwchemsampledocCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwchemsampledocCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsampleremarkCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwsampleremarkCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("grwsampleremarkRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public grwsampleremarkRequest As grwsampleremarkRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal grwsampleremarkRequest As grwsampleremarkRequest())
+            MyBase.New
+            Me.grwsampleremarkRequest = grwsampleremarkRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsampleremarkCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwsampleremarkCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsoilanalysisCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwsoilanalysisCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("grwsoilanalysisRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public grwsoilanalysisRequest As grwsoilanalysisRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal grwsoilanalysisRequest As grwsoilanalysisRequest())
+            MyBase.New
+            Me.grwsoilanalysisRequest = grwsoilanalysisRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsoilanalysisCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwsoilanalysisCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsoilsampledocCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwsoilsampledocCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("grwsoilsampledocRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public grwsoilsampledocRequest As grwsoilsampledocRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal grwsoilsampledocRequest As grwsoilsampledocRequest())
+            MyBase.New
+            Me.grwsoilsampledocRequest = grwsoilsampledocRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsoilsampledocCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwsoilsampledocCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsoilsampleremarkCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwsoilsampleremarkCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("grwsoilsampleremarkRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public grwsoilsampleremarkRequest As grwsoilsampleremarkRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal grwsoilsampleremarkRequest As grwsoilsampleremarkRequest())
+            MyBase.New
+            Me.grwsoilsampleremarkRequest = grwsoilsampleremarkRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsoilsampleremarkCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class grwsoilsampleremarkCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="injunctionmeasureCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class injunctionmeasureCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("injunctionmeasureRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public injunctionmeasureRequest As injunctionmeasureRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal injunctionmeasureRequest As injunctionmeasureRequest())
+            MyBase.New
+            Me.injunctionmeasureRequest = injunctionmeasureRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="injunctionmeasureCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class injunctionmeasureCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="intakecatchmentCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class intakecatchmentCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("intakecatchmentRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public intakecatchmentRequest As intakecatchmentRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal intakecatchmentRequest As intakecatchmentRequest())
+            MyBase.New
+            Me.intakecatchmentRequest = intakecatchmentRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="intakecatchmentCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class intakecatchmentCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="localityborholeCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class localityborholeCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("localityborholeRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public localityborholeRequest As localityborholeRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal localityborholeRequest As localityborholeRequest())
+            MyBase.New
+            Me.localityborholeRequest = localityborholeRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="localityborholeCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class localityborholeCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="localitygeotechdocCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class localitygeotechdocCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("localitygeotechdocRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public localitygeotechdocRequest As localitygeotechdocRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal localitygeotechdocRequest As localitygeotechdocRequest())
+            MyBase.New
+            Me.localitygeotechdocRequest = localitygeotechdocRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="localitygeotechdocCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class localitygeotechdocCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="localitysamplesiteCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class localitysamplesiteCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("localitysamplesiteRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public localitysamplesiteRequest As localitysamplesiteRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal localitysamplesiteRequest As localitysamplesiteRequest())
+            MyBase.New
+            Me.localitysamplesiteRequest = localitysamplesiteRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="localitysamplesiteCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class localitysamplesiteCUDResponse1
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
+        Public totalResponse As responseAll
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal totalResponse As responseAll)
+            MyBase.New
+            Me.totalResponse = totalResponse
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="measuringstationCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class measuringstationCUDRequest
+        
+        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
+         System.Xml.Serialization.XmlElementAttribute("measuringstationRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
+        Public measuringstationRequest As measuringstationRequest()
+        
+        Public Sub New()
+            MyBase.New
+        End Sub
+        
+        Public Sub New(ByVal measuringstationRequest As measuringstationRequest())
+            MyBase.New
+            Me.measuringstationRequest = measuringstationRequest
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
+     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
+     System.ServiceModel.MessageContractAttribute(WrapperName:="measuringstationCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
+    Partial Public Class measuringstationCUDResponse1
         
         <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
          System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
@@ -4633,1116 +5273,11 @@ Namespace PCJupiterXLProd
             Me.userPriviledgesResponse = userPriviledgesResponse
         End Sub
     End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="frequencymodificationCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class frequencymodificationCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public frequencymodificationRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal frequencymodificationRequest As String)
-            MyBase.New
-            Me.frequencymodificationRequest = frequencymodificationRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="frequencymodificationCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class frequencymodificationCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwairanalysisCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwairanalysisCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public grwairanalysisRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal grwairanalysisRequest As String)
-            MyBase.New
-            Me.grwairanalysisRequest = grwairanalysisRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwairanalysisCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwairanalysisCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwairsampledocCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwairsampledocCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public grwairsampledocRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal grwairsampledocRequest As String)
-            MyBase.New
-            Me.grwairsampledocRequest = grwairsampledocRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwairsampledocCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwairsampledocCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwairsampleremarkCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwairsampleremarkCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public grwairsampleremarkRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal grwairsampleremarkRequest As String)
-            MyBase.New
-            Me.grwairsampleremarkRequest = grwairsampleremarkRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwairsampleremarkCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwairsampleremarkCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwchemanalysisCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwchemanalysisCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public grwchemanalysisRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal grwchemanalysisRequest As String)
-            MyBase.New
-            Me.grwchemanalysisRequest = grwchemanalysisRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwchemanalysisCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwchemanalysisCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwchemsampledocCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwchemsampledocCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public grwchemsampledocRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal grwchemsampledocRequest As String)
-            MyBase.New
-            Me.grwchemsampledocRequest = grwchemsampledocRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwchemsampledocCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwchemsampledocCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsampleremarkCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwsampleremarkCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public grwsampleremarkRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal grwsampleremarkRequest As String)
-            MyBase.New
-            Me.grwsampleremarkRequest = grwsampleremarkRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsampleremarkCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwsampleremarkCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsoilanalysisCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwsoilanalysisCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public grwsoilanalysisRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal grwsoilanalysisRequest As String)
-            MyBase.New
-            Me.grwsoilanalysisRequest = grwsoilanalysisRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsoilanalysisCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwsoilanalysisCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsoilsampledocCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwsoilsampledocCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public grwsoilsampledocRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal grwsoilsampledocRequest As String)
-            MyBase.New
-            Me.grwsoilsampledocRequest = grwsoilsampledocRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsoilsampledocCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwsoilsampledocCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsoilsampleremarkCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwsoilsampleremarkCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public grwsoilsampleremarkRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal grwsoilsampleremarkRequest As String)
-            MyBase.New
-            Me.grwsoilsampleremarkRequest = grwsoilsampleremarkRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="grwsoilsampleremarkCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class grwsoilsampleremarkCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="injunctionmeasureCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class injunctionmeasureCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public injunctionmeasureRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal injunctionmeasureRequest As String)
-            MyBase.New
-            Me.injunctionmeasureRequest = injunctionmeasureRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="injunctionmeasureCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class injunctionmeasureCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="intakecatchmentCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class intakecatchmentCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public intakecatchmentRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal intakecatchmentRequest As String)
-            MyBase.New
-            Me.intakecatchmentRequest = intakecatchmentRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="intakecatchmentCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class intakecatchmentCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="localityborholeCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class localityborholeCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public localityborholeRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal localityborholeRequest As String)
-            MyBase.New
-            Me.localityborholeRequest = localityborholeRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="localityborholeCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class localityborholeCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="localitygeotechdocCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class localitygeotechdocCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public localitygeotechdocRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal localitygeotechdocRequest As String)
-            MyBase.New
-            Me.localitygeotechdocRequest = localitygeotechdocRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="localitygeotechdocCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class localitygeotechdocCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="localitysamplesiteCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class localitysamplesiteCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public localitysamplesiteRequest As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal localitysamplesiteRequest As String)
-            MyBase.New
-            Me.localitysamplesiteRequest = localitysamplesiteRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="localitysamplesiteCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class localitysamplesiteCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="measuringstationCUD", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class measuringstationCUDRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute("measuringstationRequest", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public measuringstationRequest As measuringstationRequest()
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal measuringstationRequest As measuringstationRequest())
-            MyBase.New
-            Me.measuringstationRequest = measuringstationRequest
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="measuringstationCUDResponse", WrapperNamespace:="http://ws.pcjupiterxl/", IsWrapped:=true)>  _
-    Partial Public Class measuringstationCUDResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://ws.pcjupiterxl/", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public totalResponse As responseAll
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal totalResponse As responseAll)
-            MyBase.New
-            Me.totalResponse = totalResponse
-        End Sub
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class abandgroutRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class abandparamRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class analysesRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class biostraRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class boredocRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class boreholeInjunctionRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class boreholeRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class borhdiamRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class borhremaRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class casingRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class catchpermRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class chrostraRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class climstraRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class deposenvRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class dischargRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class dispensationRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class drwfirmRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class drwfirmrefRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class drwplantRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class fossilsRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class geotechnicsRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class gravpackRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class groutRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class grwairsampleRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class grwchemsampleRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class grwsoilsampleRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class intakeRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class lithsampRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class lithstraRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class localityRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class localityplantRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class measuringstationRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class outtakeRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class plantInjunctionRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class plantdocRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class pltairsampleRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class pltairsampledocRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class pltairsampleremarkRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class pltchemanalysisRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class pltchemsampledocRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class poiairanalysisRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class poiairsampledocRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class poiairsampleremarkRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class poisoilanalysisRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class poisoilsampledocRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class poisoilsampleremarkRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class poiwateranalysisRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class poiwatersampleRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class poiwatersampledocRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class projectphaseRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class samplesiteRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class screenRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class substancefrequencyRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class treatmentplantRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class watlevelRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class watlevmpRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class watlevroundRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class wrrcatchmentRequest
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
-    Partial Public Class wrrsupplyRequest
-    End Class
+End Namespace
+Namespace PCJupiterXLProd
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")>  _
+    Public Interface PCJupiterXLChannel
+        Inherits PCJupiterXL, System.ServiceModel.IClientChannel
+    End Interface
 End Namespace
