@@ -133,7 +133,7 @@ Partial Public Class FormData
 
     End Sub
 
-    Private Sub RadGrid_ViewCellFormatting(sender As Object, e As CellFormattingEventArgs) Handles RadGrid.ViewCellFormatting
+    Private Sub RadGrid_ViewCellFormatting(sender As Object, e As Telerik.WinControls.UI.CellFormattingEventArgs) Handles RadGrid.ViewCellFormatting
         Try
             ' Read-only forms mark every data row header with "R." and clear its image.
             If Me.FormReadOnly = True Then

@@ -32,10 +32,10 @@ Partial Public Class FormData
     Dim TableName2 As String = ""
     Dim FilterText As String = ""
     Dim ActiveFilterOn As Boolean = False
-    Dim DataRows As New List(Of DataRow)
-    Dim ParentRows As New List(Of DataRow)
+    Public DataRows As New List(Of DataRow)
+    Public ParentRows As New List(Of DataRow)
     Dim DoAskIntakes As Boolean = True
-    Dim ShowGroupHeaders As Boolean = False
+    Public ShowGroupHeaders As Boolean = False
     ''' <summary>
     ''' The upper bound is 1000, so the array holds 1001 entries, indices 0 to 1000.
     ''' </summary>

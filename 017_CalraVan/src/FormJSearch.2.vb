@@ -85,6 +85,6 @@ Partial Public Class FormJSearch
     ''' <summary>
     ''' Starts as an empty string rather than Nothing.
     ''' </summary>
-    Dim SQL As String = ""
+    Public SQL As String = ""
 
 End Class

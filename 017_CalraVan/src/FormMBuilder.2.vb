@@ -33,14 +33,6 @@ Imports MBuilderUtilities
 Partial Public Class FormMBuilder
     Inherits Telerik.WinControls.UI.RadForm
 
-    Public Enum MBuilderDisplayType
-
-        [All]
-
-        [Simple]
-
-    End Enum
-
 
     Public DisplayType As MBuilderDisplayType = MBuilderDisplayType.Simple
 

@@ -416,8 +416,8 @@ Partial Public Class FormMain
 		' Pending paint messages are processed first, so the window appears before the shortcuts
 		' and maps load.
 		Application.DoEvents()
-		LoadDBShortcuts()
-		LoadMaps()
+		LoadDBShortcutList()
+		LoadMapList()
 	End Sub
 
 	Private Sub FormsCancelButton_Click(sender As Object, e As EventArgs) Handles FormsCancelButton.Click

@@ -12,19 +12,19 @@ Imports Telerik.Windows.Documents.Spreadsheet.Model
 Partial Public Class FormMain
     Inherits RadRibbonForm
 
-    Dim Abort As Boolean = False
+    Public Abort As Boolean = False
     ''' <summary>
     ''' These tables start empty rather than Nothing, so code can read their rows before they are
     ''' filled.
     ''' </summary>
     Dim DrawingTab As DataTable = New DataTable
     Dim DList As DataTable = New DataTable
-    Dim HScales As DataTable = New DataTable
-    Dim VScales As DataTable = New DataTable
-    Dim HorzMaGrid As DataTable = New DataTable
-    Dim HorzMiGrid As DataTable = New DataTable
-    Dim VertMaGrid As DataTable = New DataTable
-    Dim VertMiGrid As DataTable = New DataTable
+    Public HScales As DataTable = New DataTable
+    Public VScales As DataTable = New DataTable
+    Public HorzMaGrid As DataTable = New DataTable
+    Public HorzMiGrid As DataTable = New DataTable
+    Public VertMaGrid As DataTable = New DataTable
+    Public VertMiGrid As DataTable = New DataTable
     Dim ADists As DataTable = New DataTable
     Dim CGridRows As DataTable = New DataTable
     Dim CGridColumns As DataTable = New DataTable
@@ -32,9 +32,8 @@ Partial Public Class FormMain
     ''' <summary>
     ''' Starts as an empty list, not Nothing.
     ''' </summary>
-    Dim DrawList As New List(Of Draw)
+    Public DrawList As New List(Of Draw)
     Dim Loading As Boolean = True
-    Dim BS As BuildString = New BuildString()
 
     ''' <summary>
     ''' InitializeComponent must run first, because the control fields below stay Nothing until it

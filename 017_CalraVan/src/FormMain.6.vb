@@ -11,7 +11,7 @@ Partial Public Class FormMain
     Inherits Telerik.WinControls.UI.RadRibbonForm
 
 #Region " BuildString "
-    Private WithEvents BS As BuildString
+    Private WithEvents BS As BuildString = New BuildString()
     ''' <summary>
     ''' Drag-list messages go only to BS.dl and are not passed on to the base window procedure.
     ''' Every other message takes the normal path.

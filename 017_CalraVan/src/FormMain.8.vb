@@ -130,7 +130,7 @@ Partial Public Class FormMain
     ''' </summary>
     Public Sub LoadDbList(Optional DesignView As Boolean = False)
         Dim dt As New Data.DataTable
-        Dim dr As Data.DataRow
+        Dim dr As System.Data.DataRow
         Dim nodeSetup As New RadTreeNode
         Dim nodeDBFormat As New RadTreeNode
         Dim nodeShortCut As New RadTreeNode

@@ -20,13 +20,9 @@ Partial Public Class FormReport
     Private WithEvents PageSizesWindow As Telerik.WinControls.UI.Docking.ToolWindow
     Private WithEvents StylesWindow As Telerik.WinControls.UI.Docking.ToolWindow
 
-    Public Enum ReportDisplayType
-        Simple
-        Advanced
-    End Enum
     ' Report Document
     Private DisplayType As ReportDisplayType = ReportDisplayType.Simple
-    Private CurrentDRow As Data.DataRow
+    Private CurrentDRow As System.Data.DataRow
     Private SelectedNode As Telerik.WinControls.UI.RadTreeNode
     Private DisplayReport As Boolean = True
     ''' <summary>

@@ -14,11 +14,6 @@ Imports Utilities
 Partial Public Class FormSQLManager
     Inherits RadForm
 
-    Private Property DatabaseTreeView As Telerik.WinControls.UI.RadTreeView
-
-    Private Property JoinTreeView As Telerik.WinControls.UI.RadTreeView
-    Private Property ParameterWindow As Telerik.WinControls.UI.Docking.ToolWindow
-
     ''' <summary>
     ''' Adds one join node, then its nested left and right joins beneath it, and then leaf nodes for
     ''' the left and right tables. Called with a null parent for the root of the join tree.

@@ -40,7 +40,6 @@ Imports MailUtilities3
 Imports JupiterUtilities3
 Imports LogUtilities
 Imports Telerik.Windows.Documents.Spreadsheet.PropertySystem
-Imports telerik = Telerik.Windows.Documents.Spreadsheet.FormatProviders.OpenXml.Telerik
 Imports Telerik.WinControls.UI.Data.GridView
 Imports Telerik.Windows.Controls.Data.DataFilter
 Imports Telerik.Windows.Documents.Spreadsheet.Expressions.Functions

@@ -1,6 +1,5 @@
 Option Compare Text
 
-Imports telerik = Telerik.WinControls
 Imports Telerik.WinControls.Data
 Imports Telerik.WinControls.UI
 

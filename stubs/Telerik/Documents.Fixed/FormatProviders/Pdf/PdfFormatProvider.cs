@@ -1,6 +1,7 @@
 // Stands in for Telerik.Windows.Documents.Fixed.FormatProviders.Pdf.PdfFormatProvider: writes a
 // RadFixedDocument as a PDF file through PDFsharp, one PDF page per page, each the page's size
-// (96 device-independent units to the inch), with everything drawn on it in drawing order.
+// (96 device-independent units to the inch), with everything drawn on it in drawing order. Images
+// go in as PDFsharp embeds them (their own encoding), whatever ExportSettings.ImageQuality asks.
 using System.IO;
 using PdfSharp.Drawing;
 using PdfSharp.Pdf;
@@ -10,6 +11,8 @@ namespace Telerik.Windows.Documents.Fixed.FormatProviders.Pdf
 {
     public class PdfFormatProvider
     {
+        public Export.PdfExportSettings ExportSettings { get; set; } = new Export.PdfExportSettings();
+
         public void Export(RadFixedDocument document, Stream output)
         {
             using (var pdf = new PdfDocument())
@@ -32,5 +35,20 @@ namespace Telerik.Windows.Documents.Fixed.FormatProviders.Pdf
                 pdf.Save(output, false);
             }
         }
+    }
+}
+
+namespace Telerik.Windows.Documents.Fixed.FormatProviders.Pdf.Export
+{
+    public enum ImageQuality
+    {
+        Low = 50,
+        Medium = 75,
+        High = 100
+    }
+
+    public class PdfExportSettings
+    {
+        public ImageQuality ImageQuality { get; set; } = ImageQuality.High;
     }
 }

@@ -7,6 +7,9 @@ namespace Telerik.Windows.Documents.Fixed.Model.Data
     public interface IPosition
     {
         Matrix Matrix { get; }
+
+        // Moves what is drawn next by offsetX, offsetY in page units (after the transform so far).
+        void Translate(double offsetX, double offsetY);
     }
 
     public class MatrixPosition : IPosition
@@ -22,5 +25,12 @@ namespace Telerik.Windows.Documents.Fixed.Model.Data
         }
 
         public Matrix Matrix { get; private set; }
+
+        public void Translate(double offsetX, double offsetY)
+        {
+            var matrix = Matrix;
+            matrix.Translate(offsetX, offsetY);
+            Matrix = matrix;
+        }
     }
 }

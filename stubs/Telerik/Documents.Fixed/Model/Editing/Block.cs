@@ -17,6 +17,11 @@ namespace Telerik.Windows.Documents.Fixed.Model.Editing
             this.text.Append(text);
         }
 
+        public void Clear()
+        {
+            text.Clear();
+        }
+
         public Size Measure()
         {
             var font = TextProperties.FontOrDefault.ToXFont(TextProperties.FontSize);

@@ -72,6 +72,12 @@ namespace Telerik.Windows.Documents.Fixed.Model.Editing
             page.Content.Add(new ClipElement(clip));
         }
 
+        // The same with an outline (in page units) in place of the rectangle.
+        public void PushClipping(PathGeometry clip)
+        {
+            page.Content.Add(new ClipElement(clip.ToXGraphicsPath()));
+        }
+
         public void PopClipping()
         {
             page.Content.Add(new PopClipElement());

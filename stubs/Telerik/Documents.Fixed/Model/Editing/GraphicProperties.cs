@@ -22,6 +22,9 @@ namespace Telerik.Windows.Documents.Fixed.Model.Editing
 
         public double? MiterLimit { get; set; }
 
+        // Dash and gap lengths in turn, in multiples of the stroke thickness; null draws solid lines.
+        public System.Collections.Generic.IEnumerable<double> StrokeDashArray { get; set; }
+
         // What a shape drawn now is filled with, or null when it is not filled.
         internal XBrush CreateBrush()
         {
@@ -39,6 +42,11 @@ namespace Telerik.Windows.Documents.Fixed.Model.Editing
             pen.LineJoin = StrokeLineJoin == LineJoin.Round ? XLineJoin.Round
                 : StrokeLineJoin == LineJoin.Bevel ? XLineJoin.Bevel
                 : XLineJoin.Miter;
+            if (StrokeDashArray != null && System.Linq.Enumerable.Any(StrokeDashArray))
+            {
+                pen.DashStyle = XDashStyle.Custom;
+                pen.DashPattern = System.Linq.Enumerable.ToArray(StrokeDashArray);
+            }
             if (MiterLimit.HasValue)
             {
                 pen.MiterLimit = MiterLimit.Value;

@@ -111,16 +111,29 @@ namespace Telerik.Windows.Documents.Fixed.Model.Objects
     internal sealed class ClipElement : ContentElementBase
     {
         private readonly System.Windows.Rect clip;
+        private readonly XGraphicsPath path;
 
         internal ClipElement(System.Windows.Rect clip) : base(Matrix.Identity)
         {
             this.clip = clip;
         }
 
+        internal ClipElement(XGraphicsPath path) : base(Matrix.Identity)
+        {
+            this.path = path;
+        }
+
         internal override void Paint(XGraphics gfx, System.Collections.Generic.Stack<XGraphicsState> clips)
         {
             clips.Push(gfx.Save());
-            gfx.IntersectClip(new XRect(clip.X, clip.Y, clip.Width, clip.Height));
+            if (path != null)
+            {
+                gfx.IntersectClip(path);
+            }
+            else
+            {
+                gfx.IntersectClip(new XRect(clip.X, clip.Y, clip.Width, clip.Height));
+            }
         }
 
         protected override void PaintAtPosition(XGraphics gfx)
