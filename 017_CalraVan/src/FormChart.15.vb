@@ -179,7 +179,7 @@ Partial Public Class FormChart
                 .DefaultPageSettings.PaperSize = PS
             End With
             PrintDocument.DefaultPageSettings.PaperSize = PS
-            Chart.DrawMode = DrawModeDef.PREVIEW
+            Chart.DrawMode = DrawModeDef.PrintPreview
             PrintPreviewDialog.ShowDialog()
 
             ' The preview renders through PrintPage, which moves Chart.Page. This restores the
@@ -443,13 +443,13 @@ Partial Public Class FormChart
     End Sub
     Public Sub MoveRight()
         Dim Node As RadTreeNode
-        Chart.OverlayTool = OverlayToolType.Move
+        Chart.OverlayTool = OverlayToolType.Zoom
 
         Node = ChartTreeView.SelectedNode
         If TypeOf Node.Tag Is ChartSeries Then
             With CType(Node.Tag, ChartSeries)
-                .OverlayTool = OverlayToolType.Move
-                .ChartArea.OverlayTool = OverlayToolType.Move
+                .OverlayTool = OverlayToolType.Zoom
+                .ChartArea.OverlayTool = OverlayToolType.Zoom
                 ' Panning moves the view by half its width. For example, 0..100 becomes 50..150.
                 ' The Y range is reset to the area's full range. A span of zero, as after FitAll,
                 ' leaves the view unchanged.
@@ -466,13 +466,13 @@ Partial Public Class FormChart
 
     Public Sub MoveLeft()
         Dim Node As RadTreeNode
-        Chart.OverlayTool = OverlayToolType.Move
+        Chart.OverlayTool = OverlayToolType.Zoom
 
         Node = ChartTreeView.SelectedNode
         If TypeOf Node.Tag Is ChartSeries Then
             With CType(Node.Tag, ChartSeries)
-                .OverlayTool = OverlayToolType.Move
-                .ChartArea.OverlayTool = OverlayToolType.Move
+                .OverlayTool = OverlayToolType.Zoom
+                .ChartArea.OverlayTool = OverlayToolType.Zoom
                 ' This mirrors MoveRight with a negative step. For example, 50..150 becomes
                 ' 0..100.
                 Dim D As Double = -(.XMaxZoom - .XMinZoom) / 2
@@ -488,7 +488,7 @@ Partial Public Class FormChart
 
     Public Sub MoveUp()
         Dim Node As RadTreeNode
-        Chart.OverlayTool = OverlayToolType.Move
+        Chart.OverlayTool = OverlayToolType.Zoom
 
 
         Node = ChartTreeView.SelectedNode
@@ -497,8 +497,8 @@ Partial Public Class FormChart
         If Chart.Pages = 0 Then
             If TypeOf Node.Tag Is ChartSeries Then
                 With CType(Node.Tag, ChartSeries)
-                    .OverlayTool = OverlayToolType.Move
-                    .ChartArea.OverlayTool = OverlayToolType.Move
+                    .OverlayTool = OverlayToolType.Zoom
+                    .ChartArea.OverlayTool = OverlayToolType.Zoom
                     Dim D As Double = (.YMaxZoom - .YMinZoom) / 2
                     If D = 0 Then Exit Sub
                     .YMinZoom = .YMinZoom + D
@@ -508,10 +508,10 @@ Partial Public Class FormChart
             End If
         Else
             If TypeOf Node.Tag Is ChartSeries Then
-                If CType(Node.Tag, ChartSeries).SplitSeries = SplitSeriesType.None Then
+                If CType(Node.Tag, ChartSeries).SplitSeries = SplitSeriesType.NoSplit Then
                     With CType(Node.Tag, ChartSeries)
-                        .OverlayTool = OverlayToolType.Move
-                        .ChartArea.OverlayTool = OverlayToolType.Move
+                        .OverlayTool = OverlayToolType.Zoom
+                        .ChartArea.OverlayTool = OverlayToolType.Zoom
                         Dim D As Double = (.YMaxZoom - .YMinZoom) / 2
                         If D = 0 Then Exit Sub
                         .YMinZoom = .YMinZoom + D
@@ -535,14 +535,14 @@ Partial Public Class FormChart
 
     Public Sub MoveDown()
         Dim Node As RadTreeNode
-        Chart.OverlayTool = OverlayToolType.Move
+        Chart.OverlayTool = OverlayToolType.Zoom
 
         Node = ChartTreeView.SelectedNode
         If Chart.Pages = 0 Then
             If TypeOf Node.Tag Is ChartSeries Then
                 With CType(Node.Tag, ChartSeries)
-                    .OverlayTool = OverlayToolType.Move
-                    .ChartArea.OverlayTool = OverlayToolType.Move
+                    .OverlayTool = OverlayToolType.Zoom
+                    .ChartArea.OverlayTool = OverlayToolType.Zoom
                     Dim D As Double = -(.YMaxZoom - .YMinZoom) / 2
                     If D = 0 Then Exit Sub
                     .YMinZoom = .YMinZoom + D
@@ -552,10 +552,10 @@ Partial Public Class FormChart
             End If
         Else
             If TypeOf Node.Tag Is ChartSeries Then
-                If CType(Node.Tag, ChartSeries).SplitSeries = SplitSeriesType.None Then
+                If CType(Node.Tag, ChartSeries).SplitSeries = SplitSeriesType.NoSplit Then
                     With CType(Node.Tag, ChartSeries)
-                        .OverlayTool = OverlayToolType.Move
-                        .ChartArea.OverlayTool = OverlayToolType.Move
+                        .OverlayTool = OverlayToolType.Zoom
+                        .ChartArea.OverlayTool = OverlayToolType.Zoom
                         Dim D As Double = -(.YMaxZoom - .YMinZoom) / 2
                         If D = 0 Then Exit Sub
                         .YMinZoom = .YMinZoom + D

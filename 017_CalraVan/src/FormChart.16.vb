@@ -149,11 +149,11 @@ AreaSeriesFound:
     End Sub
 
     Private Sub SplitInSeriesMenuItem_Click(sender As Object, e As System.EventArgs) Handles SplitInSeriesMenuItem.Click
-        SetSplit(Chart.SplitSeriesType.SplitInSeries, Nothing)
+        SetSplit(Chart.SplitSeriesType.SplitIntoSeries, Nothing)
     End Sub
 
     Private Sub SplitInAreasMenuItem_Click(sender As Object, e As System.EventArgs) Handles SplitInAreasMenuItem.Click
-        SetSplit(Chart.SplitSeriesType.ChartAreas, Nothing)
+        SetSplit(Chart.SplitSeriesType.SplitIntoAreas, Nothing)
     End Sub
 
     Private Sub NormalDistributionMenuItem_Click(sender As Object, e As System.EventArgs) Handles NormalDistributionMenuItem.Click

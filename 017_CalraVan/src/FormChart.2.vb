@@ -298,7 +298,7 @@ Partial Public Class FormChart
 			If IsNothing(Chart) Then
 				Exit Sub
 			End If
-			Chart.OverlayTool = ChartUtilities2.Chart.OverlayToolType.NoOverlay
+			Chart.OverlayTool = ChartUtilities2.Chart.OverlayToolType.None
 			Chart.AlignXAxes = DisplayOn
 			Chart.UpdateRow()
 			Chart.Save()
@@ -329,7 +329,7 @@ Partial Public Class FormChart
 			If IsNothing(Chart) Then
 				Exit Sub
 			End If
-			Chart.OverlayTool = ChartUtilities2.Chart.OverlayToolType.NoOverlay
+			Chart.OverlayTool = ChartUtilities2.Chart.OverlayToolType.None
 			Chart.AlignYAxes = DisplayOn
 			Chart.UpdateRow()
 			Chart.Save()

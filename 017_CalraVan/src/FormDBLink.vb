@@ -260,7 +260,7 @@ Public Class FormDBLink
                     Me.DBType.SelectedValue = DatabaseType.MS_Access_CalraVan_WebService Or
                     Me.DBType.SelectedValue = DatabaseType.Jupiter3_Local Or
                     Me.DBType.SelectedValue = DatabaseType.Jupiter3_Public Or
-                    Me.DBType.SelectedValue = DatabaseType.SQL_Server) Then
+                    Me.DBType.SelectedValue = DatabaseType.SQLServer) Then
                 MsgBox("Select Database Type", MsgBoxStyle.Critical)
                 Exit Sub
             End If
@@ -466,7 +466,7 @@ Public Class FormDBLink
                 If path = "" Then
                     Exit Sub
                 Else
-                    DB.DBFormat.MetaDB.CreateMSAccessLinkDatabase(DB.Connect, path, GlobalSettings.cFormMain, MetaDataUtilities2.metaDB.LoadContent.All)
+                    DB.DBFormat.MetaDB.CreateMSAccessLinkDatabase(DB.Connect, path, GlobalSettings.cFormMain, MetaDataUtilities2.metaDB.LoadContent.FullContent)
                 End If
                 Process.Start(path)
             Else

@@ -549,17 +549,17 @@ Partial Public Class FormData
 
             Tool.HasError = False
 
-            If Tool.ToolDataType = metaForm.ToolDataType.SingleRow Then
+            If Tool.ToolDataType = metaForm.ToolDataType.OnCurrentRow Then
 
                 Tool.Eval(Me, Results, DataRow, Message)
 
-            ElseIf Tool.ToolDataType = metaForm.ToolDataType.SingleSelectedRow Then
+            ElseIf Tool.ToolDataType = metaForm.ToolDataType.OnNoRow Then
 
                 ' A single selected row is evaluated the same way as a single row, using the
                 ' current grid row.
                 Tool.Eval(Me, Results, DataRow, Message)
 
-            ElseIf Tool.ToolDataType = metaForm.ToolDataType.AllSelectedRows Then
+            ElseIf Tool.ToolDataType = metaForm.ToolDataType.OnSelectedRows Then
 
                 cFormMain.ProgressBegin("Executing Tool", 0, DataRows.Count)
                 For Each DR In DataRows
@@ -572,7 +572,7 @@ Partial Public Class FormData
                 Next
                 cFormMain.ProgressEnd()
 
-            ElseIf Tool.ToolDataType = metaForm.ToolDataType.AllDataRows Then
+            ElseIf Tool.ToolDataType = metaForm.ToolDataType.OnAllRows Then
 
                 cFormMain.ProgressBegin("Executing Tool", 0, DTab.Rows.Count)
                 For Each DR In DTab.Rows
@@ -583,14 +583,14 @@ Partial Public Class FormData
                 Next
                 cFormMain.ProgressEnd()
 
-            ElseIf Tool.ToolDataType = metaForm.ToolDataType.PageId Then
+            ElseIf Tool.ToolDataType = metaForm.ToolDataType.OpenPage Then
                 ' Parameters(0) must hold a Guid string. Otherwise Guid.Parse throws, and the
                 ' message box below reports it.
                 PageOpen(Guid.Parse(CStr(Tool.Parameters(0).Value)))
-            ElseIf Tool.ToolDataType = metaForm.ToolDataType.PageIdDetail Then
+            ElseIf Tool.ToolDataType = metaForm.ToolDataType.OpenPageDetail Then
                 PageOpenDetail(Guid.Parse(CStr(Tool.Parameters(0).Value)))
 
-            ElseIf Tool.ToolDataType = metaForm.ToolDataType.Jupiter Then ' process jupiter files 
+            ElseIf Tool.ToolDataType = metaForm.ToolDataType.OpenJupiterPage Then ' process jupiter files 
                 JupiterPageOpen(Guid.Parse(CStr(Tool.Parameters(0).Value)))
             End If
 

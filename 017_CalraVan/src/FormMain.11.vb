@@ -230,7 +230,7 @@ Partial Public Class FormMain
         'Add DB
         Dim DB As DB = DBFormat.DBByDBConnect(dbMisc.ConnectPrepare(Filename))
         If IsNothing(DB) Then
-            DB = New DB(DBFormat, FindName(Filename), DB.DatabaseType.Access_Database, Filename)
+            DB = New DB(DBFormat, FindName(Filename), DB.DatabaseType.MSAccess, Filename)
             If DB.DBFormat.MetaDB.metaPages.Count > 0 Then
                 DB.DBPageId = DBFormat.MetaDB.metaPages(0).PageId
             End If

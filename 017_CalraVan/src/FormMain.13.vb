@@ -195,7 +195,7 @@ Partial Public Class FormMain
                     Not IsNothing(cFormData.DataRow) AndAlso Not IsDBNull(cFormData.DataRow("ProjectNo")) Then
                 Dim ProjectNo As String = cFormData.DataRow("ProjectNo")
                 _DB.DBShort = "CalraVan-" & ProjectNo
-                _DB.DBType = DB.DatabaseType.Access
+                _DB.DBType = DB.DatabaseType.MSAccess
                 _DB.DBConnect = sys.DbPath & "\CalraVan-" & ProjectNo & ".mdb"
                 _DB.DBFormat = DBFormats.Find(DBFormat.FindByDBFormat("CalraVan"))
 

@@ -52,17 +52,17 @@ Partial Public Class FormMain
         If IsNothing(cFormChart) OrElse cFormChart.IsDisposed Then Exit Sub
         ' ToggleStateChanged fires for the button turning off as well as on. Acting only on On
         ' means one switch within the group calls SetSplit once.
-        If ChartsNoSplitOptionButton.ToggleState = ToggleState.On And ChartsNoSplitOptionButton.Tag = "" Then cFormChart.SetSplit(Chart.SplitSeriesType.None, ChartsExtendedSplitCheckBox.Checked)
+        If ChartsNoSplitOptionButton.ToggleState = ToggleState.On And ChartsNoSplitOptionButton.Tag = "" Then cFormChart.SetSplit(Chart.SplitSeriesType.NoSplit, ChartsExtendedSplitCheckBox.Checked)
     End Sub
 
     Private Sub ChartSplitIntoSeriesButton_ToggleStateChanged(sender As Object, e As EventArgs) Handles ChartsSplitIntoSeriesOptionButton.ToggleStateChanged
         If IsNothing(cFormChart) OrElse cFormChart.IsDisposed Then Exit Sub
-        If ChartsSplitIntoSeriesOptionButton.ToggleState = ToggleState.On And ChartsSplitIntoSeriesOptionButton.Tag = "" Then cFormChart.SetSplit(Chart.SplitSeriesType.Series, ChartsExtendedSplitCheckBox.Checked)
+        If ChartsSplitIntoSeriesOptionButton.ToggleState = ToggleState.On And ChartsSplitIntoSeriesOptionButton.Tag = "" Then cFormChart.SetSplit(Chart.SplitSeriesType.SplitIntoSeries, ChartsExtendedSplitCheckBox.Checked)
     End Sub
 
     Private Sub ChartSplitIntoAreasButton_ToggleStateChanged(sender As Object, e As EventArgs) Handles ChartsSplitIntoAreasOptionButton.ToggleStateChanged
         If IsNothing(cFormChart) OrElse cFormChart.IsDisposed Then Exit Sub
-        If ChartsSplitIntoAreasOptionButton.ToggleState = ToggleState.On And ChartsSplitIntoAreasOptionButton.Tag = "" Then cFormChart.SetSplit(Chart.SplitSeriesType.Area, ChartsExtendedSplitCheckBox.Checked)
+        If ChartsSplitIntoAreasOptionButton.ToggleState = ToggleState.On And ChartsSplitIntoAreasOptionButton.Tag = "" Then cFormChart.SetSplit(Chart.SplitSeriesType.SplitIntoAreas, ChartsExtendedSplitCheckBox.Checked)
     End Sub
 
     Private Sub ChartsQuickAxis_Click(sender As Object, e As EventArgs) Handles ChartsQuickAxisButton.Click
@@ -83,11 +83,11 @@ Partial Public Class FormMain
         ' the three buttons is on, nothing is sent.
         If ChartsExtendedSplitCheckBox.Tag = "" Then
             If ChartsNoSplitOptionButton.ToggleState = Telerik.WinControls.Enumerations.ToggleState.On Then
-                cFormChart.SetSplit(Chart.SplitSeriesType.None, ChartsExtendedSplitCheckBox.Checked)
+                cFormChart.SetSplit(Chart.SplitSeriesType.NoSplit, ChartsExtendedSplitCheckBox.Checked)
             ElseIf ChartsSplitIntoSeriesOptionButton.ToggleState = Telerik.WinControls.Enumerations.ToggleState.On Then
-                cFormChart.SetSplit(Chart.SplitSeriesType.Series, ChartsExtendedSplitCheckBox.Checked)
+                cFormChart.SetSplit(Chart.SplitSeriesType.SplitIntoSeries, ChartsExtendedSplitCheckBox.Checked)
             ElseIf ChartsSplitIntoAreasOptionButton.ToggleState = Telerik.WinControls.Enumerations.ToggleState.On Then
-                cFormChart.SetSplit(Chart.SplitSeriesType.Area, ChartsExtendedSplitCheckBox.Checked)
+                cFormChart.SetSplit(Chart.SplitSeriesType.SplitIntoAreas, ChartsExtendedSplitCheckBox.Checked)
             End If
         End If
     End Sub

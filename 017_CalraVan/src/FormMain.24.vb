@@ -214,4 +214,23 @@ Partial Public Class FormMain
 
 #End Region
 
+#Region "Menu"
+
+    ''' <summary>
+    ''' Shows the advanced ribbon tabs (form and drawing design, queries, import and utilities) when
+    ''' Advanced is True and hides them otherwise; the other tabs always show.
+    ''' </summary>
+    Public Sub SetMenuDisplay(ByVal Advanced As Boolean)
+        Try
+            Dim Display As Telerik.WinControls.ElementVisibility = If(Advanced, Telerik.WinControls.ElementVisibility.Visible, Telerik.WinControls.ElementVisibility.Collapsed)
+            For Each Tab As RibbonTab In {FormsDesignTab, DrawDesignTab, QueriesTab, ImportTab, UtilitiesTab}
+                Tab.Visibility = Display
+            Next
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+#End Region
+
 End Class

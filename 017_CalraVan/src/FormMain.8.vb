@@ -224,14 +224,14 @@ Partial Public Class FormMain
                         If IsNothing(DBFormat.metaDB) Then
                             DBFormat.metaDB = New metaDB(sys.ConnectSystem, DBFormat.DBFormat)
                         End If
-                        DBFormat.DBList.Add(New DB(DBFormat, "dk.geus.jupiterV12", DB.DatabaseType.ManagedJupiter, "dk.geus.jupiterV12"))
+                        DBFormat.DBList.Add(New DB(DBFormat, "dk.geus.jupiterV12", DB.DatabaseType.JupiterWebService, "dk.geus.jupiterV12"))
                     End If
                     DB = DBFormat.DBList.Find(DB.FindByDBShort("dk.geus.jupiterV12.Test"))
                     If IsNothing(DB) Then
                         If IsNothing(DBFormat.metaDB) Then
                             DBFormat.metaDB = New metaDB(sys.ConnectSystem, DBFormat.DBFormat)
                         End If
-                        DBFormat.DBList.Add(New DB(DBFormat, "dk.geus.jupiterV12.Test", DB.DatabaseType.ManagedJupiter, "dk.geus.jupiterV12.Test"))
+                        DBFormat.DBList.Add(New DB(DBFormat, "dk.geus.jupiterV12.Test", DB.DatabaseType.JupiterWebService, "dk.geus.jupiterV12.Test"))
                     End If
                 End If
 
@@ -267,7 +267,7 @@ Partial Public Class FormMain
 
                             ' Database types not listed here get no image.
                             Select Case DB.DBType
-                                Case DB.DatabaseType.ManagedAccess
+                                Case DB.DatabaseType.MSAccess
                                     Dim FileName As String = DB.FileName
                                     Try
 
@@ -282,11 +282,11 @@ Partial Public Class FormMain
                                     End Try
 
                                     nodeShortCut.Image = My.Resources.Database
-                                Case DB.DatabaseType.ManagedSQLServer
+                                Case DB.DatabaseType.SQLServer
                                     nodeShortCut.Image = My.Resources.SQLServer
-                                Case DB.DatabaseType.ManagedWebServices
+                                Case DB.DatabaseType.WebService
                                     nodeShortCut.Image = My.Resources.WebService
-                                Case DB.DatabaseType.ManagedJupiter
+                                Case DB.DatabaseType.JupiterWebService
                                     nodeShortCut.Image = My.Resources.WebService
                             End Select
 

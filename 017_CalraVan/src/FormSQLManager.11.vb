@@ -23,7 +23,7 @@ Partial Public Class FormSQLManager
             ' MetaDBQuery keeps whatever type it had before.
             If DB.DBType = DB.DatabaseType.SQLServer Then
                 MetaDBQuery.Type = metaDBQuery.QueryType.UpdateSQLServer
-            ElseIf DB.DBType = DB.DatabaseType.Access Then
+            ElseIf DB.DBType = DB.DatabaseType.MSAccess Then
                 MetaDBQuery.Type = metaDBQuery.QueryType.UpdateAccess
             End If
 

@@ -27,7 +27,7 @@ Partial Public Class FormSQLManager
     Public Sub ScriptDropTrigger(Optional ByVal bColumnTriggers As Boolean = False)
         Try
             ' Any database type other than MSSQL or MySQL leaves MetaDBQuery.Type as it was.
-            If DB.DBType = MetaDataUtilities2.DB.DatabaseType.MSSQL Then
+            If DB.DBType = MetaDataUtilities2.DB.DatabaseType.SQLServer Then
                 MetaDBQuery.Type = MetaDataUtilities2.metaDBQuery.QueryType.MSSQLScriptDropTrigger
             ElseIf DB.DBType = MetaDataUtilities2.DB.DatabaseType.MySQL Then
                 MetaDBQuery.Type = MetaDataUtilities2.metaDBQuery.QueryType.MySQLScriptDropTrigger

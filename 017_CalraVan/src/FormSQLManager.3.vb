@@ -303,23 +303,23 @@ Partial Public Class FormSQLManager
     Public Sub SetQueryType(ByVal QueryType As metaDBQuery.QueryType)
         Try
             MetaDBQuery.Type = QueryType
-            If QueryType = metaDBQuery.QueryType.Select Then
+            If QueryType = metaDBQuery.QueryType.SelectQuery Then
                 SQLGrid.Columns("Value").IsVisible = False
                 SQLGrid.Columns("SortType").IsVisible = True
                 SQLGrid.Columns("SortOrder").IsVisible = True
                 SQLGrid.Columns("Output").IsVisible = True
-            ElseIf QueryType = metaDBQuery.QueryType.Delete Then
+            ElseIf QueryType = metaDBQuery.QueryType.DeleteQuery Then
                 SQLGrid.Columns("Value").IsVisible = False
                 SQLGrid.Columns("SortType").IsVisible = False
                 SQLGrid.Columns("SortOrder").IsVisible = False
                 SQLGrid.Columns("Output").IsVisible = False
-            ElseIf QueryType = metaDBQuery.QueryType.Insert Then
+            ElseIf QueryType = metaDBQuery.QueryType.AppendQuery Then
                 SQLGrid.Columns("Value").IsVisible = True
                 SQLGrid.Columns("GroupBy").IsVisible = False
                 SQLGrid.Columns("SortType").IsVisible = False
                 SQLGrid.Columns("SortOrder").IsVisible = False
                 SQLGrid.Columns("Output").IsVisible = False
-            ElseIf QueryType = metaDBQuery.QueryType.Update Then
+            ElseIf QueryType = metaDBQuery.QueryType.UpdateQuery Then
                 SQLGrid.Columns("Value").IsVisible = False
                 SQLGrid.Columns("GroupBy").IsVisible = False
                 SQLGrid.Columns("SortType").IsVisible = False

@@ -304,7 +304,7 @@ Partial Public Class FormSQLManager
                 Dim ConstraintNode As New Telerik.WinControls.UI.RadTreeNode
                 ConstraintNode.Text = MetaRelation.Relation
                 ' Types other than these three get no suffix.
-                If MetaRelation.Type = metaDBRelation.RelationType.ForeignKey Then ConstraintNode.Text += " [Foreign Key]" Else If MetaRelation.Type = metaDBRelation.RelationType.PrimaryKey Then ConstraintNode.Text += " [Primary Key]" Else If MetaRelation.Type = metaDBRelation.RelationType.UniqueKey Then ConstraintNode.Text += " [Unique Key]"
+                If MetaRelation.Type = metaDBRelation.RelationType.KeyForeign Then ConstraintNode.Text += " [Foreign Key]" Else If MetaRelation.Type = metaDBRelation.RelationType.KeyPrimary Then ConstraintNode.Text += " [Primary Key]" Else If MetaRelation.Type = metaDBRelation.RelationType.KeyUnique Then ConstraintNode.Text += " [Unique Key]"
                 ConstraintNode.Value = MetaRelation.Relation
                 ConstraintNode.Tag = MetaRelation
                 ConstraintNode.AllowDrop = False

@@ -551,7 +551,7 @@ Partial Public Class FormSQLManager
 
             ' Only Select, Insert, Alter and Create queries are run here; any other type goes
             ' straight to the metaDB status update.
-            If MetaDBQuery.Type = metaDBQuery.QueryType.Select Then
+            If MetaDBQuery.Type = metaDBQuery.QueryType.SelectQuery Then
 
                 'Select-statement ---------------------------------------------------------------------------------------------------------------
 
@@ -593,7 +593,7 @@ Partial Public Class FormSQLManager
                     DataWindow.Text = "Results"
                 End If
 
-            ElseIf MetaDBQuery.Type = metaDBQuery.QueryType.Insert Or metaDBQuery.Type = metaDBQuery.QueryType.Alter Or metaDBQuery.Type = metaDBQuery.QueryType.Create Then
+            ElseIf MetaDBQuery.Type = metaDBQuery.QueryType.AppendQuery Or metaDBQuery.Type = metaDBQuery.QueryType.Alter Or metaDBQuery.Type = metaDBQuery.QueryType.Create Then
 
                 'Insert- or Alter- or Create-statement-----------------------------------------------------------------------------------------
 
@@ -609,7 +609,7 @@ Partial Public Class FormSQLManager
                 ' format while IsChecking is set. The Finally block restores it under the same
                 ' condition, so it is switched back on even if a statement throws.
                 If IsChecking Then
-                    If DB.DBType = MetaDataUtilities2.DB.DatabaseType.Access Then
+                    If DB.DBType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                         If DB.DBFormat.DBFormat = "CalraVan" Then
                             SetHistory(False)
                         End If
@@ -707,7 +707,7 @@ Partial Public Class FormSQLManager
         Finally
 
             If IsChecking Then
-                If DB.DBType = MetaDataUtilities2.DB.DatabaseType.Access Then
+                If DB.DBType = MetaDataUtilities2.DB.DatabaseType.MSAccess Then
                     If DB.DBFormat.DBFormat = "CalraVan" Then
                         SetHistory(True)
                     End If

@@ -99,10 +99,10 @@ Public Class FormSearch
 
             metaDB.ClearStatus()
             MetaDBQuery = New metaDBQuery(metaDB)
-            MetaDBQuery.SQLCase = metaDBQuery.CaseType.Upper
-            MetaDBQuery.TableCase = metaDBQuery.CaseType.Lower
-            MetaDBQuery.ColumnCase = metaDBQuery.CaseType.Lower
-            MetaDBQuery.Format = metaDBQuery.FormatType.Default
+            MetaDBQuery.SQLCase = metaDBQuery.CaseType.UpperCase
+            MetaDBQuery.TableCase = metaDBQuery.CaseType.LowerCase
+            MetaDBQuery.ColumnCase = metaDBQuery.CaseType.LowerCase
+            MetaDBQuery.Format = metaDBQuery.FormatType.SingleLine
             MetaDBQuery.Connect = ConnectData
 
             Dim GroupByVal As Telerik.WinControls.UI.GridViewComboBoxColumn = SQLGrid.Columns("GroupBy")
