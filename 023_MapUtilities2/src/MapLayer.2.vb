@@ -8,7 +8,6 @@ Imports System.Drawing
 Imports MapUtilities2.GeometryUtilities
 Imports NetTopologySuite
 Imports NetTopologySuite.Geometries
-Imports GeoAPI.Geometries
 Imports SharpMap.Data
 
 Partial Public Class MapLayer
@@ -69,7 +68,7 @@ Partial Public Class MapLayer
                             ' Only rows whose EPSG differs from the layer's go through the
                             ' transformation.
                             If Epsg = Me.Epsg Then
-                                NewFeatureDataRow.Geometry = New Geometries.Point(NewFeatureDataRow(XColumn), NewFeatureDataRow(YColumn))
+                                NewFeatureDataRow.Geometry = New Geometries.Point(CDbl(NewFeatureDataRow(XColumn)), CDbl(NewFeatureDataRow(YColumn)))
                             Else
                                 Dim DX As Double, DY As Double
                                 ' If Transform returns False, the row keeps its source coordinates
@@ -77,7 +76,7 @@ Partial Public Class MapLayer
                                 If Transformation.Transform(Epsg, NewFeatureDataRow(XColumn), NewFeatureDataRow(YColumn), 0, DX, DY, 0, "") Then
                                     NewFeatureDataRow.Geometry = New Geometries.Point(DX, DY)
                                 Else
-                                    NewFeatureDataRow.Geometry = New Geometries.Point(NewFeatureDataRow(XColumn), NewFeatureDataRow(YColumn))
+                                    NewFeatureDataRow.Geometry = New Geometries.Point(CDbl(NewFeatureDataRow(XColumn)), CDbl(NewFeatureDataRow(YColumn)))
                                 End If
                             End If
                             FeatureDataTable.Rows.Add(NewFeatureDataRow)

@@ -1,7 +1,6 @@
 Option Compare Text
 
 Imports System.Data.OleDb
-Imports GeoAPI.Geometries
 Imports NetTopologySuite.Geometries
 Imports NetTopologySuite.IO
 Imports SharpMap
@@ -10,10 +9,6 @@ Imports SharpMap.Data
 
 Partial Public Class MapLayer
 
-    ''' <summary>
-    ''' Degrees to radians, pi / 180.
-    ''' </summary>
-    Public Const rad As Double = 0.0174532925199433
 
     Public Sub CreateCircleFeatureDataTable(DataTable As DataTable, Filter As String, XColumn As String, YColumn As String, Z1Column As String, Z2Column As String, Optional dr As Double = 10, Optional rw As Double = 1, Optional Scale As Double = 40)
 

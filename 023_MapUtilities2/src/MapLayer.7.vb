@@ -8,7 +8,6 @@ Imports SharpMap
 Imports System.IO.Path
 Imports System.Drawing.Drawing2D
 Imports SharpMap.Data
-Imports GeoAPI.Geometries
 Imports SharpMap.Layers
 Imports SharpMap.Rendering
 Imports SharpMap.Styles
@@ -177,7 +176,7 @@ Partial Public Class MapLayer
             LabelLayer.LabelFilter = New LabelCollisionDetection.LabelFilterMethod(AddressOf LabelCollisionDetection.ThoroughCollisionDetection)
             LabelLayer.Style.CollisionDetection = Not LabelAllowOverlap
             ' The label font is drawn 1.2 times the configured size, so 10 pt becomes 12 pt.
-            LabelLayer.Style.Font = New Font(LabelFont.FontFamily, LabelFont.Size * 1.2, LabelFont.Style)
+            LabelLayer.Style.Font = New Font(LabelFont.FontFamily, CSng(LabelFont.Size * 1.2), LabelFont.Style)
             LabelLayer.Style.ForeColor = LabelForeColor
             LabelLayer.Style.BackColor = New SolidBrush(LabelBackColor)
             Dim f As PointF = New PointF()

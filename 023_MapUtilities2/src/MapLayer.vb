@@ -892,7 +892,7 @@ Partial Public Class MapLayer
           FeatureDataRow.ItemArray = DataRow.ItemArray
           ' Under late binding the cell values are converted to Double here. A non-numeric value
           ' throws, and the outer Catch then reports it, leaving the layer without a VectorLayer.
-          FeatureDataRow.Geometry = New NetTopologySuite.Geometries.Point(FeatureDataRow(XColumn), FeatureDataRow(YColumn))
+          FeatureDataRow.Geometry = New NetTopologySuite.Geometries.Point(CDbl(FeatureDataRow(XColumn)), CDbl(FeatureDataRow(YColumn)))
           FeatureDataTable.Rows.Add(FeatureDataRow)
         End If
       Next
@@ -971,7 +971,7 @@ Partial Public Class MapLayer
         If Not IsDBNull(DataRow(XColumn)) And Not IsDBNull(DataRow(YColumn)) Then
           Dim FeatureDataRow As FeatureDataRow = FeatureDataTable.NewRow
           FeatureDataRow.ItemArray = DataRow.ItemArray
-          FeatureDataRow.Geometry = New NetTopologySuite.Geometries.Point(FeatureDataRow(XColumn), FeatureDataRow(YColumn))
+          FeatureDataRow.Geometry = New NetTopologySuite.Geometries.Point(CDbl(FeatureDataRow(XColumn)), CDbl(FeatureDataRow(YColumn)))
           FeatureDataTable.Rows.Add(FeatureDataRow)
         End If
       Next

@@ -36,6 +36,9 @@ namespace OSGeo.OGR
 
         public static int GetDriverCount() => Native.OGRGetDriverCount();
 
+        /// <summary>GDAL's last error message (CPLGetLastErrorMsg).</summary>
+        public static string LastErrorMessage() => Native.LastError();
+
         public static Driver GetDriver(int i)
         {
             var h = Native.OGRGetDriver(i);

@@ -32,19 +32,19 @@ Public Class TransformationTests
         Dim ErrMessage As String = ""
 
         Dim ToUtm As New Transformation(List(ThroughTrLib), 25832, IO.Path.GetTempPath())
-        ' Copenhagen, and a point on the zone's central meridian (9 E), where the easting is exactly 500000.
+        ' Copenhagen (known values within 1 cm), and a point on the zone's central meridian (9 E), where the easting is exactly 500000.
         Assert.True(ToUtm.Transform(4326, 12.5683, 55.6761, 7.0, X, Y, Z, ErrMessage), ErrMessage)
-        Assert.Equal(724351.929, X, 2)
-        Assert.Equal(6175804.022, Y, 2)
+        Assert.Equal(724351.929, X, 0.01)
+        Assert.Equal(6175804.022, Y, 0.01)
         Assert.Equal(7.0, Z)
         Assert.True(ToUtm.Transform(4326, 9.0, 56.0, 0, X, Y, Z, ErrMessage), ErrMessage)
-        Assert.Equal(500000.0, X, 3)
-        Assert.Equal(6206079.587, Y, 2)
+        Assert.Equal(500000.0, X, 0.001)
+        Assert.Equal(6206079.587, Y, 0.01)
 
         Dim ToGeo As New Transformation(List(ThroughTrLib), 4326, IO.Path.GetTempPath())
         Assert.True(ToGeo.Transform(25832, 724351.929, 6175804.022, 0, X, Y, Z, ErrMessage), ErrMessage)
-        Assert.Equal(12.5683, X, 6)
-        Assert.Equal(55.6761, Y, 6)
+        Assert.Equal(12.5683, X, 0.0000001)
+        Assert.Equal(55.6761, Y, 0.0000001)
     End Sub
 
     <Fact>

@@ -37,3 +37,20 @@ namespace GeoAPI.Geometries
         }
     }
 }
+
+namespace GeoAPI.Geometries
+{
+    /// <summary>
+    /// GeoAPI's geometry interface, which NTS 2 replaced by its Geometry class: any NTS geometry
+    /// converts to it and back.
+    /// </summary>
+    public sealed class IGeometry
+    {
+        public IGeometry(NetTopologySuite.Geometries.Geometry geometry) { Geometry = geometry; }
+        public NetTopologySuite.Geometries.Geometry Geometry { get; }
+        public override string ToString() => Geometry?.ToString();
+
+        public static implicit operator IGeometry(NetTopologySuite.Geometries.Geometry g) => g == null ? null : new IGeometry(g);
+        public static implicit operator NetTopologySuite.Geometries.Geometry(IGeometry g) => g?.Geometry;
+    }
+}
