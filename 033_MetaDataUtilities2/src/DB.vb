@@ -115,6 +115,17 @@ Public Class DB
         WebService = 5
         JupiterWebService = 6
         File = 7
+        ' The kinds the program's database link and SQL manager forms name.
+        MS_Access_CalraVan = 10
+        MS_Access_CalraVan_WebService = 11
+        Jupiter3_Local = 12
+        Jupiter3_Public = 13
+        Jupiter_PC = 14
+        Point = 15
+        Reports = 16
+        PostGreSQL = 17
+        MySQL = 18
+        SQLServerCE = 19
     End Enum
 
     Property DBId() As Guid

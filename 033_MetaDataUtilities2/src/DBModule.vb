@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports System.IO
 
-Module DBModule
+Public Module DBModule
 
 
     ''' <summary>

@@ -146,6 +146,21 @@ Public Class metaDB
         NewRole = 50
         RoleChanged = 51
         RoleDeleted = 52
+        ' The states the program's SQL manager shows.
+        None = 60
+        Normal = 61
+        Good = 62
+        Changed = 63
+        TempTable = 64
+        MonoLine = 65
+        Active = 66
+        Update = 67
+        LatestVersion = 68
+        Table_Verified = 69
+        Relation_Verified = 70
+        Skal_ændres = 71
+        View_Skal_ændres = 72
+        Rolle_Skal_ændres = 73
     End Enum
 
 #End Region

@@ -35,6 +35,19 @@ Partial Public Class metaDBQuery
     MultiStatement = 50
     SQLServerDDLStatement = 80
     JetDDLStatement = 82
+    ' The kinds the program's SQL manager names.
+    Union = 100
+    SQL = 101
+    Alter = 102
+    Create = 103
+    MSAccess = 104
+    SQLServer = 105
+    UpdateAccess = 106
+    UpdateSQLServer = 107
+    ORACLEQUERY = 108
+    SQLSERVERQUERY = 109
+    MSSQLScriptDropTrigger = 110
+    MySQLScriptDropTrigger = 111
   End Enum
 
 #Region " Reserved words "

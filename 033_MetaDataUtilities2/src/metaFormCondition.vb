@@ -123,7 +123,7 @@ Public Class metaFormCondition
 
     End Sub
 
-    Dim HasError As Boolean = False
+    Public HasError As Boolean = False
 
     Public Sub Save()
 

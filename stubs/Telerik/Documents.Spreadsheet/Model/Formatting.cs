@@ -120,6 +120,11 @@ namespace Telerik.Windows.Documents.Spreadsheet.Model
 
     public class CellBorders
     {
+        // An empty set of borders whose sides are then set one by one.
+        public CellBorders()
+        {
+        }
+
         public CellBorders(CellBorder left, CellBorder top, CellBorder right, CellBorder bottom, CellBorder insideHorizontal, CellBorder insideVertical, CellBorder diagonalUp, CellBorder diagonalDown)
         {
             Left = left;
@@ -132,14 +137,14 @@ namespace Telerik.Windows.Documents.Spreadsheet.Model
             DiagonalDown = diagonalDown;
         }
 
-        public CellBorder Left { get; }
-        public CellBorder Top { get; }
-        public CellBorder Right { get; }
-        public CellBorder Bottom { get; }
-        public CellBorder InsideHorizontal { get; }
-        public CellBorder InsideVertical { get; }
-        public CellBorder DiagonalUp { get; }
-        public CellBorder DiagonalDown { get; }
+        public CellBorder Left { get; set; }
+        public CellBorder Top { get; set; }
+        public CellBorder Right { get; set; }
+        public CellBorder Bottom { get; set; }
+        public CellBorder InsideHorizontal { get; set; }
+        public CellBorder InsideVertical { get; set; }
+        public CellBorder DiagonalUp { get; set; }
+        public CellBorder DiagonalDown { get; set; }
 
         internal void ApplyTo(IXLBorder border)
         {

@@ -62,10 +62,18 @@ namespace Telerik.Windows.Documents.Spreadsheet.Model
     public class CellSelection : SelectionBase
     {
         private readonly IXLRange range;
+        private readonly Workbook workbook;
 
-        internal CellSelection(IXLRange range)
+        internal CellSelection(IXLRange range, Workbook workbook = null)
         {
             this.range = range;
+            this.workbook = workbook;
+        }
+
+        // Gives the cells the font and alignment of the workbook's style of that name.
+        public void SetStyleName(string styleName)
+        {
+            workbook?.Styles[styleName]?.ApplyTo(range.Style);
         }
 
         internal override IXLStyle Style => range.Style;

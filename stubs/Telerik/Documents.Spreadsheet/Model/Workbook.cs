@@ -28,6 +28,7 @@ namespace Telerik.Windows.Documents.Spreadsheet.Model
             {
                 sheets.Add(new Worksheet(this, sheet));
             }
+            Styles = new CellStyleCollection();
             Sheets = new SheetCollection(this);
             Worksheets = new WorksheetCollection(this);
         }
@@ -39,6 +40,8 @@ namespace Telerik.Windows.Documents.Spreadsheet.Model
         public SheetCollection Sheets { get; }
 
         public WorksheetCollection Worksheets { get; }
+
+        public CellStyleCollection Styles { get; }
 
         // A new sheet takes the first free name Sheet1, Sheet2, ...
         internal Worksheet AddWorksheet()
@@ -100,7 +103,7 @@ namespace Telerik.Windows.Documents.Spreadsheet.Model
         {
             Workbook = workbook;
             Sheet = sheet;
-            Cells = new Cells(sheet);
+            Cells = new Cells(sheet, workbook);
             Columns = new Columns(sheet);
             Rows = new Rows(sheet);
         }
@@ -120,26 +123,43 @@ namespace Telerik.Windows.Documents.Spreadsheet.Model
         public Columns Columns { get; }
 
         public Rows Rows { get; }
+
+        // The range from the first to the last cell in use; A1 alone for an empty sheet.
+        public CellRange UsedCellRange
+        {
+            get
+            {
+                var used = Sheet.RangeUsed();
+                if (used == null)
+                {
+                    return new CellRange(0, 0, 0, 0);
+                }
+                return new CellRange(used.FirstRow().RowNumber() - 1, used.FirstColumn().ColumnNumber() - 1,
+                    used.LastRow().RowNumber() - 1, used.LastColumn().ColumnNumber() - 1);
+            }
+        }
     }
 
     public class Cells
     {
         private readonly IXLWorksheet sheet;
+        private readonly Workbook workbook;
 
-        internal Cells(IXLWorksheet sheet)
+        internal Cells(IXLWorksheet sheet, Workbook workbook)
         {
             this.sheet = sheet;
+            this.workbook = workbook;
         }
 
         public CellSelection this[int rowIndex, int columnIndex] => this[new CellIndex(rowIndex, columnIndex)];
 
-        public CellSelection this[CellIndex index] => new CellSelection(sheet.Range(index.RowIndex + 1, index.ColumnIndex + 1, index.RowIndex + 1, index.ColumnIndex + 1));
+        public CellSelection this[CellIndex index] => new CellSelection(sheet.Range(index.RowIndex + 1, index.ColumnIndex + 1, index.RowIndex + 1, index.ColumnIndex + 1), workbook);
 
         public CellSelection this[CellRange range] => new CellSelection(sheet.Range(
             System.Math.Min(range.FromIndex.RowIndex, range.ToIndex.RowIndex) + 1,
             System.Math.Min(range.FromIndex.ColumnIndex, range.ToIndex.ColumnIndex) + 1,
             System.Math.Max(range.FromIndex.RowIndex, range.ToIndex.RowIndex) + 1,
-            System.Math.Max(range.FromIndex.ColumnIndex, range.ToIndex.ColumnIndex) + 1));
+            System.Math.Max(range.FromIndex.ColumnIndex, range.ToIndex.ColumnIndex) + 1), workbook);
     }
 
     public class Columns
