@@ -20,7 +20,7 @@ Imports MapUtilities2
 
 Partial Public Class Draw
     ''' <summary>Sets the drawing size.</summary>
-	Public Sub DrawingSize()
+	Public Sub Size()
         Try
 
             Dim width, frameWidth, goalScale, xi1, xo1, yi1, yo1, xi2, xo2, yi2, yo2, sWidth, sHeight, measure As Single

@@ -144,6 +144,11 @@ Partial Public Class Draw
         TopRight = 9
     End Enum
 
+    Public Enum enumStyle
+        Frame = 0
+        iFrame = 0
+    End Enum
+
     Public Enum ShapeType
         None = 0
         Line = 10

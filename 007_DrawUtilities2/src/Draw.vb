@@ -624,4 +624,122 @@ Partial Public Class Draw
 
     End Sub
 
+    ''' <summary>
+    ''' Registers a data table that an active item reads, once (names compare without case).
+    ''' </summary>
+    Public Sub Add2TableList(ByVal Table As String)
+        If Table <> "" AndAlso Not LineSplit(TableList, ",").Contains(Table, StringComparer.OrdinalIgnoreCase) Then TableList &= If(TableList = "", "", ",") & Table
+    End Sub
+
+    ''' <summary>
+    ''' Takes each parameter's value from the column of DRow that carries its name.
+    ''' </summary>
+    Public Sub LoadParameters(ByVal DRow As DataRow)
+        Try
+            For Each Parameter In Parameters
+                Parameter.GetValue(DRow)
+            Next
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Reads the data of the drawing's tables into DSet and sizes its areas on them. A table's SQL
+    ''' gets the values of DRow's columns and of the parameters; a table without SQL takes its own
+    ''' values, or else the table of that name in the given data set. With UseTableList only the
+    ''' tables that active items read are loaded. A table with a master table is related to it.
+    ''' </summary>
+    Public Sub LoadData(Optional ByVal DSet As DataSet = Nothing, Optional ByVal DRow As DataRow = Nothing)
+        Dim ErrMsg As String = ""
+        Try
+            Me.DSet = New DataSet
+            For Each DrawTable In DRawTables
+                If DrawTable.Active AndAlso (Not UseTableList OrElse LineSplit(TableList, ",").Contains(DrawTable.Table, StringComparer.OrdinalIgnoreCase)) Then
+                    Dim DT As DataTable = Nothing
+                    If DrawTable.SQL <> "" Then
+                        Dim SQL As String = DrawTable.SQL
+                        If Not IsNothing(DRow) Then ParameterSubstitute(ConnectData, SQL, DRow)
+                        ParameterSubstitute(ConnectData, SQL, Parameters)
+                        DT = New dbTable(ConnectData, SQL, DrawTable.Table, True, False, ErrMsg).DataTable
+                        If ErrMsg <> "" And DisplayMessages Then MsgBox(ErrMsg)
+                    ElseIf DrawTable.Values.Text <> "" Then
+                        DT = DrawTable.Values.DataTable
+                    ElseIf Not IsNothing(DSet) AndAlso DSet.Tables.Contains(DrawTable.Table) Then
+                        DT = DSet.Tables(DrawTable.Table).Copy
+                    End If
+                    If Not IsNothing(DT) Then
+                        DT.TableName = DrawTable.Table
+                        Me.DSet.Tables.Add(DT)
+                    End If
+                End If
+            Next
+            For Each DrawTable In DRawTables
+                If DrawTable.MasterTable <> "" AndAlso Me.DSet.Tables.Contains(DrawTable.MasterTable) AndAlso Me.DSet.Tables.Contains(DrawTable.Table) Then
+                    Me.DSet.Relations.Add(DrawTable.Table, Me.DSet.Tables(DrawTable.MasterTable).Columns(DrawTable.MasterColumn), Me.DSet.Tables(DrawTable.Table).Columns(DrawTable.ChildColumn), False)
+                End If
+            Next
+            For Each DrawArea In DRawAreas
+                DrawArea.Size()
+            Next
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Lays the sized drawing out as SVG in Doc: the settings instruction that the renderers read,
+    ''' then the svg with its definitions and page clips and the frame (in page coordinates), the
+    ''' groups Static1 and Static2 (from the inner frame's corner, as areas, headers and footers
+    ''' place themselves), the group Scaled that the renderers move page by page and the hidden
+    ''' group Design. The symbols that are used go into the definitions.
+    ''' </summary>
+    Public Sub Create()
+        Try
+            If Not IsNothing(ParentForm) And DisplayMessages Then
+                ParentForm.msg.Text = "Creating Drawing ..."
+                Application.DoEvents()
+            End If
+            SymbolList = Nothing
+            Doc = New XmlDocument
+            Doc.AppendChild(Doc.CreateProcessingInstruction("CalraVan", ProcessingInstruction()))
+            SVGElement = NewSvg(Doc, DRawFrame.width, DRawFrame.height, DRawFrame.ViewBox)
+            DefElement = NewDefs(Doc, SVGElement)
+            ClipElement = NewG(Doc, DefElement, "ClipContent")
+            DrawPages(ClipElement)
+            If DRawFrame.Visible Then DRawFrame.Svg(SVGElement)
+            StaticElement1 = NewG(Doc, SVGElement, "Static1", "", "", Transform(DRawFrame.xi1, DRawFrame.yi1))
+            ScaledElement = NewG(Doc, SVGElement, "Scaled")
+            StaticElement2 = NewG(Doc, SVGElement, "Static2", "", "", Transform(DRawFrame.xi1, DRawFrame.yi1))
+            DesignElement = NewG(Doc, SVGElement, "Design", "", "", Transform(DRawFrame.xi1, DRawFrame.yi1))
+            DesignElement.SetAttribute("visibility", "hidden")
+            For Each DrawHeader In DRawHeaders.Where(Function(x) x.Active)
+                AddSymbolDef(DrawHeader.Symbol.Symbol)
+                DrawHeader.Svg()
+            Next
+            For Each DrawFooter In DRawFooters.Where(Function(x) x.Active)
+                AddSymbolDef(DrawFooter.Symbol.Symbol)
+                DrawFooter.Svg()
+            Next
+            For Each DrawArea In DRawAreas
+                If DrawArea.HasData Or Not DrawArea.SkipIfNoData Then DrawArea.SVG()
+            Next
+            DrawDef(SymbolList)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The file name of the drawing's output: FileMask with the parameter values put in, or ""
+    ''' when the drawing has no mask.
+    ''' </summary>
+    Public ReadOnly Property Filename As String
+        Get
+            Dim s As String = FileMask
+            ParameterSubstitute(s, Parameters)
+            Return s
+        End Get
+    End Property
+
 End Class

@@ -226,7 +226,7 @@ Partial Public Class Draw
         End Try
     End Sub
 
-    Public Shared Function NewSvg(ByVal Doc As XmlDocument, ByVal width As String, ByVal height As String, ByVal viewBox As String) As XmlElement
+    Public Shared Function NewSvg(ByVal Doc As XmlDocument, ByVal width As Single, ByVal height As Single, Optional ByVal viewBox As String = "") As XmlElement
         Try
             Dim NewsvgElement As XmlElement = Doc.CreateElement("svg")
             NewsvgElement.SetAttribute("xmlns", "http://www.w3.org/2000/svg")
@@ -287,7 +287,7 @@ Partial Public Class Draw
             Return Nothing
         End Try
     End Function
-    Public Shared Function NewG(ByVal Doc As XmlDocument, ByVal pElement As XmlElement, ByVal id As String, ByVal title As String, ByVal desc As String, ByVal transform As String, ByVal layer As String, ByVal onload As String, ByVal style As String) As XmlElement
+    Public Shared Function NewG(ByVal Doc As XmlDocument, ByVal pElement As XmlElement, ByVal id As String, Optional ByVal title As String = "", Optional ByVal desc As String = "", Optional ByVal transform As String = "", Optional ByVal layer As String = "", Optional ByVal onload As String = "", Optional ByVal style As String = "") As XmlElement
         Try
             Dim GElement As XmlElement = Doc.CreateElement("g")
             ' The element is attached before its attributes are set, so an exception after this
@@ -502,7 +502,7 @@ Partial Public Class Draw
         Dim id As String = "", title As String = "", desc As String = ""
         Return NewRect(Doc, pElement, id, title, desc, DrawRect.p1.X, DrawRect.p2.Y, DrawRect.Width, DrawRect.Height, "", DrawRect.DrawStyle.Style)
     End Function
-    Public Shared Function NewRect(ByVal Doc As XmlDocument, ByVal pElement As XmlElement, ByVal x As Single, ByVal y As Single, ByVal w As Single, ByVal h As Single, ByVal transform As String, Optional ByVal style As String = "") As XmlElement
+    Public Shared Function NewRect(ByVal Doc As XmlDocument, ByVal pElement As XmlElement, ByVal x As Single, ByVal y As Single, ByVal w As Single, ByVal h As Single, Optional ByVal transform As String = "", Optional ByVal style As String = "") As XmlElement
         Dim id As String = "", title As String = "", desc As String = ""
         Return NewRect(Doc, pElement, id, title, desc, x, y, w, h, transform, style)
     End Function

@@ -88,7 +88,7 @@ Public Class DrawFooter
         ' Continuation text is drawn on every page but the last. With 3 pages it goes on Page1 and
         ' Page2, and with 1 page it is not drawn.
         For i As Integer = 1 To Draw.Pages - 1
-          NewText(Draw.Doc, PElement2, "Page" & i, , , Draw.DRawFrame.InnerFrame.Translate1(Continuation.Anchor, Continuation.p), Continuation.TextFormat(), Continuation.DrawStyle.Style)
+          NewText(Draw.Doc, PElement2, "Page" & i, "", "", Draw.DRawFrame.InnerFrame.Translate1(Continuation.Anchor, Continuation.p), Continuation.TextFormat(), Continuation.DrawStyle.Style)
         Next
       End If
 
@@ -98,7 +98,7 @@ Public Class DrawFooter
           ' Fills TextFormatted for this page, so it must run before NewText reads it. Each pass
           ' overwrites it.
           PageText.TextFormat("Page", i, "Pages", Draw.Pages)
-          NewText(Draw.Doc, PElement1, "Page" & i, , , Transform(Draw.DRawFrame.InnerFrame.Translate1(PageText.Anchor, PageText.p), PageText.Angle), PageText.TextFormatted, PageText.DrawStyle.Style)
+          NewText(Draw.Doc, PElement1, "Page" & i, "", "", Transform(Draw.DRawFrame.InnerFrame.Translate1(PageText.Anchor, PageText.p), PageText.Angle), PageText.TextFormatted, PageText.DrawStyle.Style)
         Next
       End If
 
@@ -107,7 +107,7 @@ Public Class DrawFooter
         Dim PointF As New PointF
         PointF.X = Logo.p.X
         PointF.Y = Logo.p.Y
-        NewImage(Draw.Doc, PElement1, , "Logo", Transform(Draw.DRawFrame.InnerFrame.Translate1(Logo.Anchor, PointF), Logo.Angle), Logo.Width, Logo.Height, "data:image/png;base64;" & Draw.LogoImage)
+        NewImage(Draw.Doc, PElement1, "", "Logo", Transform(Draw.DRawFrame.InnerFrame.Translate1(Logo.Anchor, PointF), Logo.Angle), Logo.Width, Logo.Height, "data:image/png;base64;" & Draw.LogoImage)
       End If
 
     Catch ex As Exception : MsgBox(ex.ToString)

@@ -239,7 +239,7 @@ Public Class DrawFrame
           If y Mod 10 = 0 Then
             PathAppend(sMajor, "M", 0, y)
             PathAppend(sMajor, "h", w, 0)
-            NewText(Draw.Doc, AnnoElement, Transform(-1.5, y - 1), y, "stroke:none;fill:green;font-size:2.2;font-family:Verdana;text-anchor:end")
+            NewText(Draw.Doc, AnnoElement, Transform(-1.5, y - 1), CStr(y), "stroke:none;fill:green;font-size:2.2;font-family:Verdana;text-anchor:end")
           Else
             PathAppend(sMinor, "M", 0, y)
             PathAppend(sMinor, "h", w, 0)
@@ -252,7 +252,7 @@ Public Class DrawFrame
           If x Mod 10 = 0 Then
             PathAppend(sMajor, "M", x, 0)
             PathAppend(sMajor, "v", h, 0)
-            NewText(Draw.Doc, AnnoElement, Transform(x, -3.5), x, "stroke:none;fill:green;font-size:2.2;font-family:Verdana;text-anchor:middle")
+            NewText(Draw.Doc, AnnoElement, Transform(x, -3.5), CStr(x), "stroke:none;fill:green;font-size:2.2;font-family:Verdana;text-anchor:middle")
           Else
             PathAppend(sMinor, "M", x, 0)
             PathAppend(sMinor, "v", h, 0)

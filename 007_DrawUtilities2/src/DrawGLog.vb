@@ -998,7 +998,7 @@ Public Class DrawGLog
         DependentAxis.Distance = FrameYOffset
         ' A caption needs non-empty caption text and an anchor. When both captions are shown,
         ' Caption2 sets the legend line distance.
-        If ca.Value <> "" AndAlso Caption1.Anchor <> DrawTxt.TxtAnchor.None Then
+        If ca.Value <> "" AndAlso Caption1.Anchor <> Draw.Anchor.None Then
           DependentAxis.Title1 = Caption1.Clone
           DependentAxis.Title1.Text0 = DependentAxis.Title1.TextFormat(ca.Value)
           DependentAxis.DisplayLegendLine = True
@@ -1006,7 +1006,7 @@ Public Class DrawGLog
           DependentAxis.LegendLineLength = 15
           DependentAxis.LegendLineStyle = LineStyle.Style
         End If
-        If ca.Value <> "" AndAlso Caption2.Anchor <> DrawTxt.TxtAnchor.None Then
+        If ca.Value <> "" AndAlso Caption2.Anchor <> Draw.Anchor.None Then
           DependentAxis.Title2 = Caption2.Clone
           DependentAxis.Title2.Text0 = DependentAxis.Title2.TextFormat(ca.Value)
           DependentAxis.DisplayLegendLine = True
@@ -1124,7 +1124,7 @@ Public Class DrawGLog
               End If
               sText = ""
               If DisplayText Then
-                If (t.HasValue Or Text.HasText) And Text.Align <> DrawTxt.TxtAnchor.None Then
+                If (t.HasValue Or Text.HasText) And Text.Align <> Draw.Align.None Then
                   sText = Text.TextFormat2(nz(t.Value, ""), v.Value, ValueDataRow)
                   If sText <> "" Then
                     pText = PointsAdd(s2, Text.p)
@@ -1180,7 +1180,7 @@ Public Class DrawGLog
               End If
               sText = ""
               If DisplayText Then
-                If (t.HasValue Or Text.HasText) And Text.Align <> DrawTxt.TxtAnchor.None Then
+                If (t.HasValue Or Text.HasText) And Text.Align <> Draw.Align.None Then
                   sText = Text.TextFormat2(nz(t.Value, ""), v.Value, ValueDataRow)
                   If sText <> "" Then
                     pText = PointsAdd(s2, Text.p)

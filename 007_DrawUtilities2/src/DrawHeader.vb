@@ -81,7 +81,7 @@ Public Class DrawHeader
             If Me.PageText.Text <> "" Or Me.PageText.Mask <> "" Then
                 For Page = 1 To Draw.Pages
                     Me.PageText.TextFormat("Page", Page, "Pages", Draw.Pages, "", "", "", "", "", "")
-                    Text = Draw.NewText(Draw.Doc, G, "Page" & Page, "", "", Draw.DRawFrame.InnerFrame.Translate1(PageText.Anchor, PageText.p), PageText.Text, PageText.DrawStyle.Style)
+                    Text = Draw.NewText(Draw.Doc, G, "Page" & Page, "", "", Draw.DRawFrame.InnerFrame.Translate1(PageText.Anchor, PageText.p), PageText.TextFormatted, PageText.DrawStyle.Style)
                 Next
             End If
         Catch ex As Exception

@@ -537,7 +537,7 @@ Partial Public Class DrawShape
                             ' Pattern names may be separated by commas or semicolons. Each one is
                             ' trimmed and registered as a definition before a fill-only rectangle
                             ' references it. The styled outline is drawn after the pattern layers.
-                            Dim aPattern() As String = Me.Patterns1.Split(",", ";")
+                            Dim aPattern() As String = Me.Patterns1.Split(","c, ";"c)
                             For Each Pattern As String In aPattern
                                 Pattern = Trim(Pattern)
                                 Draw.AddSymbolDef(Pattern)
@@ -579,7 +579,7 @@ Partial Public Class DrawShape
 
                 ElseIf ShapeType2 = Draw.ShapeType.Rectangle Then
                     If Me.Patterns2 <> "" Then
-                        Dim aPattern2() As String = Me.Patterns2.Split(",", ";")
+                        Dim aPattern2() As String = Me.Patterns2.Split(","c, ";"c)
                         For Each Pattern2 As String In aPattern2
                             Pattern2 = Trim(Pattern2)
                             Draw.AddSymbolDef(Pattern2)

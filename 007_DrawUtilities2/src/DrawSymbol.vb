@@ -503,13 +503,13 @@ Public Class DrawSymbol
             ' Captions are written before the HasData check so an empty symbol still shows its
             ' titles. Caption1 is placed on Area1 and Caption2 on Area2.
             If (Caption1.Text <> "") Then
-                If Not Caption1.Anchor = Draw.TextAnchor.NA Then
+                If Not Caption1.Anchor = Draw.Anchor.None Then
                     Draw.NewText(Draw.Doc, FElement, DrawArea.Area1.Translate(Caption1.Anchor, Caption1.p), Caption1.Text, Caption1.DrawStyle.Style)
                 End If
             End If
 
             If (Caption2.Text <> "") Then
-                If Not Caption2.Anchor = Draw.TextAnchor.NA Then
+                If Not Caption2.Anchor = Draw.Anchor.None Then
                     Draw.NewText(Draw.Doc, FElement, DrawArea.Area2.Translate(Caption2.Anchor, Caption2.p), Caption2.Text, Caption2.DrawStyle.Style)
                 End If
             End If
@@ -728,10 +728,10 @@ Public Class DrawSymbol
                     ' With Overlap off, a "Dry" label closer than one LineSpace to the previous
                     ' one is set to Xoffpy - LineSpace. Xoffpy starts at 99999, so the first such
                     ' label never moves. Example: Xoffpy 50, LineSpace 3, label at 49 gives 47.
-                    If Not Overlap AndAlso Not Text1.Anchor = Draw.TextAnchor.NA AndAlso ms1.Y > Xoffpy - Text1.LineSpace Then
+                    If Not Overlap AndAlso Not Text1.Anchor = Draw.Anchor.None AndAlso ms1.Y > Xoffpy - Text1.LineSpace Then
                         ms1.Y = Xoffpy - Text1.LineSpace
                     End If
-                ElseIf Not Overlap AndAlso Not Text1.Anchor = Draw.TextAnchor.NA AndAlso ms1.Y < Xoffpx + Text1.LineSpace Then
+                ElseIf Not Overlap AndAlso Not Text1.Anchor = Draw.Anchor.None AndAlso ms1.Y < Xoffpx + Text1.LineSpace Then
                     ay = sp1.Y
                     ms1.Y = Xoffpx + Text1.LineSpace
                     ty2 = ms1.Y + 0.7
@@ -765,7 +765,7 @@ Public Class DrawSymbol
                                 End If
                                 If IsNothing(sd) Then
                                     If SymbolFindBy = Draw.SymbolFindByType.FindBySymbolNo Then
-                                        sd = New DrawSymbolDef(Me, Draw.DrawingModeId, s.Value)
+                                        sd = New DrawSymbolDef(Me, Draw.DrawingModeId, CInt(s.Value))
                                     ElseIf SymbolFindBy = Draw.SymbolFindByType.FindBySymbolName Then
                                         sd = New DrawSymbolDef(Me, Draw.DrawingModeId, s.Value.ToString)
                                     ElseIf SymbolFindBy = Draw.SymbolFindByType.FindBySymbolDef Then
@@ -843,7 +843,7 @@ Public Class DrawSymbol
                                 End If
                                 If IsNothing(sd) Then
                                     If SymbolFindBy = Draw.SymbolFindByType.FindBySymbolNo Then
-                                        sd = New DrawSymbolDef(Me, Draw.DrawingModeId, s.Value)
+                                        sd = New DrawSymbolDef(Me, Draw.DrawingModeId, CInt(s.Value))
                                     ElseIf SymbolFindBy = Draw.SymbolFindByType.FindBySymbolName Then
                                         sd = New DrawSymbolDef(Me, Draw.DrawingModeId, s.Value.ToString)
                                     ElseIf SymbolFindBy = Draw.SymbolFindByType.FindBySymbolDef Then
@@ -902,7 +902,7 @@ Public Class DrawSymbol
                                 End If
                                 If IsNothing(sd) Then
                                     If SymbolFindBy = Draw.SymbolFindByType.FindBySymbolNo Then
-                                        sd = New DrawSymbolDef(Me, Draw.DrawingModeId, s.Value)
+                                        sd = New DrawSymbolDef(Me, Draw.DrawingModeId, CInt(s.Value))
                                     ElseIf SymbolFindBy = Draw.SymbolFindByType.FindBySymbolName Then
                                         sd = New DrawSymbolDef(Me, Draw.DrawingModeId, s.Value.ToString)
                                     ElseIf SymbolFindBy = Draw.SymbolFindByType.FindBySymbolDef Then
@@ -1018,7 +1018,7 @@ Public Class DrawSymbol
 
                 If DisplayText Then
 
-                    If Not Text1.Anchor = Draw.TextAnchor.NA Then
+                    If Not Text1.Anchor = Draw.Anchor.None Then
 
                         If Text1.TextFormatted <> "" Then
                             Do
@@ -1034,7 +1034,7 @@ Public Class DrawSymbol
 
                     End If
 
-                    If Not Text2.Anchor = Draw.TextAnchor.NA Then
+                    If Not Text2.Anchor = Draw.Anchor.None Then
 
                         If Text2.TextFormatted <> "" Then
 
