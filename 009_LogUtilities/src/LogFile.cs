@@ -8,6 +8,12 @@ using Utilities;
 
 namespace LogUtilities
 {
+    /// <summary>Source of an error that the callers log through Utilities.ErrorLog.</summary>
+    public enum FileResourceType
+    {
+        OtherResource
+    }
+
     /// <summary>
     /// Writes one HTML log per instance. Every Add method writes straight to the open stream and
     /// reports its own exceptions in a message box instead of throwing, except AddErrorMessage,

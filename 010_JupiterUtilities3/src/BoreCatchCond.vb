@@ -1,5 +1,5 @@
 Imports Utilities
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 
 Partial Public Class BoreCatchCond
     Inherits JupiterObject
@@ -408,9 +408,9 @@ Partial Public Class BoreCatchCond
     ''' yet written back with UpdateRow are not sent. A deleted row is still converted, so the
     ''' caller can report the deletion.
     ''' </summary>
-    Public Function JupiterObj(ByVal DataRow As DataRow) As JupiterUtilities3.PCJupiterXLProd.borecatchcond
+    Public Function JupiterObj(ByVal DataRow As DataRow) As DBUtilities.PCJupiterXLProd.borecatchcond
         Dim dt As DataTable = DataRow.Table
-        Dim t As New JupiterUtilities3.PCJupiterXLProd.borecatchcond
+        Dim t As New DBUtilities.PCJupiterXLProd.borecatchcond
         Dim drv As DataRowVersion
 
         Try
@@ -576,7 +576,7 @@ Partial Public Class BoreCatchCond
 
     End Function
 
-    Public Sub UpdateRow(ByVal JObj As JupiterUtilities3.PCJupiterXLProd.borecatchcond)
+    Public Sub UpdateRow(ByVal JObj As DBUtilities.PCJupiterXLProd.borecatchcond)
         Try
 
         Catch ex As Exception

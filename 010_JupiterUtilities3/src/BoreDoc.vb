@@ -1,5 +1,5 @@
 Imports Utilities
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 
 ''' <summary>
 ''' One BOREDOCS record of a borehole, held as typed fields and linked to its source DataRow and
@@ -292,7 +292,7 @@ Public Class BoreDoc
 
     End Function
 
-    Public Sub UpdateRow(JObj As JupiterUtilities3.PCJupiterXLProd.boredoc)
+    Public Sub UpdateRow(JObj As DBUtilities.PCJupiterXLProd.boredoc)
 
         Try
 

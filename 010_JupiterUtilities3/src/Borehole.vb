@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports System.Linq
 
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 
 Imports Utilities
 Imports Utilities.Strings

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports JupiterUtilities3.ProjectData
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 Imports System.Xml.Serialization
 Imports Utilities
 

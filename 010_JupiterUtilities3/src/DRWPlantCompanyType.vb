@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.ServiceModel.Description
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 
 Partial Public Class DRWPlantCompanyType
     Inherits JupiterObject

@@ -4,7 +4,7 @@ Imports JupiterUtilities3.DBConnection2
 Imports JupiterUtilities3.ParameterConverter
 Imports System.Security.Principal
 Imports System.Data.Linq
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 Imports System.Runtime.CompilerServices
 Imports Utilities.Strings
 

@@ -1,6 +1,6 @@
 Imports Utilities
 Imports LogUtilities
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 Imports JupiterUtilities3.DBUtilities
 
 

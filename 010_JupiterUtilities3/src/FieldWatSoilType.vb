@@ -1,6 +1,6 @@
 Imports Microsoft.VisualBasic
 Imports System
-Imports Utilities = Utilities.Strings
+Imports Utilities.Strings
 Imports System.Linq
 Imports System.Data
 Imports System.Data.SqlClient

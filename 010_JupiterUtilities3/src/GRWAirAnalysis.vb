@@ -1,5 +1,5 @@
 Imports System.Data
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 Imports JupiterUtilities3.JupiterDB
 Imports System.Linq
 Imports Utilities
@@ -500,9 +500,9 @@ Partial Public Class GRWAirAnalysis
     ''' the properties shows up here only after UpdateRow has run. A column is copied only when the
     ''' table has it and its value is not DBNull; otherwise the record member keeps its own default.
     ''' </summary>
-    Public Function JupiterObj() As grwairanalysis
+    Public Function JupiterObj() As PCJupiterXLProd.grwairanalysis
         Dim DT As DataTable = DataRow.Table
-        Dim JO As New grwairanalysis
+        Dim JO As New PCJupiterXLProd.grwairanalysis
         Try
 
             ' GUIDs go out in their string form.
@@ -619,7 +619,7 @@ Partial Public Class GRWAirAnalysis
         End Try
     End Function
 
-    Public Sub UpdateRow(JObj As grwairanalysis)
+    Public Sub UpdateRow(JObj As PCJupiterXLProd.grwairanalysis)
         Try
         Catch ex As Exception
             MsgBox(ex.ToString)

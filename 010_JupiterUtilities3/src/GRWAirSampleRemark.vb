@@ -1,7 +1,7 @@
 Option Compare Text
 
 Imports System.Data
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 
 Public Class GRWAirSampleRemark
     Inherits JupiterObject
@@ -209,12 +209,12 @@ Public Class GRWAirSampleRemark
     ''' are set but not yet written back by UpdateRow are left out. Columns the table lacks and
     ''' DBNull values are skipped. Any error gives Nothing.
     ''' </summary>
-    Public Function JupiterObj() As grwairsampleremark
+    Public Function JupiterObj() As PCJupiterXLProd.grwairsampleremark
 
         ' This runs before the Try, so an instance without a DataRow raises an exception here
         ' instead of returning Nothing.
         Dim GrwAirSampleRemarkDataTab As DataTable = DataRow.Table
-        Dim GRWAirSampleRemarkObj As New grwairsampleremark
+        Dim GRWAirSampleRemarkObj As New PCJupiterXLProd.grwairsampleremark
 
         Try
 
@@ -285,7 +285,7 @@ Public Class GRWAirSampleRemark
 
     End Function
 
-    Public Sub UpdateRow(JObj As grwairsampleremark)
+    Public Sub UpdateRow(JObj As PCJupiterXLProd.grwairsampleremark)
         Try
         Catch ex As Exception
             MsgBox(ex.ToString)

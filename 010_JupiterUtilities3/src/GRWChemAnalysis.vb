@@ -1,6 +1,6 @@
 Imports Utilities
 Imports System.Data.SqlClient
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 
 Partial Public Class GRWChemAnalysis
     Inherits JupiterObject
@@ -534,13 +534,13 @@ Partial Public Class GRWChemAnalysis
     ''' from the table, or DBNull in the row, leave the record member at its default. Any exception
     ''' inside the Try returns Nothing, so callers must check the result.
     ''' </summary>
-    Public Function JupiterObj() As JupiterUtilities3.PCJupiterXLProd.grwchemanalysis
+    Public Function JupiterObj() As DBUtilities.PCJupiterXLProd.grwchemanalysis
         Dim DataTable As System.Data.DataTable
         ' This line sits outside the Try, so a Nothing DataRow throws to the caller here instead
         ' of returning Nothing.
         DataTable = Me.DataRow.Table
 
-        Dim JObj As New JupiterUtilities3.PCJupiterXLProd.grwchemanalysis
+        Dim JObj As New DBUtilities.PCJupiterXLProd.grwchemanalysis
         Try
 
 
@@ -609,7 +609,7 @@ Partial Public Class GRWChemAnalysis
     End Function
 
 
-    Public Sub UpdateRow(JObj As JupiterUtilities3.PCJupiterXLProd.grwchemanalysis)
+    Public Sub UpdateRow(JObj As DBUtilities.PCJupiterXLProd.grwchemanalysis)
         Try
 
         Catch ex As Exception

@@ -236,7 +236,7 @@ Partial Public Class GRWSoilAnalysis
         ' JupiterObj reads the DataRow, not the properties, so property changes reach the result
         ' only after UpdateRow has copied them into the row.
         Dim Table As DataTable = Me.DataRow.Table
-        Dim JObj As New JupiterUtilities3.PCJupiterXLProd.grwsoilanalysis
+        Dim JObj As New DBUtilities.PCJupiterXLProd.grwsoilanalysis
 
         Try
             ' Each field is copied only when the table has the column and the value is not DBNull.

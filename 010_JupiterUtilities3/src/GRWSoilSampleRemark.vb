@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Imports System.Data
 Imports Microsoft.SqlServer.Server
 Imports Utilities
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 ''' <summary>
 ''' One remark on a soil sample, backed by a single DataRow. The properties are a copy of that row,
 ''' and UpdateRow writes them back.

@@ -1,4 +1,4 @@
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 
 Partial Public Class Grout
 

@@ -1,4 +1,4 @@
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 Imports Utilities.Strings
 ''' <summary>
 ''' One intake of a borehole, backed by a DataRow. The properties mirror the row's columns, and the

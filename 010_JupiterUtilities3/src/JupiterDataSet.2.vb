@@ -9,8 +9,6 @@ Imports Utilities.Strings
 ''' <remarks></remarks>
 Partial Public Class JupiterDataSet
 
-    Public PlantIdList As String
-    Public PlantList As String
 
     ''' <summary>
     ''' Input a list of PlantID key values and

@@ -214,11 +214,11 @@ Public Class LocalityBorhole
         End Try
     End Sub
 
-    Public Function JupiterObj() As JupiterUtilities3.PCJupiterXLProd.localityborhole
+    Public Function JupiterObj() As DBUtilities.PCJupiterXLProd.localityborhole
         ' This is outside the Try, so a Nothing DataRow throws to the caller instead of returning
         ' Nothing.
         Dim DataTable As System.Data.DataTable = DataRow.Table
-        Dim JObj As New JupiterUtilities3.PCJupiterXLProd.localityborhole
+        Dim JObj As New DBUtilities.PCJupiterXLProd.localityborhole
         Try
             With JObj
 
@@ -284,7 +284,7 @@ Public Class LocalityBorhole
     End Function
 
 
-    Public Sub UpdateRow(ByVal JObj As JupiterUtilities3.PCJupiterXLProd.localityborhole)
+    Public Sub UpdateRow(ByVal JObj As DBUtilities.PCJupiterXLProd.localityborhole)
         Try
         Catch ex As System.Exception
             MsgBox(ex.ToString)

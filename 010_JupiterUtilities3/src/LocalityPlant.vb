@@ -172,11 +172,11 @@ Public Class LocalityPlant
         End Try
     End Sub
 
-    Public Function JupiterObj() As JupiterUtilities3.PCJupiterXLProd.localityplant
+    Public Function JupiterObj() As DBUtilities.PCJupiterXLProd.localityplant
         ' This is outside the Try, so a Nothing DataRow throws to the caller instead of returning
         ' Nothing.
         Dim DataTable As System.Data.DataTable = DataRow.Table
-        Dim JObj As New JupiterUtilities3.PCJupiterXLProd.localityplant
+        Dim JObj As New DBUtilities.PCJupiterXLProd.localityplant
         Try
             With JObj
 
@@ -237,7 +237,7 @@ Public Class LocalityPlant
     End Function
 
 
-    Public Sub UpdateRow(ByVal JObj As JupiterUtilities3.PCJupiterXLProd.localityplant)
+    Public Sub UpdateRow(ByVal JObj As DBUtilities.PCJupiterXLProd.localityplant)
         Try
         Catch ex As System.Exception
             MsgBox(ex.ToString)

@@ -1,5 +1,5 @@
 Option Compare Text
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 Imports Utilities
 Partial Public Class POIAirSample
     Inherits JupiterObject

@@ -4,7 +4,7 @@ Imports System.Data.OleDb
 
 Imports Utilities
 Imports DBUtilities
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 
 Partial Public Class ProjectPhase
     Inherits JupiterObject
@@ -214,13 +214,13 @@ Partial Public Class ProjectPhase
 
     End Sub
 
-    Public Function JupiterObj() As JupiterUtilities3.PCJupiterXLProd.projectphase
+    Public Function JupiterObj() As DBUtilities.PCJupiterXLProd.projectphase
         Dim StackTrace As String = ""
 
         ' Read outside the Try, so a missing row or table throws to the caller instead of
         ' returning Nothing.
         Dim DataTable As DataTable = DataRow.Table
-        Dim JObj As New JupiterUtilities3.PCJupiterXLProd.projectphase
+        Dim JObj As New DBUtilities.PCJupiterXLProd.projectphase
 
         Try
 
@@ -274,7 +274,7 @@ Partial Public Class ProjectPhase
 
     End Function
 
-    Public Sub UpdateRow(ByVal JObj As JupiterUtilities3.PCJupiterXLProd.projectphase)
+    Public Sub UpdateRow(ByVal JObj As DBUtilities.PCJupiterXLProd.projectphase)
 
         Try
 

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports Utilities.Strings
 Imports System.Runtime.Remoting
 Imports Utilities
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 
 Partial Public Class Recovery
     Inherits JupiterObject

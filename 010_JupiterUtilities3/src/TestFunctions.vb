@@ -1,4 +1,4 @@
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 
 ''' <summary>
 ''' Test routines against the PCJupiterXL service. Each returns True when the call finished without
@@ -61,7 +61,7 @@ Public Module TestFunctions
                 End If
             End If
 
-            Dim LocalBore As New borehole
+            Dim LocalBore As New PCJupiterXLProd.borehole
             LocalBore.boreholeno = " 55. 2114"
             LocalBore.comments = "Opdateret af XYZ"
             LocalBore.guid = "6e2e5b98-e2a6-4c2d-abe2-3be2311b6980"
@@ -95,7 +95,7 @@ Public Module TestFunctions
                 End If
             End If
 
-            Dim LocalSampleSite As New samplesite
+            Dim LocalSampleSite As New PCJupiterXLProd.samplesite
             LocalSampleSite.dataowner = "RE"
             LocalSampleSite.datum = "EUREF89"
             LocalSampleSite.elevametho = "A"

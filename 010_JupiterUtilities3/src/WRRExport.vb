@@ -1,4 +1,4 @@
-Imports JupiterUtilities3.PCJupiterXLProd
+Imports DBUtilities.PCJupiterXLProd
 Imports Utilities
 Imports DBUtilities
 Imports System.Data.SqlClient
@@ -233,11 +233,11 @@ Public Class WRRExport
     ''' yet written back with UpdateRow are not exported. Any error while copying returns Nothing,
     ''' so callers must check for it.
     ''' </summary>
-    Public Function JupiterObj() As wrrexport
+    Public Function JupiterObj() As PCJupiterXLProd.wrrexport
         ' Read outside the Try, so a missing row throws to the caller instead of returning
         ' Nothing.
         Dim DT As DataTable = DataRow.Table
-        Dim WRRObj As New wrrexport
+        Dim WRRObj As New PCJupiterXLProd.wrrexport
         ' Now populate it
         Try
             ' Columns that are absent from the table or hold DBNull are left unset, so tables with
@@ -328,7 +328,7 @@ Public Class WRRExport
         End Try
     End Function
 
-    Public Sub UpdateRow(ByVal JObj As wrrexport)
+    Public Sub UpdateRow(ByVal JObj As PCJupiterXLProd.wrrexport)
         Try
             With JObj
 

@@ -102,14 +102,14 @@ Public Class AirSample
                 ' resultCode 0 means success; any other value carries its text in resultDetail. A
                 ' response without a receipt throws here and is reported as exception text through
                 ' the Catch.
-                If response.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = response.@return.receiptStruktur.resultDetail
+                If response.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = response.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
                 ' The test response is converted into the prod type. If conversion fails,
                 ' Me.Content keeps its earlier value and the read reports False.
-                Dim test As BBoringTest20.airSampleContentStruktur = response.@return.airSampleContentStruktur
+                Dim test As BBoringTest20.airSampleContentStruktur = response.[return].airSampleContentStruktur
                 '*** Convert response into Prod structure
                 If ConvertAirSampleContentTestToProd(test, Me.Content, ErrMessage) = False Then
                     Return False
@@ -132,13 +132,13 @@ Public Class AirSample
                 airSampleReadStruktur.sampleIdentifierStruktur = sampleIdentifierStruktur
                 Dim response = New BBoringProd20.AirSampleReadResponse1
                 response = DMP.BBServiceProd.AirSampleRead(New BBoringProd20.AirSampleReadRequest(airSampleReadStruktur))
-                If response.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = response.@return.receiptStruktur.resultDetail
+                If response.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = response.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
                 ' Prod data already has the field's type, so it is taken over without conversion.
-                Me.Content = response.@return.airSampleContentStruktur
+                Me.Content = response.[return].airSampleContentStruktur
             End If
 
             Return True
@@ -179,14 +179,14 @@ Public Class AirSample
                     CreateStruktur.airSampleContentStruktur = Content
 
                     Dim response = DMP.BBServiceTest.AirSampleCreate(New BBoringTest20.AirSampleCreateRequest(CreateStruktur))
-                    If response.@return.receiptStruktur.resultCode = 0 Then
+                    If response.[return].receiptStruktur.resultCode = 0 Then
                         ' Only SampleId is refreshed here. Exist stays False, so another Save on
                         ' the same object sends a second create request. The sampleId inside
                         ' Me.Content is not updated either.
-                        Me.SampleId = response.@return.airSampleReadStruktur.sampleIdentifierStruktur.sampleId
+                        Me.SampleId = response.[return].airSampleReadStruktur.sampleIdentifierStruktur.sampleId
                         Return True
                     Else
-                        ErrMessage = response.@return.receiptStruktur.resultDetail
+                        ErrMessage = response.[return].receiptStruktur.resultDetail
                         Return False
                     End If
 
@@ -198,11 +198,11 @@ Public Class AirSample
                     airSampleUpdateStruktur.airSampleContentStruktur = Content
 
                     Dim response = DMP.BBServiceTest.AirSampleUpdate(New BBoringTest20.AirSampleUpdateRequest(airSampleUpdateStruktur))
-                    If response.@return.receiptStruktur.resultCode = 0 Then
+                    If response.[return].receiptStruktur.resultCode = 0 Then
 
                         Return True
                     Else
-                        ErrMessage = response.@return.receiptStruktur.resultDetail
+                        ErrMessage = response.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -219,11 +219,11 @@ Public Class AirSample
                     CreateStruktur.airSampleContentStruktur = Me.Content
 
                     Dim response = DMP.BBServiceProd.AirSampleCreate(New BBoringProd20.AirSampleCreateRequest(CreateStruktur))
-                    If response.@return.receiptStruktur.resultCode = 0 Then
-                        Me.SampleId = response.@return.airSampleReadStruktur.sampleIdentifierStruktur.sampleId
+                    If response.[return].receiptStruktur.resultCode = 0 Then
+                        Me.SampleId = response.[return].airSampleReadStruktur.sampleIdentifierStruktur.sampleId
                         Return True
                     Else
-                        ErrMessage = response.@return.receiptStruktur.resultDetail
+                        ErrMessage = response.[return].receiptStruktur.resultDetail
                         Return False
                     End If
 
@@ -235,11 +235,11 @@ Public Class AirSample
                     airSampleUpdateStruktur.airSampleContentStruktur = Me.Content
 
                     Dim response = DMP.BBServiceProd.AirSampleUpdate(New BBoringProd20.AirSampleUpdateRequest(airSampleUpdateStruktur))
-                    If response.@return.receiptStruktur.resultCode = 0 Then
+                    If response.[return].receiptStruktur.resultCode = 0 Then
 
                         Return True
                     Else
-                        ErrMessage = response.@return.receiptStruktur.resultDetail
+                        ErrMessage = response.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -274,10 +274,10 @@ Public Class AirSample
 
                 Dim response As BBoringTest20.SampleFinishedResponse1
                 response = DMP.BBServiceTest.SampleFinished(New BBoringTest20.SampleFinishedRequest(sampleFinishedStruktur))
-                If response.@return.receiptStruktur.resultCode = 0 Then
+                If response.[return].receiptStruktur.resultCode = 0 Then
                     Return True
                 Else
-                    ErrMessage = response.@return.receiptStruktur.resultDetail
+                    ErrMessage = response.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             Else
@@ -295,10 +295,10 @@ Public Class AirSample
 
                 Dim response As BBoringProd20.SampleFinishedResponse1
                 response = DMP.BBServiceProd.SampleFinished(New BBoringProd20.SampleFinishedRequest(sampleFinishedStruktur))
-                If response.@return.receiptStruktur.resultCode = 0 Then
+                If response.[return].receiptStruktur.resultCode = 0 Then
                     Return True
                 Else
-                    ErrMessage = response.@return.receiptStruktur.resultDetail
+                    ErrMessage = response.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             End If
@@ -332,10 +332,10 @@ Public Class AirSample
 
                 Dim response As BBoringTest20.SampleApprovalResponse1
                 response = DMP.BBServiceTest.SampleApproval(New BBoringTest20.SampleApprovalRequest(sampleApprovalStruktur))
-                If response.@return.receiptStruktur.resultCode = 0 Then
+                If response.[return].receiptStruktur.resultCode = 0 Then
                     Return True
                 Else
-                    ErrMessage = response.@return.receiptStruktur.resultDetail
+                    ErrMessage = response.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             Else
@@ -355,10 +355,10 @@ Public Class AirSample
 
                 Dim response As BBoringProd20.SampleApprovalResponse1
                 response = DMP.BBServiceProd.SampleApproval(New BBoringProd20.SampleApprovalRequest(sampleApprovalStruktur))
-                If response.@return.receiptStruktur.resultCode = 0 Then
+                If response.[return].receiptStruktur.resultCode = 0 Then
                     Return True
                 Else
-                    ErrMessage = response.@return.receiptStruktur.resultDetail
+                    ErrMessage = response.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             End If
@@ -452,12 +452,12 @@ Public Class AirSample
                 response = DMP.BBServiceTest.AirSampleCreate(New BBoringTest20.AirSampleCreateRequest(airSampleCreateStruktur))
 
                 'Nedenstående er blot en sikring som man også kunne have i sit program, så man kan se af koden, om kaldet gik godt. 0 = Godt 
-                If response.@return.receiptStruktur.resultCode = 0 Then
-                    Me.SampleId = response.@return.airSampleReadStruktur.sampleIdentifierStruktur.sampleId
+                If response.[return].receiptStruktur.resultCode = 0 Then
+                    Me.SampleId = response.[return].airSampleReadStruktur.sampleIdentifierStruktur.sampleId
                     Return True
 
                 Else ' Hvis det ikke er 0 der kommer i resultCode så er der sket en fejl. 
-                    ErrMessage = response.@return.receiptStruktur.resultDetail
+                    ErrMessage = response.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             Else

@@ -230,10 +230,10 @@ Public Class JBorehole
                     Dim boreholeCreateResponse As BBoringTest20.BoreholeCreateResponse1 = BBServiceTest.BoreholeCreate(boreholeCreateRequest)
                     ' The create response carries the new number. It is stored in BoreholeNo so
                     ' that the construction and geology saves below address the new borehole.
-                    If boreholeCreateResponse.@return.receiptStruktur.resultCode = 0 Then
-                        BoreholeNo = boreholeCreateResponse.@return.boreholeReadStruktur.boreholeNo
+                    If boreholeCreateResponse.[return].receiptStruktur.resultCode = 0 Then
+                        BoreholeNo = boreholeCreateResponse.[return].boreholeReadStruktur.boreholeNo
                     Else
-                        ErrMessage = boreholeCreateResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeCreateResponse.[return].receiptStruktur.resultDetail
                         RetVal = False
                     End If
                 Else
@@ -244,8 +244,8 @@ Public Class JBorehole
                     boreholeUpdateStruk.boreholeContentStruktur.localities = Nothing
                     Dim boreholeUpdateRequest As New BBoringTest20.BoreholeUpdateRequest(boreholeUpdateStruk)
                     Dim boreholeUpdateResponse As BBoringTest20.BoreholeUpdateResponse1 = BBServiceTest.BoreholeUpdate(boreholeUpdateRequest)
-                    If boreholeUpdateResponse.@return.receiptStruktur.resultCode <> 0 Then
-                        ErrMessage = boreholeUpdateResponse.@return.receiptStruktur.resultDetail
+                    If boreholeUpdateResponse.[return].receiptStruktur.resultCode <> 0 Then
+                        ErrMessage = boreholeUpdateResponse.[return].receiptStruktur.resultDetail
                         RetVal = False
                     End If
                 End If
@@ -262,10 +262,10 @@ Public Class JBorehole
                     boreholeCreateStruk.boreholeContentStruktur = ContentStruktur
                     Dim boreholeCreateRequest As New BBoringProd20.BoreholeCreateRequest(boreholeCreateStruk)
                     Dim boreholeCreateResponse As BBoringProd20.BoreholeCreateResponse1 = BBServiceProd.BoreholeCreate(boreholeCreateRequest)
-                    If boreholeCreateResponse.@return.receiptStruktur.resultCode = 0 Then
-                        BoreholeNo = boreholeCreateResponse.@return.boreholeReadStruktur.boreholeNo
+                    If boreholeCreateResponse.[return].receiptStruktur.resultCode = 0 Then
+                        BoreholeNo = boreholeCreateResponse.[return].boreholeReadStruktur.boreholeNo
                     Else
-                        ErrMessage = boreholeCreateResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeCreateResponse.[return].receiptStruktur.resultDetail
                         RetVal = False
                     End If
                 Else
@@ -275,8 +275,8 @@ Public Class JBorehole
                     boreholeUpdateStruk.boreholeContentStruktur.localities = Nothing
                     Dim boreholeUpdateRequest As New BBoringProd20.BoreholeUpdateRequest(boreholeUpdateStruk)
                     Dim boreholeUpdateResponse As BBoringProd20.BoreholeUpdateResponse1 = BBServiceProd.BoreholeUpdate(boreholeUpdateRequest)
-                    If boreholeUpdateResponse.@return.receiptStruktur.resultCode <> 0 Then
-                        ErrMessage = boreholeUpdateResponse.@return.receiptStruktur.resultDetail
+                    If boreholeUpdateResponse.[return].receiptStruktur.resultCode <> 0 Then
+                        ErrMessage = boreholeUpdateResponse.[return].receiptStruktur.resultDetail
                         RetVal = False
                     End If
                 End If
@@ -320,10 +320,10 @@ Public Class JBorehole
                 Dim isAliveResponse As New BBoringTest20.isAliveResponse
                 isAliveResponse = BBServiceTest.isAlive(isAliveStruct)
                 ' Result code 0 is the only success.
-                If isAliveResponse.@return.resultCode = 0 Then
+                If isAliveResponse.[return].resultCode = 0 Then
                     Return True
                 Else
-                    ErrMessage = isAliveResponse.@return.resultDetail
+                    ErrMessage = isAliveResponse.[return].resultDetail
                     Return False
                 End If
             Else
@@ -335,10 +335,10 @@ Public Class JBorehole
                 Dim isAliveStruct As New BBoringProd20.isAliveRequest
                 Dim isAliveResponse As New BBoringProd20.isAliveResponse
                 isAliveResponse = BBServiceProd.isAlive(isAliveStruct)
-                If isAliveResponse.@return.resultCode = 0 Then
+                If isAliveResponse.[return].resultCode = 0 Then
                     Return True
                 Else
-                    ErrMessage = isAliveResponse.@return.resultDetail
+                    ErrMessage = isAliveResponse.[return].resultDetail
                     Return False
                 End If
             End If
@@ -366,10 +366,10 @@ Public Class JBorehole
                 Dim boreholeReadResponse As New BBoringTest20.BoreholeReadResponse1
                 ' The read result alone decides the answer; the returned content is not kept.
                 boreholeReadResponse = BBServiceTest.BoreholeRead(New BBoringTest20.BoreholeReadRequest(boreholeReadStruk))
-                If boreholeReadResponse.@return.receiptStruktur.resultCode = 0 Then
+                If boreholeReadResponse.[return].receiptStruktur.resultCode = 0 Then
                     Return True
                 Else
-                    ErrMessage = boreholeReadResponse.@return.receiptStruktur.resultDetail
+                    ErrMessage = boreholeReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             Else
@@ -382,10 +382,10 @@ Public Class JBorehole
                 boreholeReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeReadResponse As New BBoringProd20.BoreholeReadResponse1
                 boreholeReadResponse = BBServiceProd.BoreholeRead(New BBoringProd20.BoreholeReadRequest(boreholeReadStruk))
-                If boreholeReadResponse.@return.receiptStruktur.resultCode = 0 Then
+                If boreholeReadResponse.[return].receiptStruktur.resultCode = 0 Then
                     Return True
                 Else
-                    ErrMessage = boreholeReadResponse.@return.receiptStruktur.resultDetail
+                    ErrMessage = boreholeReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             End If
@@ -415,12 +415,12 @@ Public Class JBorehole
                 boreholeReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeReadResponse As New BBoringTest20.BoreholeReadResponse1
                 boreholeReadResponse = BBServiceTest.BoreholeRead(New BBoringTest20.BoreholeReadRequest(boreholeReadStruk))
-                If boreholeReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringTest20.boreholeContentStruktur = boreholeReadResponse.@return.boreholeContentStruktur
+                Dim tempStruk As BBoringTest20.boreholeContentStruktur = boreholeReadResponse.[return].boreholeContentStruktur
                 ' ConvertContentTestToProd assigns ContentStruktur only when the conversion
                 ' succeeds.
                 Dim RetVal As Boolean = ConvertContentTestToProd(tempStruk, ContentStruktur, ErrMessage)
@@ -435,9 +435,9 @@ Public Class JBorehole
                 boreholeReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeReadResponse As New BBoringProd20.BoreholeReadResponse1
                 boreholeReadResponse = BBServiceProd.BoreholeRead(New BBoringProd20.BoreholeReadRequest(boreholeReadStruk))
-                ContentStruktur = boreholeReadResponse.@return.boreholeContentStruktur
-                If boreholeReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeReadResponse.@return.receiptStruktur.resultDetail
+                ContentStruktur = boreholeReadResponse.[return].boreholeContentStruktur
+                If boreholeReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             End If
@@ -465,12 +465,12 @@ Public Class JBorehole
                 boreholeConstructionReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeConstructionReadResponse As New BBoringTest20.BoreholeConstructionReadResponse1
                 boreholeConstructionReadResponse = BBServiceTest.BoreholeConstructionRead(New BBoringTest20.BoreholeConstructionReadRequest(boreholeConstructionReadStruk))
-                If boreholeConstructionReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeConstructionReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeConstructionReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeConstructionReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringTest20.boreholeConstructionStruktur = boreholeConstructionReadResponse.@return.boreholeConstructionStruktur
+                Dim tempStruk As BBoringTest20.boreholeConstructionStruktur = boreholeConstructionReadResponse.[return].boreholeConstructionStruktur
                 ' The target is assigned only on success, so a failed conversion keeps the
                 ' previous ConstructionStruktur.
                 Dim RetVal As Boolean = ConvertConstructionTestToProd(tempStruk, ConstructionStruktur, ErrMessage)
@@ -485,13 +485,13 @@ Public Class JBorehole
                 boreholeConstructionReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeConstructionReadResponse As New BBoringProd20.BoreholeConstructionReadResponse1
                 boreholeConstructionReadResponse = BBServiceProd.BoreholeConstructionRead(New BBoringProd20.BoreholeConstructionReadRequest(boreholeConstructionReadStruk))
-                If boreholeConstructionReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeConstructionReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeConstructionReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeConstructionReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
                 ' No conversion is needed in production; the response structure is used directly.
-                ConstructionStruktur = boreholeConstructionReadResponse.@return.boreholeConstructionStruktur
+                ConstructionStruktur = boreholeConstructionReadResponse.[return].boreholeConstructionStruktur
             End If
 
             Return True
@@ -520,12 +520,12 @@ Public Class JBorehole
                 boreholeGeologyReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeGeologyReadResponse As New BBoringTest20.BoreholeGeologyReadResponse1
                 boreholeGeologyReadResponse = BBServiceTest.BoreholeGeologyRead(New BBoringTest20.BoreholeGeologyReadRequest(boreholeGeologyReadStruk))
-                If boreholeGeologyReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeGeologyReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeGeologyReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeGeologyReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringTest20.boreholeGeologyStruktur = boreholeGeologyReadResponse.@return.boreholeGeologyStruktur
+                Dim tempStruk As BBoringTest20.boreholeGeologyStruktur = boreholeGeologyReadResponse.[return].boreholeGeologyStruktur
                 ' As with construction, Geology keeps its old value when the conversion fails.
                 Dim RetVal As Boolean = ConvertGeologyTestToProd(tempStruk, Geology, ErrMessage)
                 If Not RetVal Then Return False
@@ -539,12 +539,12 @@ Public Class JBorehole
                 boreholeGeologyReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeGeologyReadResponse As New BBoringProd20.BoreholeGeologyReadResponse1
                 boreholeGeologyReadResponse = BBServiceProd.BoreholeGeologyRead(New BBoringProd20.BoreholeGeologyReadRequest(boreholeGeologyReadStruk))
-                If boreholeGeologyReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeGeologyReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeGeologyReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeGeologyReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Geology = boreholeGeologyReadResponse.@return.boreholeGeologyStruktur
+                Geology = boreholeGeologyReadResponse.[return].boreholeGeologyStruktur
             End If
 
             Return True
@@ -572,12 +572,12 @@ Public Class JBorehole
                 boreholeGeotechReportListStruk.dgunr = BoreholeNo
                 Dim boreholeGeotechReportResponse As New BBoringTest20.BoreholeGeotechReportListResponse1
                 boreholeGeotechReportResponse = BBServiceTest.BoreholeGeotechReportList(New BBoringTest20.BoreholeGeotechReportListRequest(boreholeGeotechReportListStruk))
-                If boreholeGeotechReportResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeGeotechReportResponse.@return.receiptStruktur.resultDetail
+                If boreholeGeotechReportResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeGeotechReportResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringTest20.boreholeGeotechReportStruktur() = boreholeGeotechReportResponse.@return.reports
+                Dim tempStruk As BBoringTest20.boreholeGeotechReportStruktur() = boreholeGeotechReportResponse.[return].reports
                 ' A Nothing list leaves both arrays as they were.
                 If Not IsNothing(tempStruk) Then
                     ' Both arrays get the report count as their length, so SaveReports can pair
@@ -604,14 +604,14 @@ Public Class JBorehole
                 boreholeGeotechReportListStruk.dgunr = BoreholeNo
                 Dim boreholeGeotechReportResponse As New BBoringProd20.BoreholeGeotechReportListResponse1
                 boreholeGeotechReportResponse = BBServiceProd.BoreholeGeotechReportList(New BBoringProd20.BoreholeGeotechReportListRequest(boreholeGeotechReportListStruk))
-                If boreholeGeotechReportResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeGeotechReportResponse.@return.receiptStruktur.resultDetail
+                If boreholeGeotechReportResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeGeotechReportResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
                 ' The production response array is used as it is; only the upload array is sized
                 ' to match it.
-                BoreholeReports = boreholeGeotechReportResponse.@return.reports
+                BoreholeReports = boreholeGeotechReportResponse.[return].reports
                 If Not IsNothing(BoreholeReports) Then
                     ReDim BoreholeReportFiles(BoreholeReports.Length - 1)
                 End If
@@ -704,11 +704,11 @@ Public Class JBorehole
                 boreholeCreateResponse = BBServiceTest.BoreholeCreate(New BBoringTest20.BoreholeCreateRequest(boreholeCreateStruk))
                 ' Only result code 0 yields a number; otherwise BoreholeNo keeps its previous
                 ' value.
-                If boreholeCreateResponse.@return.receiptStruktur.resultCode = 0 Then
-                    BoreholeNo = boreholeCreateResponse.@return.boreholeReadStruktur.boreholeNo
+                If boreholeCreateResponse.[return].receiptStruktur.resultCode = 0 Then
+                    BoreholeNo = boreholeCreateResponse.[return].boreholeReadStruktur.boreholeNo
                     Return True
                 Else
-                    ErrMessage = boreholeCreateResponse.@return.receiptStruktur.resultDetail
+                    ErrMessage = boreholeCreateResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             Else
@@ -733,11 +733,11 @@ Public Class JBorehole
                 boreholeCreateStruk.boreholeContentStruktur = boreholeContentStruk
                 Dim boreholeCreateResponse As BBoringProd20.BoreholeCreateResponse1
                 boreholeCreateResponse = BBServiceProd.BoreholeCreate(New BBoringProd20.BoreholeCreateRequest(boreholeCreateStruk))
-                If boreholeCreateResponse.@return.receiptStruktur.resultCode = 0 Then
-                    BoreholeNo = boreholeCreateResponse.@return.boreholeReadStruktur.boreholeNo
+                If boreholeCreateResponse.[return].receiptStruktur.resultCode = 0 Then
+                    BoreholeNo = boreholeCreateResponse.[return].boreholeReadStruktur.boreholeNo
                     Return True
                 Else
-                    ErrMessage = boreholeCreateResponse.@return.receiptStruktur.resultDetail
+                    ErrMessage = boreholeCreateResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             End If
@@ -775,10 +775,10 @@ Public Class JBorehole
                 ' The test service receives the converted copy; ContentStruktur itself is not
                 ' sent.
                 Dim boreholeUpdateResponse As BBoringTest20.BoreholeUpdateResponse1 = BBServiceTest.BoreholeUpdate(New BBoringTest20.BoreholeUpdateRequest(boreholeUpdateStruk))
-                If boreholeUpdateResponse.@return.receiptStruktur.resultCode = 0 Then
+                If boreholeUpdateResponse.[return].receiptStruktur.resultCode = 0 Then
                     Return True
                 Else
-                    ErrMessage = boreholeUpdateResponse.@return.receiptStruktur.resultDetail
+                    ErrMessage = boreholeUpdateResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             Else
@@ -790,10 +790,10 @@ Public Class JBorehole
                 Dim boreholeUpdateStruk As New BBoringProd20.boreholeUpdateStruktur
                 boreholeUpdateStruk.boreholeContentStruktur = ContentStruktur
                 Dim boreholeUpdateResponse As BBoringProd20.BoreholeUpdateResponse1 = BBServiceProd.BoreholeUpdate(New BBoringProd20.BoreholeUpdateRequest(boreholeUpdateStruk))
-                If boreholeUpdateResponse.@return.receiptStruktur.resultCode = 0 Then
+                If boreholeUpdateResponse.[return].receiptStruktur.resultCode = 0 Then
                     Return True
                 Else
-                    ErrMessage = boreholeUpdateResponse.@return.receiptStruktur.resultDetail
+                    ErrMessage = boreholeUpdateResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             End If
@@ -842,8 +842,8 @@ Public Class JBorehole
 
                     Dim boreholeConstructionCreateResponse As BBoringTest20.BoreholeConstructionCreateResponse1
                     boreholeConstructionCreateResponse = BBServiceTest.BoreholeConstructionCreate(New BBoringTest20.BoreholeConstructionCreateRequest(boreholeConstructionCreateStruk))
-                    If boreholeConstructionCreateResponse.@return.receiptStruktur.resultCode <> 0 Then
-                        ErrMessage = boreholeConstructionCreateResponse.@return.receiptStruktur.resultDetail
+                    If boreholeConstructionCreateResponse.[return].receiptStruktur.resultCode <> 0 Then
+                        ErrMessage = boreholeConstructionCreateResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -863,10 +863,10 @@ Public Class JBorehole
                     boreholeConstructionUpdateResponse = BBServiceTest.BoreholeConstructionUpdate(New BBoringTest20.BoreholeConstructionUpdateRequest(boreholeConstructionUpdateStruk))
                     ' A successful update returns here. The Return True below covers the cases
                     ' where only a create, or nothing at all, was sent.
-                    If boreholeConstructionUpdateResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeConstructionUpdateResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeConstructionUpdateResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeConstructionUpdateResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -894,8 +894,8 @@ Public Class JBorehole
 
                     Dim boreholeConstructionCreateResponse As BBoringProd20.BoreholeConstructionCreateResponse1
                     boreholeConstructionCreateResponse = BBServiceProd.BoreholeConstructionCreate(New BBoringProd20.BoreholeConstructionCreateRequest(boreholeConstructionCreateStruk))
-                    If boreholeConstructionCreateResponse.@return.receiptStruktur.resultCode <> 0 Then
-                        ErrMessage = boreholeConstructionCreateResponse.@return.receiptStruktur.resultDetail
+                    If boreholeConstructionCreateResponse.[return].receiptStruktur.resultCode <> 0 Then
+                        ErrMessage = boreholeConstructionCreateResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -913,10 +913,10 @@ Public Class JBorehole
 
                     Dim boreholeConstructionUpdateResponse As BBoringProd20.BoreholeConstructionUpdateResponse1
                     boreholeConstructionUpdateResponse = BBServiceProd.BoreholeConstructionUpdate(New BBoringProd20.BoreholeConstructionUpdateRequest(boreholeConstructionUpdateStruk))
-                    If boreholeConstructionUpdateResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeConstructionUpdateResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeConstructionUpdateResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeConstructionUpdateResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -966,10 +966,10 @@ Public Class JBorehole
                 Dim geologyCreateStruk As New BBoringTest20.boreholeGeologyCreateStruktur
                 geologyCreateStruk.boreholeGeologyStruktur = geologyStruk
                 Dim geologyCreateResponse As BBoringTest20.BoreholeGeologyCreateResponse1 = BBServiceTest.BoreholeGeologyCreate(New BBoringTest20.BoreholeGeologyCreateRequest(geologyCreateStruk))
-                If geologyCreateResponse.@return.receiptStruktur.resultCode = 0 Then
+                If geologyCreateResponse.[return].receiptStruktur.resultCode = 0 Then
                     Return True
                 Else
-                    ErrMessage = geologyCreateResponse.@return.receiptStruktur.resultDetail
+                    ErrMessage = geologyCreateResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             Else
@@ -987,10 +987,10 @@ Public Class JBorehole
                 Dim geologyCreateStruk As New BBoringProd20.boreholeGeologyCreateStruktur
                 geologyCreateStruk.boreholeGeologyStruktur = Geology
                 Dim geologyCreateResponse As BBoringProd20.BoreholeGeologyCreateResponse1 = BBServiceProd.BoreholeGeologyCreate(New BBoringProd20.BoreholeGeologyCreateRequest(geologyCreateStruk))
-                If geologyCreateResponse.@return.receiptStruktur.resultCode = 0 Then
+                If geologyCreateResponse.[return].receiptStruktur.resultCode = 0 Then
                     Return True
                 Else
-                    ErrMessage = geologyCreateResponse.@return.receiptStruktur.resultDetail
+                    ErrMessage = geologyCreateResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             End If
@@ -1024,12 +1024,12 @@ Public Class JBorehole
                     boreholeGeotechReportCreateStruk1.report = BoreholeReportFiles(i).report
                     Dim boreholeGeotechReportCreateResponse As BBoringTest20.BoreholeGeotechReportCreateResponse1 = Nothing
                     boreholeGeotechReportCreateResponse = BBServiceTest.BoreholeGeotechReportCreate(New BBoringTest20.BoreholeGeotechReportCreateRequest(boreholeGeotechReportCreateStruk1))
-                    If boreholeGeotechReportCreateResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeGeotechReportCreateResponse.[return].receiptStruktur.resultCode = 0 Then
                         ' The returned fileId goes into the report at the same index, keeping the
                         ' two arrays paired.
-                        BoreholeReports(i).fileId = boreholeGeotechReportCreateResponse.@return.fileId
+                        BoreholeReports(i).fileId = boreholeGeotechReportCreateResponse.[return].fileId
                     Else
-                        ErrMessage = boreholeGeotechReportCreateResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeGeotechReportCreateResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 Next
@@ -1044,10 +1044,10 @@ Public Class JBorehole
                     Dim boreholeGeotechReportCreateStruk1 As BBoringProd20.boreholeGeotechReportCreateStruktur = BoreholeReportFiles(i)
                     Dim boreholeGeotechReportCreateResponse As BBoringProd20.BoreholeGeotechReportCreateResponse1 = Nothing
                     boreholeGeotechReportCreateResponse = BBServiceProd.BoreholeGeotechReportCreate(New BBoringProd20.BoreholeGeotechReportCreateRequest(boreholeGeotechReportCreateStruk1))
-                    If boreholeGeotechReportCreateResponse.@return.receiptStruktur.resultCode = 0 Then
-                        BoreholeReports(i).fileId = boreholeGeotechReportCreateResponse.@return.fileId
+                    If boreholeGeotechReportCreateResponse.[return].receiptStruktur.resultCode = 0 Then
+                        BoreholeReports(i).fileId = boreholeGeotechReportCreateResponse.[return].fileId
                     Else
-                        ErrMessage = boreholeGeotechReportCreateResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeGeotechReportCreateResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 Next
@@ -1117,7 +1117,7 @@ Public Class JBorehole
                 ' it by property name.
                 Dim WLevel As New DMPUtilities.JupiterWriteTest12.watlevel
                 ConvertObject(WatLevel, WLevel, ErrMessage)
-                Dim RetStruk As DMPUtilities.JupiterWriteTest12.elementError() = jw.insertWatLevelPw(New DMPUtilities.JupiterWriteTest12.insertWatLevelPwRequest(WLevel)).@return
+                Dim RetStruk As DMPUtilities.JupiterWriteTest12.elementError() = jw.insertWatLevelPw(New DMPUtilities.JupiterWriteTest12.insertWatLevelPwRequest(WLevel)).[return]
                 ' An empty error array means success. When there are several errors, only the
                 ' first message is kept.
                 If RetStruk.Length > 0 Then
@@ -1127,7 +1127,7 @@ Public Class JBorehole
                 Dim jw As DMPUtilities.JupiterWrite12.JupiterWrite = DMPUtilities.DMP.GetJupiterServiceProd12(Username, Password, ErrMessage)
                 If jw Is Nothing Then Return False
 
-                Dim RetStruk As DMPUtilities.JupiterWrite12.elementError() = jw.insertWatLevelPw(New DMPUtilities.JupiterWrite12.insertWatLevelPwRequest(WatLevel)).@return
+                Dim RetStruk As DMPUtilities.JupiterWrite12.elementError() = jw.insertWatLevelPw(New DMPUtilities.JupiterWrite12.insertWatLevelPwRequest(WatLevel)).[return]
                 If RetStruk.Length > 0 Then
                     ErrMessage = RetStruk(0).errorMesage
                 End If
@@ -1157,13 +1157,13 @@ Public Class JBorehole
 
                 Dim WLevel As New DMPUtilities.JupiterWriteTest12.watlevel
                 ConvertObject(WatLevel, WLevel, ErrMessage)
-                Dim RetStruk As DMPUtilities.JupiterWriteTest12.elementError() = jw.updateWatLevelPw(New DMPUtilities.JupiterWriteTest12.updateWatLevelPwRequest(WLevel)).@return
+                Dim RetStruk As DMPUtilities.JupiterWriteTest12.elementError() = jw.updateWatLevelPw(New DMPUtilities.JupiterWriteTest12.updateWatLevelPwRequest(WLevel)).[return]
                 ErrMessage = RetStruk(0).errorMesage
             Else
                 Dim jw As DMPUtilities.JupiterWrite12.JupiterWrite = DMPUtilities.DMP.GetJupiterServiceProd12(Username, Password, ErrMessage)
                 If jw Is Nothing Then Return False
 
-                Dim RetStruk As DMPUtilities.JupiterWrite12.elementError() = jw.updateWatLevelPw(New DMPUtilities.JupiterWrite12.updateWatLevelPwRequest(WatLevel)).@return
+                Dim RetStruk As DMPUtilities.JupiterWrite12.elementError() = jw.updateWatLevelPw(New DMPUtilities.JupiterWrite12.updateWatLevelPwRequest(WatLevel)).[return]
                 ErrMessage = RetStruk(0).errorMesage
             End If
 
@@ -1200,12 +1200,12 @@ Public Class JBorehole
                 boreholeConstructionReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeConstructionReadResponse As New BBoringTest20.BoreholeConstructionReadResponse1
                 boreholeConstructionReadResponse = BBServiceTest.BoreholeConstructionRead(New BBoringTest20.BoreholeConstructionReadRequest(boreholeConstructionReadStruk))
-                If boreholeConstructionReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeConstructionReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeConstructionReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeConstructionReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringTest20.boreholeConstructionStruktur = boreholeConstructionReadResponse.@return.boreholeConstructionStruktur
+                Dim tempStruk As BBoringTest20.boreholeConstructionStruktur = boreholeConstructionReadResponse.[return].boreholeConstructionStruktur
                 If tempStruk.borhDiam IsNot Nothing Then
                     Dim boreholeBorhDiamDeleteStruk As New BBoringTest20.boreholeBorhDiamDeleteStruktur
                     ' Sized to the entry count. For example, three diameters fill keys(0) to
@@ -1219,10 +1219,10 @@ Public Class JBorehole
                     boreholeBorhDiamDeleteStruk.boreholeNo = BoreholeNo
                     boreholeBorhDiamDeleteStruk.diameterNoList = keys
                     Dim boreholeBorhDiamDeleteResponse As BBoringTest20.BoreholeConstructionBorhDiamDeleteResponse = BBServiceTest.BoreholeConstructionBorhDiamDelete(New BBoringTest20.BoreholeConstructionBorhDiamDeleteRequest(boreholeBorhDiamDeleteStruk))
-                    If boreholeBorhDiamDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeBorhDiamDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeBorhDiamDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeBorhDiamDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -1236,12 +1236,12 @@ Public Class JBorehole
                 boreholeConstructionReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeConstructionReadResponse As New BBoringProd20.BoreholeConstructionReadResponse1
                 boreholeConstructionReadResponse = BBServiceProd.BoreholeConstructionRead(New BBoringProd20.BoreholeConstructionReadRequest(boreholeConstructionReadStruk))
-                If boreholeConstructionReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeConstructionReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeConstructionReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeConstructionReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringProd20.boreholeConstructionStruktur = boreholeConstructionReadResponse.@return.boreholeConstructionStruktur
+                Dim tempStruk As BBoringProd20.boreholeConstructionStruktur = boreholeConstructionReadResponse.[return].boreholeConstructionStruktur
                 ' Same rule in production: no entries means no delete call.
                 If tempStruk.borhDiam IsNot Nothing Then
                     Dim boreholeBorhDiamDeleteStruk As New BBoringProd20.boreholeBorhDiamDeleteStruktur
@@ -1254,10 +1254,10 @@ Public Class JBorehole
                     boreholeBorhDiamDeleteStruk.boreholeNo = BoreholeNo
                     boreholeBorhDiamDeleteStruk.diameterNoList = keys
                     Dim boreholeBorhDiamDeleteResponse As BBoringProd20.BoreholeConstructionBorhDiamDeleteResponse = BBServiceProd.BoreholeConstructionBorhDiamDelete(New BBoringProd20.BoreholeConstructionBorhDiamDeleteRequest(boreholeBorhDiamDeleteStruk))
-                    If boreholeBorhDiamDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeBorhDiamDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeBorhDiamDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeBorhDiamDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -1288,12 +1288,12 @@ Public Class JBorehole
                 boreholeConstructionReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeConstructionReadResponse As New BBoringTest20.BoreholeConstructionReadResponse1
                 boreholeConstructionReadResponse = BBServiceTest.BoreholeConstructionRead(New BBoringTest20.BoreholeConstructionReadRequest(boreholeConstructionReadStruk))
-                If boreholeConstructionReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeConstructionReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeConstructionReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeConstructionReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringTest20.boreholeConstructionStruktur = boreholeConstructionReadResponse.@return.boreholeConstructionStruktur
+                Dim tempStruk As BBoringTest20.boreholeConstructionStruktur = boreholeConstructionReadResponse.[return].boreholeConstructionStruktur
                 If tempStruk.casing IsNot Nothing Then
                     Dim boreholeCasingDeleteStruk As New BBoringTest20.boreholeCasingDeleteStruktur
                     Dim keys(tempStruk.casing.Length - 1) As Integer?
@@ -1305,10 +1305,10 @@ Public Class JBorehole
                     boreholeCasingDeleteStruk.boreholeNo = BoreholeNo
                     boreholeCasingDeleteStruk.casingNoList = keys
                     Dim boreholeCasingDeleteResponse As BBoringTest20.BoreholeConstructionCasingDeleteResponse = BBServiceTest.BoreholeConstructionCasingDelete(New BBoringTest20.BoreholeConstructionCasingDeleteRequest(boreholeCasingDeleteStruk))
-                    If boreholeCasingDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeCasingDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeCasingDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeCasingDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -1322,12 +1322,12 @@ Public Class JBorehole
                 boreholeConstructionReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeConstructionReadResponse As New BBoringProd20.BoreholeConstructionReadResponse1
                 boreholeConstructionReadResponse = BBServiceProd.BoreholeConstructionRead(New BBoringProd20.BoreholeConstructionReadRequest(boreholeConstructionReadStruk))
-                If boreholeConstructionReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeConstructionReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeConstructionReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeConstructionReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringProd20.boreholeConstructionStruktur = boreholeConstructionReadResponse.@return.boreholeConstructionStruktur
+                Dim tempStruk As BBoringProd20.boreholeConstructionStruktur = boreholeConstructionReadResponse.[return].boreholeConstructionStruktur
                 If tempStruk.casing IsNot Nothing Then
                     Dim boreholeCasingDeleteStruk As New BBoringProd20.boreholeCasingDeleteStruktur
                     Dim keys(tempStruk.casing.Length - 1) As Integer?
@@ -1339,10 +1339,10 @@ Public Class JBorehole
                     boreholeCasingDeleteStruk.boreholeNo = BoreholeNo
                     boreholeCasingDeleteStruk.casingNoList = keys
                     Dim boreholeCasingDeleteResponse As BBoringProd20.BoreholeConstructionCasingDeleteResponse = BBServiceProd.BoreholeConstructionCasingDelete(New BBoringProd20.BoreholeConstructionCasingDeleteRequest(boreholeCasingDeleteStruk))
-                    If boreholeCasingDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeCasingDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeCasingDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeCasingDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -1373,12 +1373,12 @@ Public Class JBorehole
                 boreholeConstructionReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeConstructionReadResponse As New BBoringTest20.BoreholeConstructionReadResponse1
                 boreholeConstructionReadResponse = BBServiceTest.BoreholeConstructionRead(New BBoringTest20.BoreholeConstructionReadRequest(boreholeConstructionReadStruk))
-                If boreholeConstructionReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeConstructionReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeConstructionReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeConstructionReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringTest20.boreholeConstructionStruktur = boreholeConstructionReadResponse.@return.boreholeConstructionStruktur
+                Dim tempStruk As BBoringTest20.boreholeConstructionStruktur = boreholeConstructionReadResponse.[return].boreholeConstructionStruktur
                 If tempStruk.intake IsNot Nothing Then
                     Dim boreholeIntakeDeleteStruk As New BBoringTest20.boreholeIntakeDeleteStruktur
                     Dim keys(tempStruk.intake.Length - 1) As Integer?
@@ -1390,10 +1390,10 @@ Public Class JBorehole
                     boreholeIntakeDeleteStruk.boreholeNo = BoreholeNo
                     boreholeIntakeDeleteStruk.intakeNoList = keys
                     Dim boreholeIntakeDeleteResponse As BBoringTest20.BoreholeConstructionIntakeDeleteResponse = BBServiceTest.BoreholeConstructionIntakeDelete(New BBoringTest20.BoreholeConstructionIntakeDeleteRequest(boreholeIntakeDeleteStruk))
-                    If boreholeIntakeDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeIntakeDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeIntakeDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeIntakeDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -1407,12 +1407,12 @@ Public Class JBorehole
                 boreholeConstructionReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeConstructionReadResponse As New BBoringProd20.BoreholeConstructionReadResponse1
                 boreholeConstructionReadResponse = BBServiceProd.BoreholeConstructionRead(New BBoringProd20.BoreholeConstructionReadRequest(boreholeConstructionReadStruk))
-                If boreholeConstructionReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeConstructionReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeConstructionReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeConstructionReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringProd20.boreholeConstructionStruktur = boreholeConstructionReadResponse.@return.boreholeConstructionStruktur
+                Dim tempStruk As BBoringProd20.boreholeConstructionStruktur = boreholeConstructionReadResponse.[return].boreholeConstructionStruktur
                 If tempStruk.intake IsNot Nothing Then
                     Dim boreholeIntakeDeleteStruk As New BBoringProd20.boreholeIntakeDeleteStruktur
                     Dim keys(tempStruk.intake.Length - 1) As Integer?
@@ -1424,10 +1424,10 @@ Public Class JBorehole
                     boreholeIntakeDeleteStruk.boreholeNo = BoreholeNo
                     boreholeIntakeDeleteStruk.intakeNoList = keys
                     Dim boreholeIntakeDeleteResponse As BBoringProd20.BoreholeConstructionIntakeDeleteResponse = BBServiceProd.BoreholeConstructionIntakeDelete(New BBoringProd20.BoreholeConstructionIntakeDeleteRequest(boreholeIntakeDeleteStruk))
-                    If boreholeIntakeDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeIntakeDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeIntakeDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeIntakeDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -1458,12 +1458,12 @@ Public Class JBorehole
                 boreholeConstructionReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeConstructionReadResponse As New BBoringTest20.BoreholeConstructionReadResponse1
                 boreholeConstructionReadResponse = BBServiceTest.BoreholeConstructionRead(New BBoringTest20.BoreholeConstructionReadRequest(boreholeConstructionReadStruk))
-                If boreholeConstructionReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeConstructionReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeConstructionReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeConstructionReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringTest20.boreholeConstructionStruktur = boreholeConstructionReadResponse.@return.boreholeConstructionStruktur
+                Dim tempStruk As BBoringTest20.boreholeConstructionStruktur = boreholeConstructionReadResponse.[return].boreholeConstructionStruktur
                 If tempStruk.screen IsNot Nothing Then
                     Dim boreholeScreenDeleteStruk As New BBoringTest20.boreholeScreenDeleteStruktur
                     Dim keys(tempStruk.screen.Length - 1) As Integer?
@@ -1475,10 +1475,10 @@ Public Class JBorehole
                     boreholeScreenDeleteStruk.boreholeNo = BoreholeNo
                     boreholeScreenDeleteStruk.screenNoList = keys
                     Dim boreholeScreenDeleteResponse As BBoringTest20.BoreholeConstructionScreenDeleteResponse = BBServiceTest.BoreholeConstructionScreenDelete(New BBoringTest20.BoreholeConstructionScreenDeleteRequest(boreholeScreenDeleteStruk))
-                    If boreholeScreenDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeScreenDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeScreenDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeScreenDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -1492,12 +1492,12 @@ Public Class JBorehole
                 boreholeConstructionReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeConstructionReadResponse As New BBoringProd20.BoreholeConstructionReadResponse1
                 boreholeConstructionReadResponse = BBServiceProd.BoreholeConstructionRead(New BBoringProd20.BoreholeConstructionReadRequest(boreholeConstructionReadStruk))
-                If boreholeConstructionReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeConstructionReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeConstructionReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeConstructionReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringProd20.boreholeConstructionStruktur = boreholeConstructionReadResponse.@return.boreholeConstructionStruktur
+                Dim tempStruk As BBoringProd20.boreholeConstructionStruktur = boreholeConstructionReadResponse.[return].boreholeConstructionStruktur
                 If tempStruk.screen IsNot Nothing Then
                     Dim boreholeScreenDeleteStruk As New BBoringProd20.boreholeScreenDeleteStruktur
                     Dim keys(tempStruk.screen.Length - 1) As Integer?
@@ -1509,10 +1509,10 @@ Public Class JBorehole
                     boreholeScreenDeleteStruk.boreholeNo = BoreholeNo
                     boreholeScreenDeleteStruk.screenNoList = keys
                     Dim boreholeScreenDeleteResponse As BBoringProd20.BoreholeConstructionScreenDeleteResponse = BBServiceProd.BoreholeConstructionScreenDelete(New BBoringProd20.BoreholeConstructionScreenDeleteRequest(boreholeScreenDeleteStruk))
-                    If boreholeScreenDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeScreenDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeScreenDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeScreenDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -1542,12 +1542,12 @@ Public Class JBorehole
                 boreholeConstructionReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeConstructionReadResponse As New BBoringTest20.BoreholeConstructionReadResponse1
                 boreholeConstructionReadResponse = BBServiceTest.BoreholeConstructionRead(New BBoringTest20.BoreholeConstructionReadRequest(boreholeConstructionReadStruk))
-                If boreholeConstructionReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeConstructionReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeConstructionReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeConstructionReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringTest20.boreholeConstructionStruktur = boreholeConstructionReadResponse.@return.boreholeConstructionStruktur
+                Dim tempStruk As BBoringTest20.boreholeConstructionStruktur = boreholeConstructionReadResponse.[return].boreholeConstructionStruktur
                 If tempStruk.watlevMP IsNot Nothing Then
                     Dim boreholeWatlevMPDeleteStruk As New BBoringTest20.boreholeWatlevMPDeleteStruktur
                     Dim keys(tempStruk.watlevMP.Length - 1) As Integer?
@@ -1559,10 +1559,10 @@ Public Class JBorehole
                     boreholeWatlevMPDeleteStruk.boreholeNo = BoreholeNo
                     boreholeWatlevMPDeleteStruk.watLevMPNoList = keys
                     Dim boreholeWatlevMPDeleteResponse As BBoringTest20.BoreholeConstructionWatlevMPDeleteResponse = BBServiceTest.BoreholeConstructionWatlevMPDelete(New BBoringTest20.BoreholeConstructionWatlevMPDeleteRequest(boreholeWatlevMPDeleteStruk))
-                    If boreholeWatlevMPDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeWatlevMPDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeWatlevMPDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeWatlevMPDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -1576,12 +1576,12 @@ Public Class JBorehole
                 boreholeConstructionReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeConstructionReadResponse As New BBoringProd20.BoreholeConstructionReadResponse1
                 boreholeConstructionReadResponse = BBServiceProd.BoreholeConstructionRead(New BBoringProd20.BoreholeConstructionReadRequest(boreholeConstructionReadStruk))
-                If boreholeConstructionReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeConstructionReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeConstructionReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeConstructionReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringProd20.boreholeConstructionStruktur = boreholeConstructionReadResponse.@return.boreholeConstructionStruktur
+                Dim tempStruk As BBoringProd20.boreholeConstructionStruktur = boreholeConstructionReadResponse.[return].boreholeConstructionStruktur
                 If tempStruk.watlevMP IsNot Nothing Then
                     Dim boreholeWatlevMPDeleteStruk As New BBoringProd20.boreholeWatlevMPDeleteStruktur
                     Dim keys(tempStruk.watlevMP.Length - 1) As Integer?
@@ -1593,10 +1593,10 @@ Public Class JBorehole
                     boreholeWatlevMPDeleteStruk.boreholeNo = BoreholeNo
                     boreholeWatlevMPDeleteStruk.watLevMPNoList = keys
                     Dim boreholeWatlevMPDeleteResponse As BBoringProd20.BoreholeConstructionWatlevMPDeleteResponse = BBServiceProd.BoreholeConstructionWatlevMPDelete(New BBoringProd20.BoreholeConstructionWatlevMPDeleteRequest(boreholeWatlevMPDeleteStruk))
-                    If boreholeWatlevMPDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeWatlevMPDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeWatlevMPDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeWatlevMPDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -1627,12 +1627,12 @@ Public Class JBorehole
                 boreholeGeologyReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeGeologyReadResponse As New BBoringTest20.BoreholeGeologyReadResponse1
                 boreholeGeologyReadResponse = BBServiceTest.BoreholeGeologyRead(New BBoringTest20.BoreholeGeologyReadRequest(boreholeGeologyReadStruk))
-                If boreholeGeologyReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeGeologyReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeGeologyReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeGeologyReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringTest20.boreholeGeologyStruktur = boreholeGeologyReadResponse.@return.boreholeGeologyStruktur
+                Dim tempStruk As BBoringTest20.boreholeGeologyStruktur = boreholeGeologyReadResponse.[return].boreholeGeologyStruktur
                 If tempStruk.lithSamp IsNot Nothing Then
                     Dim boreholeLithSampDeleteStruk As New BBoringTest20.boreholeLithSampDeleteStruktur
                     ' Sample numbers are plain Integer keys here, whereas the construction deletes
@@ -1646,10 +1646,10 @@ Public Class JBorehole
                     boreholeLithSampDeleteStruk.boreholeNo = BoreholeNo
                     boreholeLithSampDeleteStruk.sampleNo = keys
                     Dim boreholeLithSampDeleteResponse As BBoringTest20.BoreholeGeologyLithSampDeleteResponse = BBServiceTest.BoreholeGeologyLithSampDelete(New BBoringTest20.BoreholeGeologyLithSampDeleteRequest(boreholeLithSampDeleteStruk))
-                    If boreholeLithSampDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeLithSampDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeLithSampDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeLithSampDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -1663,12 +1663,12 @@ Public Class JBorehole
                 boreholeGeologyReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeGeologyReadResponse As New BBoringProd20.BoreholeGeologyReadResponse1
                 boreholeGeologyReadResponse = BBServiceProd.BoreholeGeologyRead(New BBoringProd20.BoreholeGeologyReadRequest(boreholeGeologyReadStruk))
-                If boreholeGeologyReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeGeologyReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeGeologyReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeGeologyReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringProd20.boreholeGeologyStruktur = boreholeGeologyReadResponse.@return.boreholeGeologyStruktur
+                Dim tempStruk As BBoringProd20.boreholeGeologyStruktur = boreholeGeologyReadResponse.[return].boreholeGeologyStruktur
                 If tempStruk.lithSamp IsNot Nothing Then
                     Dim boreholeLithSampDeleteStruk As New BBoringProd20.boreholeLithSampDeleteStruktur
                     Dim keys(tempStruk.lithSamp.Length - 1) As Integer
@@ -1680,10 +1680,10 @@ Public Class JBorehole
                     boreholeLithSampDeleteStruk.boreholeNo = BoreholeNo
                     boreholeLithSampDeleteStruk.sampleNo = keys
                     Dim boreholeLithSampDeleteResponse As BBoringProd20.BoreholeGeologyLithSampDeleteResponse = BBServiceProd.BoreholeGeologyLithSampDelete(New BBoringProd20.BoreholeGeologyLithSampDeleteRequest(boreholeLithSampDeleteStruk))
-                    If boreholeLithSampDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeLithSampDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeLithSampDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeLithSampDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -1714,12 +1714,12 @@ Public Class JBorehole
                 boreholeGeologyReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeGeologyReadResponse As New BBoringTest20.BoreholeGeologyReadResponse1
                 boreholeGeologyReadResponse = BBServiceTest.BoreholeGeologyRead(New BBoringTest20.BoreholeGeologyReadRequest(boreholeGeologyReadStruk))
-                If boreholeGeologyReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeGeologyReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeGeologyReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeGeologyReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringTest20.boreholeGeologyStruktur = boreholeGeologyReadResponse.@return.boreholeGeologyStruktur
+                Dim tempStruk As BBoringTest20.boreholeGeologyStruktur = boreholeGeologyReadResponse.[return].boreholeGeologyStruktur
                 If tempStruk.analyses IsNot Nothing Then
                     Dim boreholeAnalysesDeleteStruk As New BBoringTest20.boreholeAnalysesDeleteStruktur
                     ' keys is first sized for every analysis and filled from the front, with index
@@ -1747,10 +1747,10 @@ Public Class JBorehole
                     boreholeAnalysesDeleteStruk.sampleNo = SampleNo
                     boreholeAnalysesDeleteStruk.analysisNoList = keys
                     Dim boreholeAnalysesDeleteResponse As BBoringTest20.BoreholeGeologyAnalysesDeleteResponse = BBServiceTest.BoreholeGeologyAnalysesDelete(New BBoringTest20.BoreholeGeologyAnalysesDeleteRequest(boreholeAnalysesDeleteStruk))
-                    If boreholeAnalysesDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeAnalysesDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeAnalysesDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeAnalysesDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -1764,12 +1764,12 @@ Public Class JBorehole
                 boreholeGeologyReadStruk.boreholeNo = BoreholeNo
                 Dim boreholeGeologyReadResponse As New BBoringProd20.BoreholeGeologyReadResponse1
                 boreholeGeologyReadResponse = BBServiceProd.BoreholeGeologyRead(New BBoringProd20.BoreholeGeologyReadRequest(boreholeGeologyReadStruk))
-                If boreholeGeologyReadResponse.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = boreholeGeologyReadResponse.@return.receiptStruktur.resultDetail
+                If boreholeGeologyReadResponse.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = boreholeGeologyReadResponse.[return].receiptStruktur.resultDetail
                     Return False
                 End If
 
-                Dim tempStruk As BBoringProd20.boreholeGeologyStruktur = boreholeGeologyReadResponse.@return.boreholeGeologyStruktur
+                Dim tempStruk As BBoringProd20.boreholeGeologyStruktur = boreholeGeologyReadResponse.[return].boreholeGeologyStruktur
                 If tempStruk.analyses IsNot Nothing Then
                     Dim boreholeAnalysesDeleteStruk As New BBoringProd20.boreholeAnalysesDeleteStruktur
                     Dim keys(tempStruk.analyses.Length - 1) As Integer?
@@ -1787,10 +1787,10 @@ Public Class JBorehole
                     boreholeAnalysesDeleteStruk.sampleNo = SampleNo
                     boreholeAnalysesDeleteStruk.analysisNoList = keys
                     Dim boreholeAnalysesDeleteResponse As BBoringProd20.BoreholeGeologyAnalysesDeleteResponse = BBServiceProd.BoreholeGeologyAnalysesDelete(New BBoringProd20.BoreholeGeologyAnalysesDeleteRequest(boreholeAnalysesDeleteStruk))
-                    If boreholeAnalysesDeleteResponse.@return.receiptStruktur.resultCode = 0 Then
+                    If boreholeAnalysesDeleteResponse.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = boreholeAnalysesDeleteResponse.@return.receiptStruktur.resultDetail
+                        ErrMessage = boreholeAnalysesDeleteResponse.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If

@@ -50,7 +50,7 @@ Public Module Misc
 			End If
 
 			Return True
-		Catch ex As Exception
+		Catch ex As System.Exception
 			' Any exception, including a failed service call, becomes False with the full
 			' exception text.
 			ErrMessage = ex.ToString
@@ -88,7 +88,7 @@ Public Module Misc
 			End If
 
 			Return True
-		Catch ex As Exception
+		Catch ex As System.Exception
 			ErrMessage = ex.ToString
 			Return False
 		End Try
@@ -557,7 +557,7 @@ Public Module Misc
 			End If
 
 			Return True
-		Catch ex As Exception
+		Catch ex As System.Exception
 			' The exception text replaces ErrMessage, so messages gathered from earlier failed
 			' steps are lost.
 			ErrMessage = ex.ToString
@@ -784,7 +784,7 @@ Public Module Misc
 			End If
 
 			Return True
-		Catch ex As Exception
+		Catch ex As System.Exception
 			' The exception text replaces ErrMessage, dropping messages from earlier steps.
 			ErrMessage = ex.ToString
 			Return False
@@ -833,7 +833,7 @@ Public Module Misc
 				ErrMessage = BoreholeBoreDocCreateResponse1.return.receiptStruktur.resultDetail
 				Return False
 			End If
-		Catch ex As Exception
+		Catch ex As System.Exception
 			' Only ex.Message is returned here, while the delete functions above return
 			' ex.ToString.
 			ErrMessage = ex.Message
@@ -869,7 +869,7 @@ Public Module Misc
 				ErrMessage = BoreholeBoreDocDeleteResponse1.return.receiptStruktur.resultDetail
 				Return False
 			End If
-		Catch ex As Exception
+		Catch ex As System.Exception
 			ErrMessage = ex.Message
 			Return False
 		End Try

@@ -64,15 +64,15 @@ Public Class SampleSite
                 Response1 = DMP.BBServiceTest.SampleSiteRead(New BBoringTest20.SampleSiteReadRequest(Request))
                 ' A resultCode of 0 means success. Any other code puts the service's resultDetail
                 ' in ErrMessage.
-                If Response1.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = Response1.@return.receiptStruktur.resultDetail
+                If Response1.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = Response1.[return].receiptStruktur.resultDetail
                     HasError = True
                     Exist = False
                     Return False
                 End If
                 ' If conversion fails, SampleSiteContent keeps its previous value, because the
                 ' converter assigns its output only on success.
-                If ConvertSampleSiteContentTestToProd(Response1.@return.sampleSiteContentStruktur, SampleSiteContent, ErrMessage) = False Then
+                If ConvertSampleSiteContentTestToProd(Response1.[return].sampleSiteContentStruktur, SampleSiteContent, ErrMessage) = False Then
                     HasError = True
                     Exist = False
                     Return False
@@ -88,9 +88,9 @@ Public Class SampleSite
                 Response1 = DMP.BBServiceProd.SampleSiteRead(New BBoringProd20.SampleSiteReadRequest(Request))
                 ' Unlike the test branch, this replaces the content before the result code is
                 ' checked. A failed read therefore still overwrites what was held.
-                SampleSiteContent = Response1.@return.sampleSiteContentStruktur
-                If Response1.@return.receiptStruktur.resultCode <> 0 Then
-                    ErrMessage = Response1.@return.receiptStruktur.resultDetail
+                SampleSiteContent = Response1.[return].sampleSiteContentStruktur
+                If Response1.[return].receiptStruktur.resultCode <> 0 Then
+                    ErrMessage = Response1.[return].receiptStruktur.resultDetail
                     HasError = True
                     Exist = False
                     Return False
@@ -127,15 +127,15 @@ Public Class SampleSite
                     Dim Request As New BBoringTest20.sampleSiteCreateStruktur
                     Request.sampleSiteContentStruktur = SampleSiteContentTest
                     Dim Response1 As BBoringTest20.SampleSiteCreateResponse1 = DMP.BBServiceTest.SampleSiteCreate(New BBoringTest20.SampleSiteCreateRequest(Request))
-                    If Response1.@return.receiptStruktur.resultCode = 0 Then
+                    If Response1.[return].receiptStruktur.resultCode = 0 Then
                         ' The new id is stored both here and in SampleSiteContent, with its
                         ' Specified flag set so the XML serializer writes it. The next Save then
                         ' takes the update path.
-                        SampleSiteId = Response1.@return.sampleSiteReadStruktur.sampleSiteId
+                        SampleSiteId = Response1.[return].sampleSiteReadStruktur.sampleSiteId
                         SampleSiteContent.sampleSiteId = SampleSiteId
                         SampleSiteContent.sampleSiteIdSpecified = True
                     Else
-                        ErrMessage = Response1.@return.receiptStruktur.resultDetail
+                        ErrMessage = Response1.[return].receiptStruktur.resultDetail
                         Return False
                     End If
 
@@ -145,8 +145,8 @@ Public Class SampleSite
                     ' Update requests never carry localities, in either service version.
                     Request.sampleSiteContentStruktur.localities = Nothing
                     Dim Response1 As BBoringTest20.SampleSiteUpdateResponse1 = DMP.BBServiceTest.SampleSiteUpdate(New BBoringTest20.SampleSiteUpdateRequest(Request))
-                    If Response1.@return.receiptStruktur.resultCode <> 0 Then
-                        ErrMessage = Response1.@return.receiptStruktur.resultDetail
+                    If Response1.[return].receiptStruktur.resultCode <> 0 Then
+                        ErrMessage = Response1.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -160,12 +160,12 @@ Public Class SampleSite
                     Dim Request As New BBoringProd20.sampleSiteCreateStruktur
                     Request.sampleSiteContentStruktur = SampleSiteContent
                     Dim Response1 As BBoringProd20.SampleSiteCreateResponse1 = DMP.BBServiceProd.SampleSiteCreate(New BBoringProd20.SampleSiteCreateRequest(Request))
-                    If Response1.@return.receiptStruktur.resultCode = 0 Then
-                        SampleSiteId = Response1.@return.sampleSiteReadStruktur.sampleSiteId
+                    If Response1.[return].receiptStruktur.resultCode = 0 Then
+                        SampleSiteId = Response1.[return].sampleSiteReadStruktur.sampleSiteId
                         SampleSiteContent.sampleSiteId = SampleSiteId
                         SampleSiteContent.sampleSiteIdSpecified = True
                     Else
-                        ErrMessage = Response1.@return.receiptStruktur.resultDetail
+                        ErrMessage = Response1.[return].receiptStruktur.resultDetail
                         Return False
                     End If
 
@@ -174,10 +174,10 @@ Public Class SampleSite
                     Request.sampleSiteContentStruktur = SampleSiteContent
                     Request.sampleSiteContentStruktur.localities = Nothing
                     Dim Response1 As BBoringProd20.SampleSiteUpdateResponse1 = DMP.BBServiceProd.SampleSiteUpdate(New BBoringProd20.SampleSiteUpdateRequest(Request))
-                    If Response1.@return.receiptStruktur.resultCode = 0 Then
+                    If Response1.[return].receiptStruktur.resultCode = 0 Then
                         Return True
                     Else
-                        ErrMessage = Response1.@return.receiptStruktur.resultDetail
+                        ErrMessage = Response1.[return].receiptStruktur.resultDetail
                         Return False
                     End If
                 End If
@@ -212,11 +212,11 @@ Public Class SampleSite
                 Dim Request As New BBoringTest20.sampleSiteCreateStruktur
                 Request.sampleSiteContentStruktur = RequestSampleSite
                 Dim Response1 As BBoringTest20.SampleSiteCreateResponse1 = DMP.BBServiceTest.SampleSiteCreate(New BBoringTest20.SampleSiteCreateRequest(Request))
-                If Response1.@return.receiptStruktur.resultCode = 0 Then
-                    SampleSiteId = Response1.@return.sampleSiteReadStruktur.sampleSiteId
+                If Response1.[return].receiptStruktur.resultCode = 0 Then
+                    SampleSiteId = Response1.[return].sampleSiteReadStruktur.sampleSiteId
                     Return True
                 Else
-                    ErrMessage = Response1.@return.receiptStruktur.resultDetail
+                    ErrMessage = Response1.[return].receiptStruktur.resultDetail
                     Return False
                 End If
             End If

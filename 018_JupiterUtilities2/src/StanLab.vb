@@ -53,7 +53,7 @@ Public Class StanLab
                 Exist = LoadAnalysisFromIds(AnalysisIds, msg)
             End If
 
-        Catch ex As Exception
+        Catch ex As System.Exception
             Return
         End Try
     End Sub
@@ -149,7 +149,7 @@ Public Class StanLab
 
             Return True
 
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.ToString()
             Return False
         End Try
@@ -220,7 +220,7 @@ Public Class StanLab
 
             Return True
 
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.ToString()
             Return False
         End Try
@@ -313,7 +313,7 @@ Public Class StanLab
 
             Return True
 
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.ToString()
             Return False
         End Try
@@ -411,7 +411,7 @@ Public Class StanLab
 
             Return True
 
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.ToString()
             Return False
         End Try
@@ -463,7 +463,7 @@ Public Class StanLab
 
             Return True
 
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.ToString()
             Return False
         End Try
@@ -531,7 +531,7 @@ Public Class StanLab
                 Return saveResultsResp.AnalysisStructure(0).AnalysisResultStructure(0).AnalysisResultIdentifier
             End If
 
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.Message
             Return Nothing
         End Try
@@ -694,7 +694,7 @@ Public Class StanLab
 
             Return True
 
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.Message
             Return False
         End Try
@@ -847,7 +847,7 @@ Public Class StanLab
 
             Return True
 
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.Message
             Return False
         End Try

@@ -54,7 +54,7 @@ Public Class WaterSample
             ' The project given to the constructor overwrites whatever project the loaded content
             ' carried.
             Me.Content.SampleIdentifierStruktur.project = Me.Project
-        Catch ex As Exception
+        Catch ex As System.Exception
         End Try
     End Sub
 
@@ -71,7 +71,7 @@ Public Class WaterSample
                 Return False
             End If
             Return True
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.ToString
             Return False
         End Try
@@ -142,7 +142,7 @@ Public Class WaterSample
             End If
 
             Return True
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.ToString
             Return False
         End Try
@@ -222,7 +222,7 @@ Public Class WaterSample
                     End If
                 End If
             End If
-        Catch ex As Exception
+        Catch ex As System.Exception
             ' ex.ToString puts the full exception, including the stack trace, into ErrMessage. The
             ' converters and test-sample builders return only ex.Message.
             ErrMessage = ex.ToString
@@ -276,7 +276,7 @@ Public Class WaterSample
 
             End If
             Return True
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.ToString
             Return False
         End Try
@@ -329,7 +329,7 @@ Public Class WaterSample
             End If
 
             Return True
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.ToString
             Return False
         End Try
@@ -422,7 +422,7 @@ Public Class WaterSample
                 Return True
             End If
             Return True
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.Message
             Return False
         End Try
@@ -460,7 +460,7 @@ Public Class WaterSample
 
             ToStructure = ctest
             Return True
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.Message
             Return False
         End Try
@@ -694,7 +694,7 @@ Public Class WaterSample
             ' leaves Content as it was.
             ToStructure = ctest
             Return True
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.Message
             Return False
         End Try
@@ -896,7 +896,7 @@ Public Class WaterSample
             ' call when this conversion fails.
             ToStructure = ctest
             Return True
-        Catch ex As Exception
+        Catch ex As System.Exception
             ErrMessage = ex.Message
             Return False
         End Try

@@ -411,3 +411,10 @@ Public Class AnalysisSample
     End Function
 
 End Class
+
+''' <summary>
+''' What a sample's Action asks for. 10 and up wait for approval (see FormJupiterApprove).
+''' </summary>
+Public Enum ActionId
+    Add = 10
+End Enum

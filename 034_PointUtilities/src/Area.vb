@@ -743,7 +743,7 @@ Partial Public Class Area
                         ' An existing entry for the same PointId is looked up before a new one is
                         ' created.
                         SelectionId1 = Selection.SelectionIds.Find(PointUtilities.SelectionId.FindById(PointDataRow("PointId")))
-                        If IsNothing(SelectionId1) Then SelectionId1 = New SelectionId(Selection, PointDataRow("PointId"))
+                        If IsNothing(SelectionId1) Then SelectionId1 = New SelectionId(Selection, CType(PointDataRow("PointId"), Guid))
                         Selection.SelectionIds.Add(SelectionId1)
                     End If
                 Next PointDataRow

@@ -3,7 +3,7 @@ Imports Utilities.Strings
 
 ''' <summary>
 ''' One layer (geological unit) of a layer series, a row of Layers. Key is the short code written on
-''' logs and sent to Jupiter, Search and SearchFrost the texts that pick the layer from a sample
+''' logs and sent to Jupiter, Search, SearchFrost and SearchCACode the texts that pick the layer from a sample
 ''' description, Color its colour (ARGB integer in the row). The numeric columns are the layer's
 ''' parameter ranges (1 = lower, 2 = upper) that the classification checks and the CPT interpretation
 ''' read. SubLayers are the layers of the same series whose ParentId is this layer.
@@ -18,6 +18,7 @@ Public Class Layer
     Public Property Description As String
     Public Property Search As String
     Public Property SearchFrost As String
+    Public Property SearchCACode As String
     Public Property bah As String
     Public Property Sequence As Integer
     Public Property SoilTypeId As Integer
@@ -92,6 +93,7 @@ Public Class Layer
             Description = nz(DataRow.Item("Description"), "")
             Search = nz(DataRow.Item("Search"), "")
             SearchFrost = nz(DataRow.Item("SearchFrost"), "")
+            SearchCACode = nz(DataRow.Item("SearchCACode"), "")
             bah = nz(DataRow.Item("bah"), "")
             Sequence = nz(DataRow.Item("Sequence"), -999)
             SoilTypeId = nz(DataRow.Item("SoilTypeId"), -999)
@@ -144,6 +146,7 @@ Public Class Layer
             DataRow.Item("Description") = nulv(Description, "")
             DataRow.Item("Search") = nulv(Search, "")
             DataRow.Item("SearchFrost") = nulv(SearchFrost, "")
+            DataRow.Item("SearchCACode") = nulv(SearchCACode, "")
             DataRow.Item("bah") = nulv(bah, "")
             DataRow.Item("Sequence") = nulv(Sequence, -999)
             DataRow.Item("SoilTypeId") = nulv(SoilTypeId, -999)

@@ -130,7 +130,7 @@ Partial Public Class Point : Inherits PointObject
                     For Each Item As PointType In Project.PointTypes
                         If Item.Prefix.Length = N And Item.Jupiter = 2 Then
                             If Mid(PointNo, 1, N) = Item.Prefix Then
-                                PointType = Item.bab
+                                PointType = Item.PointType
                                 ' GoTo leaves both loops at once on the first match.
                                 GoTo PointTypeFound
                             End If

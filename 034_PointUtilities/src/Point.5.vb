@@ -27,9 +27,9 @@ Partial Public Class Point
             For Each I As Intake In Intakes.OrderBy(Function(Intk) Intk.StringNo).ThenBy(Function(Intk) Intk.IntakeNo).ThenBy(Function(Intk) Intk.ScreenNo)
                 ' Keep the numeric and text intake numbers in step in both directions. A text that
                 ' fails to convert is ignored.
-                If I.IntakeNo > 0 And I.IntakeNoStr = "" Then I.IntakeNoStr = Trim(I.IntakeNo.ToString)
+                If I.IntakeNo > 0 And I.Intake = "" Then I.Intake = Trim(I.IntakeNo.ToString)
                 Try
-                    If I.IntakeNo < 0 And IsNumeric(I.IntakeNoStr) Then I.IntakeNo = CInt(I.IntakeNoStr)
+                    If I.IntakeNo < 0 And IsNumeric(I.Intake) Then I.IntakeNo = CInt(I.Intake)
                 Catch ex As Exception
                 End Try
 
@@ -239,7 +239,7 @@ Partial Public Class Point
             ' A single placeholder diameter is added only when a method is set, none exist yet and
             ' the table is loaded.
             If Me.Method <> "" AndAlso Me.HoleDiameters.Count = 0 AndAlso (Not IsNothing(Me.PointDataSet.HoleDiametersDataTab)) Then
-                Me.HoleDiameters.Add(New HoleDiameter(Me, Nothing))
+                Me.HoleDiameters.Add(New HoleDiameter(Me))
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)

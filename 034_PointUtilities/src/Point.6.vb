@@ -589,7 +589,7 @@ Partial Public Class Point
                 Dim AnalysisSample As PointUtilities.AnalysisSample = Me.AnalysisSamples.Find(PointUtilities.AnalysisSample.FindBySSampleId(Sample.SampleId))
 
                 If IsNothing(AnalysisSample) Then
-                    AnalysisSample = New PointUtilities.AnalysisSample(Me, Nothing)
+                    AnalysisSample = New PointUtilities.AnalysisSample(Me)
 
                     AnalysisSample.sSampleId = Sample.SampleId
                     AnalysisSample.SampleNo = Sample.SampleNo
@@ -613,7 +613,7 @@ Partial Public Class Point
                 ' keeps its own UnitId.
                 Dim AnalysisValue As PointUtilities.AnalysisValue = AnalysisSample.AnalysisValues.Find(PointUtilities.AnalysisValue.FindByParameter(Sequence, ParameterId, MethodId))
                 If IsNothing(AnalysisValue) Then
-                    AnalysisValue = New PointUtilities.AnalysisValue(AnalysisSample, Nothing)
+                    AnalysisValue = New PointUtilities.AnalysisValue(AnalysisSample)
                     AnalysisValue.Sequence = Sequence
                     AnalysisValue.ParameterId = ParameterId
                     AnalysisValue.MethodId = MethodId

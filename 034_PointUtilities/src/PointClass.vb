@@ -229,7 +229,7 @@ Partial Public Class Point
 
     Public Shared Function FindByDistance(x As Double, y As Double, MaxDistance As Double) As Predicate(Of Point)
         ' Only X1 and Y1 are used. A point exactly at MaxDistance matches.
-        Return Function(Point As Point) Misc.Distance(Point.X1, x, Point.Y1, y) <= MaxDistance
+        Return Function(Point As Point) Lines.DistanceBetweenPoints(Point.X1, Point.Y1, x, y) <= MaxDistance
     End Function
 
     Public Shared Function FindByDistance(x As Double, y As Double, dx As Double, dy As Double) As Predicate(Of Point)

@@ -200,8 +200,8 @@ Partial Public Class Project
                 Section = New Section(Me)
                 Sections.Add(Section)
             End If
-            Section.Section = "Default"
-            Section.SearchMode = Section.SearchModes.Default
+            Section.SectionName = "Default"
+            Section.SearchMode = SearchModeSection.SearchByDefault
             Section.Active = True
             ' The row receives the new name, mode and Active flag before the search runs and the
             ' section is saved.
@@ -225,8 +225,8 @@ Partial Public Class Project
                 Section = New Section(Me)
                 Sections.Add(Section)
             End If
-            Section.Section = "Simple"
-            Section.SearchMode = Section.SearchModes.Simple
+            Section.SectionName = "Simple"
+            Section.SearchMode = SearchModeSection.SearchSimple
             Section.Active = True
             Section.UpdateRow()
 

@@ -380,6 +380,7 @@ Partial Public Class Project
         Primary = 1
         Secondary
         UTM32EUREF89 = 5
+        UTM = UTM32EUREF89
     End Enum
     ''' <summary>
     ''' The members after SearchBy3ClickMap take 2 to 6 implicitly, so inserting a member renumbers

@@ -2077,7 +2077,7 @@ Exits2:
                     Me.SampleType = "O"
                 End If
             Else
-                Me.SampleType = SampType.Code
+                Me.SampleType = SampType.SampleType
                 ' A "B" record with a rock symbol is treated as a described interval and retyped
                 ' the same way.
                 If Me.SampleType = "B" And LithSamp.ROCKSYMBOL <> "" Then

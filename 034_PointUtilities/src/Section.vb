@@ -1225,7 +1225,7 @@ Public Class Section
                                             SectionPoint = SectionPoints.Find(SectionPoint.FindByPointId(DataRow("PointId")))
                                             If IsNothing(SectionPoint) Then
                                                 NewSectionPoint = True
-                                                SectionPoint = New SectionPoint(Me, DataRow("PointId"))
+                                                SectionPoint = New SectionPoint(Me, CType(DataRow("PointId"), Guid))
                                             End If
                                         ElseIf DBFormat = "JupiterXL" Then
                                             SectionPoint = SectionPoints.Find(SectionPoint.FindByBoreholeNo(BoreholeNo))
@@ -1430,7 +1430,7 @@ Public Class Section
                                                     SectionPoint = SectionPoints.Find(SectionPoint.FindByPointId(DataRow("PointId")))
                                                     If IsNothing(SectionPoint) Then
                                                         NewSectionPoint = True
-                                                        SectionPoint = New SectionPoint(Me, DataRow("PointId"))
+                                                        SectionPoint = New SectionPoint(Me, CType(DataRow("PointId"), Guid))
                                                     End If
                                                 ElseIf DBFormat = "JupiterXL" Then
                                                     SectionPoint = SectionPoints.Find(SectionPoint.FindByBoreholeNo(BoreholeNo))
@@ -1571,7 +1571,7 @@ Public Class Section
                                 i += 1
                                 SectionPoint = New SectionPoint
                                 If DBFormat = "CalraVan" Then
-                                    SectionPoint = New SectionPoint(Me, DataRow("PointId"))
+                                    SectionPoint = New SectionPoint(Me, CType(DataRow("PointId"), Guid))
                                 ElseIf DBFormat = "JupiterXL" Then
                                     SectionPoint = New SectionPoint(Me, BoreholeNo)
                                 End If
@@ -2169,7 +2169,7 @@ Public Class Section
                         Next
                         NewAlignment.Projection = Projection
                         NewAlignment.sAlignmentId = AlignmentId
-                        NewAlignment.AlignmentType = PointUtilities.Alignment.AlignmentTypes.CrossSection
+                        NewAlignment.AlignmentType = PointUtilities.Project.SubSectionType.CrossSection
                         NewAlignment.CrossAt = Station1
                         NewAlignment.UpdateWKT()
                         NewAlignment.UpdateRow()

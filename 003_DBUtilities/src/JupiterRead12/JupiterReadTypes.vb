@@ -311,6 +311,39 @@ Namespace JupiterRead12
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterReadV120")>  _
+    Partial Public Class dataRecord
+        Inherits Object
+        Implements System.ComponentModel.INotifyPropertyChanged
+        
+        Private dataField As String()
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute("data", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
+        Public Property data() As String()
+            Get
+                Return Me.dataField
+            End Get
+            Set
+                Me.dataField = value
+                Me.RaisePropertyChanged("data")
+            End Set
+        End Property
+        
+        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            Dim propertyChanged As System.ComponentModel.PropertyChangedEventHandler = Me.PropertyChangedEvent
+            If (Not (propertyChanged) Is Nothing) Then
+                propertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+            End If
+        End Sub
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9037.0"),  _
+     System.SerializableAttribute(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterReadV120")>  _
     Partial Public Class deposEnv
         Inherits Object
         Implements System.ComponentModel.INotifyPropertyChanged
@@ -523,6 +556,53 @@ Namespace JupiterRead12
     Partial Public Class drwSampleRemark
         Inherits Object
         Implements System.ComponentModel.INotifyPropertyChanged
+        
+        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            Dim propertyChanged As System.ComponentModel.PropertyChangedEventHandler = Me.PropertyChangedEvent
+            If (Not (propertyChanged) Is Nothing) Then
+                propertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+            End If
+        End Sub
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9037.0"),  _
+     System.SerializableAttribute(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterReadV120")>  _
+    Partial Public Class elementError
+        Inherits Object
+        Implements System.ComponentModel.INotifyPropertyChanged
+        
+        Private elementNameField As String
+        
+        Private errorMesageField As String
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
+        Public Property elementName() As String
+            Get
+                Return Me.elementNameField
+            End Get
+            Set
+                Me.elementNameField = value
+                Me.RaisePropertyChanged("elementName")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=1)>  _
+        Public Property errorMesage() As String
+            Get
+                Return Me.errorMesageField
+            End Get
+            Set
+                Me.errorMesageField = value
+                Me.RaisePropertyChanged("errorMesage")
+            End Set
+        End Property
         
         Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
         
@@ -1151,6 +1231,34 @@ Namespace JupiterRead12
         Inherits Object
         Implements System.ComponentModel.INotifyPropertyChanged
         
+        Private errorField As elementError
+        
+        Private resultsetField As selectResultSet
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
+        Public Property [error]() As elementError
+            Get
+                Return Me.errorField
+            End Get
+            Set
+                Me.errorField = value
+                Me.RaisePropertyChanged("error")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=1)>  _
+        Public Property resultset() As selectResultSet
+            Get
+                Return Me.resultsetField
+            End Get
+            Set
+                Me.resultsetField = value
+                Me.RaisePropertyChanged("resultset")
+            End Set
+        End Property
+        
         Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
         
         Protected Sub RaisePropertyChanged(ByVal propertyName As String)
@@ -1169,6 +1277,76 @@ Namespace JupiterRead12
     Partial Public Class selectResultSet
         Inherits Object
         Implements System.ComponentModel.INotifyPropertyChanged
+        
+        Private columnNamesField As String()
+        
+        Private columnTypesField As String()
+        
+        Private numColsField As Integer
+        
+        Private numRowsField As Integer
+        
+        Private recordsField As dataRecord()
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute("columnNames", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
+        Public Property columnNames() As String()
+            Get
+                Return Me.columnNamesField
+            End Get
+            Set
+                Me.columnNamesField = value
+                Me.RaisePropertyChanged("columnNames")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute("columnTypes", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=1)>  _
+        Public Property columnTypes() As String()
+            Get
+                Return Me.columnTypesField
+            End Get
+            Set
+                Me.columnTypesField = value
+                Me.RaisePropertyChanged("columnTypes")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=2)>  _
+        Public Property numCols() As Integer
+            Get
+                Return Me.numColsField
+            End Get
+            Set
+                Me.numColsField = value
+                Me.RaisePropertyChanged("numCols")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=3)>  _
+        Public Property numRows() As Integer
+            Get
+                Return Me.numRowsField
+            End Get
+            Set
+                Me.numRowsField = value
+                Me.RaisePropertyChanged("numRows")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute("records", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=4)>  _
+        Public Property records() As dataRecord()
+            Get
+                Return Me.recordsField
+            End Get
+            Set
+                Me.recordsField = value
+                Me.RaisePropertyChanged("records")
+            End Set
+        End Property
         
         Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
         

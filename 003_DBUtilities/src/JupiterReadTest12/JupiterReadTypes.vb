@@ -539,6 +539,53 @@ Namespace JupiterReadTest12
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterReadV120")>  _
+    Partial Public Class elementError
+        Inherits Object
+        Implements System.ComponentModel.INotifyPropertyChanged
+        
+        Private elementNameField As String
+        
+        Private errorMesageField As String
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
+        Public Property elementName() As String
+            Get
+                Return Me.elementNameField
+            End Get
+            Set
+                Me.elementNameField = value
+                Me.RaisePropertyChanged("elementName")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=1)>  _
+        Public Property errorMesage() As String
+            Get
+                Return Me.errorMesageField
+            End Get
+            Set
+                Me.errorMesageField = value
+                Me.RaisePropertyChanged("errorMesage")
+            End Set
+        End Property
+        
+        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            Dim propertyChanged As System.ComponentModel.PropertyChangedEventHandler = Me.PropertyChangedEvent
+            If (Not (propertyChanged) Is Nothing) Then
+                propertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+            End If
+        End Sub
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9037.0"),  _
+     System.SerializableAttribute(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterReadV120")>  _
     Partial Public Class fieldWatCond
         Inherits Object
         Implements System.ComponentModel.INotifyPropertyChanged
@@ -1150,6 +1197,34 @@ Namespace JupiterReadTest12
     Partial Public Class selectResult
         Inherits Object
         Implements System.ComponentModel.INotifyPropertyChanged
+        
+        Private errorField As elementError
+        
+        Private resultsetField As selectResultSet
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
+        Public Property [error]() As elementError
+            Get
+                Return Me.errorField
+            End Get
+            Set
+                Me.errorField = value
+                Me.RaisePropertyChanged("error")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=1)>  _
+        Public Property resultset() As selectResultSet
+            Get
+                Return Me.resultsetField
+            End Get
+            Set
+                Me.resultsetField = value
+                Me.RaisePropertyChanged("resultset")
+            End Set
+        End Property
         
         Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
         

@@ -8265,6 +8265,655 @@ Namespace PCJupiterXLProd
         Inherits Object
         Implements System.ComponentModel.INotifyPropertyChanged
         
+        Private guidBorecatchcondField As String
+        
+        Private boreholeidField As Long
+        
+        Private boreholeidSpecifiedField As Boolean
+        
+        Private boreholenoField As String
+        
+        Private permissionidField As Long
+        
+        Private permissionidSpecifiedField As Boolean
+        
+        Private permissionnoField As Long
+        
+        Private permissionnoSpecifiedField As Boolean
+        
+        Private guidField As String
+        
+        Private administratoridField As Long
+        
+        Private irrigateareaField As Double
+        
+        Private irrigateareaSpecifiedField As Boolean
+        
+        Private nozzlecompressionField As Double
+        
+        Private nozzlecompressionSpecifiedField As Boolean
+        
+        Private leaseareaField As Double
+        
+        Private leaseareaSpecifiedField As Boolean
+        
+        Private nozzlesizeField As Double
+        
+        Private nozzlesizeSpecifiedField As Boolean
+        
+        Private remarkField As String
+        
+        Private insertdateField As Date
+        
+        Private insertdateSpecifiedField As Boolean
+        
+        Private updatedateField As Date
+        
+        Private updatedateSpecifiedField As Boolean
+        
+        Private insertuserField As String
+        
+        Private updateuserField As String
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
+        Public Property guidBorecatchcond() As String
+            Get
+                Return Me.guidBorecatchcondField
+            End Get
+            Set
+                Me.guidBorecatchcondField = value
+                Me.RaisePropertyChanged("guidBorecatchcond")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=1)>  _
+        Public Property boreholeid() As Long
+            Get
+                Return Me.boreholeidField
+            End Get
+            Set
+                Me.boreholeidField = value
+                Me.RaisePropertyChanged("boreholeid")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property boreholeidSpecified() As Boolean
+            Get
+                Return Me.boreholeidSpecifiedField
+            End Get
+            Set
+                Me.boreholeidSpecifiedField = value
+                Me.RaisePropertyChanged("boreholeidSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=2)>  _
+        Public Property boreholeno() As String
+            Get
+                Return Me.boreholenoField
+            End Get
+            Set
+                Me.boreholenoField = value
+                Me.RaisePropertyChanged("boreholeno")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=3)>  _
+        Public Property permissionid() As Long
+            Get
+                Return Me.permissionidField
+            End Get
+            Set
+                Me.permissionidField = value
+                Me.RaisePropertyChanged("permissionid")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property permissionidSpecified() As Boolean
+            Get
+                Return Me.permissionidSpecifiedField
+            End Get
+            Set
+                Me.permissionidSpecifiedField = value
+                Me.RaisePropertyChanged("permissionidSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=4)>  _
+        Public Property permissionno() As Long
+            Get
+                Return Me.permissionnoField
+            End Get
+            Set
+                Me.permissionnoField = value
+                Me.RaisePropertyChanged("permissionno")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property permissionnoSpecified() As Boolean
+            Get
+                Return Me.permissionnoSpecifiedField
+            End Get
+            Set
+                Me.permissionnoSpecifiedField = value
+                Me.RaisePropertyChanged("permissionnoSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=5)>  _
+        Public Property guid() As String
+            Get
+                Return Me.guidField
+            End Get
+            Set
+                Me.guidField = value
+                Me.RaisePropertyChanged("guid")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=6)>  _
+        Public Property administratorid() As Long
+            Get
+                Return Me.administratoridField
+            End Get
+            Set
+                Me.administratoridField = value
+                Me.RaisePropertyChanged("administratorid")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=7)>  _
+        Public Property irrigatearea() As Double
+            Get
+                Return Me.irrigateareaField
+            End Get
+            Set
+                Me.irrigateareaField = value
+                Me.RaisePropertyChanged("irrigatearea")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property irrigateareaSpecified() As Boolean
+            Get
+                Return Me.irrigateareaSpecifiedField
+            End Get
+            Set
+                Me.irrigateareaSpecifiedField = value
+                Me.RaisePropertyChanged("irrigateareaSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=8)>  _
+        Public Property nozzlecompression() As Double
+            Get
+                Return Me.nozzlecompressionField
+            End Get
+            Set
+                Me.nozzlecompressionField = value
+                Me.RaisePropertyChanged("nozzlecompression")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property nozzlecompressionSpecified() As Boolean
+            Get
+                Return Me.nozzlecompressionSpecifiedField
+            End Get
+            Set
+                Me.nozzlecompressionSpecifiedField = value
+                Me.RaisePropertyChanged("nozzlecompressionSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=9)>  _
+        Public Property leasearea() As Double
+            Get
+                Return Me.leaseareaField
+            End Get
+            Set
+                Me.leaseareaField = value
+                Me.RaisePropertyChanged("leasearea")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property leaseareaSpecified() As Boolean
+            Get
+                Return Me.leaseareaSpecifiedField
+            End Get
+            Set
+                Me.leaseareaSpecifiedField = value
+                Me.RaisePropertyChanged("leaseareaSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=10)>  _
+        Public Property nozzlesize() As Double
+            Get
+                Return Me.nozzlesizeField
+            End Get
+            Set
+                Me.nozzlesizeField = value
+                Me.RaisePropertyChanged("nozzlesize")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property nozzlesizeSpecified() As Boolean
+            Get
+                Return Me.nozzlesizeSpecifiedField
+            End Get
+            Set
+                Me.nozzlesizeSpecifiedField = value
+                Me.RaisePropertyChanged("nozzlesizeSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=11)>  _
+        Public Property remark() As String
+            Get
+                Return Me.remarkField
+            End Get
+            Set
+                Me.remarkField = value
+                Me.RaisePropertyChanged("remark")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=12)>  _
+        Public Property insertdate() As Date
+            Get
+                Return Me.insertdateField
+            End Get
+            Set
+                Me.insertdateField = value
+                Me.RaisePropertyChanged("insertdate")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property insertdateSpecified() As Boolean
+            Get
+                Return Me.insertdateSpecifiedField
+            End Get
+            Set
+                Me.insertdateSpecifiedField = value
+                Me.RaisePropertyChanged("insertdateSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=13)>  _
+        Public Property updatedate() As Date
+            Get
+                Return Me.updatedateField
+            End Get
+            Set
+                Me.updatedateField = value
+                Me.RaisePropertyChanged("updatedate")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property updatedateSpecified() As Boolean
+            Get
+                Return Me.updatedateSpecifiedField
+            End Get
+            Set
+                Me.updatedateSpecifiedField = value
+                Me.RaisePropertyChanged("updatedateSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=14)>  _
+        Public Property insertuser() As String
+            Get
+                Return Me.insertuserField
+            End Get
+            Set
+                Me.insertuserField = value
+                Me.RaisePropertyChanged("insertuser")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=15)>  _
+        Public Property updateuser() As String
+            Get
+                Return Me.updateuserField
+            End Get
+            Set
+                Me.updateuserField = value
+                Me.RaisePropertyChanged("updateuser")
+            End Set
+        End Property
+        
+        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            Dim propertyChanged As System.ComponentModel.PropertyChangedEventHandler = Me.PropertyChangedEvent
+            If (Not (propertyChanged) Is Nothing) Then
+                propertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+            End If
+        End Sub
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9037.0"),  _
+     System.SerializableAttribute(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
+    Partial Public Class fieldwatsoiltype
+        Inherits Object
+        Implements System.ComponentModel.INotifyPropertyChanged
+        
+        Private guidFieldwatcondField As String
+        
+        Private boreholeidField As Long
+        
+        Private boreholeidSpecifiedField As Boolean
+        
+        Private boreholenoField As String
+        
+        Private permissionidField As Long
+        
+        Private permissionidSpecifiedField As Boolean
+        
+        Private guidField As String
+        
+        Private subsoiltypeField As String
+        
+        Private administratoridField As Long
+        
+        Private subsoiltypeareaField As Double
+        
+        Private subsoiltypeareaSpecifiedField As Boolean
+        
+        Private remarkField As String
+        
+        Private permissionnoField As Long
+        
+        Private permissionnoSpecifiedField As Boolean
+        
+        Private insertdateField As Date
+        
+        Private insertdateSpecifiedField As Boolean
+        
+        Private updatedateField As Date
+        
+        Private updatedateSpecifiedField As Boolean
+        
+        Private insertuserField As String
+        
+        Private updateuserField As String
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
+        Public Property guidFieldwatcond() As String
+            Get
+                Return Me.guidFieldwatcondField
+            End Get
+            Set
+                Me.guidFieldwatcondField = value
+                Me.RaisePropertyChanged("guidFieldwatcond")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=1)>  _
+        Public Property boreholeid() As Long
+            Get
+                Return Me.boreholeidField
+            End Get
+            Set
+                Me.boreholeidField = value
+                Me.RaisePropertyChanged("boreholeid")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property boreholeidSpecified() As Boolean
+            Get
+                Return Me.boreholeidSpecifiedField
+            End Get
+            Set
+                Me.boreholeidSpecifiedField = value
+                Me.RaisePropertyChanged("boreholeidSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=2)>  _
+        Public Property boreholeno() As String
+            Get
+                Return Me.boreholenoField
+            End Get
+            Set
+                Me.boreholenoField = value
+                Me.RaisePropertyChanged("boreholeno")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=3)>  _
+        Public Property permissionid() As Long
+            Get
+                Return Me.permissionidField
+            End Get
+            Set
+                Me.permissionidField = value
+                Me.RaisePropertyChanged("permissionid")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property permissionidSpecified() As Boolean
+            Get
+                Return Me.permissionidSpecifiedField
+            End Get
+            Set
+                Me.permissionidSpecifiedField = value
+                Me.RaisePropertyChanged("permissionidSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=4)>  _
+        Public Property guid() As String
+            Get
+                Return Me.guidField
+            End Get
+            Set
+                Me.guidField = value
+                Me.RaisePropertyChanged("guid")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=5)>  _
+        Public Property subsoiltype() As String
+            Get
+                Return Me.subsoiltypeField
+            End Get
+            Set
+                Me.subsoiltypeField = value
+                Me.RaisePropertyChanged("subsoiltype")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=6)>  _
+        Public Property administratorid() As Long
+            Get
+                Return Me.administratoridField
+            End Get
+            Set
+                Me.administratoridField = value
+                Me.RaisePropertyChanged("administratorid")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=7)>  _
+        Public Property subsoiltypearea() As Double
+            Get
+                Return Me.subsoiltypeareaField
+            End Get
+            Set
+                Me.subsoiltypeareaField = value
+                Me.RaisePropertyChanged("subsoiltypearea")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property subsoiltypeareaSpecified() As Boolean
+            Get
+                Return Me.subsoiltypeareaSpecifiedField
+            End Get
+            Set
+                Me.subsoiltypeareaSpecifiedField = value
+                Me.RaisePropertyChanged("subsoiltypeareaSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=8)>  _
+        Public Property remark() As String
+            Get
+                Return Me.remarkField
+            End Get
+            Set
+                Me.remarkField = value
+                Me.RaisePropertyChanged("remark")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=9)>  _
+        Public Property permissionno() As Long
+            Get
+                Return Me.permissionnoField
+            End Get
+            Set
+                Me.permissionnoField = value
+                Me.RaisePropertyChanged("permissionno")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property permissionnoSpecified() As Boolean
+            Get
+                Return Me.permissionnoSpecifiedField
+            End Get
+            Set
+                Me.permissionnoSpecifiedField = value
+                Me.RaisePropertyChanged("permissionnoSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=10)>  _
+        Public Property insertdate() As Date
+            Get
+                Return Me.insertdateField
+            End Get
+            Set
+                Me.insertdateField = value
+                Me.RaisePropertyChanged("insertdate")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property insertdateSpecified() As Boolean
+            Get
+                Return Me.insertdateSpecifiedField
+            End Get
+            Set
+                Me.insertdateSpecifiedField = value
+                Me.RaisePropertyChanged("insertdateSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=11)>  _
+        Public Property updatedate() As Date
+            Get
+                Return Me.updatedateField
+            End Get
+            Set
+                Me.updatedateField = value
+                Me.RaisePropertyChanged("updatedate")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property updatedateSpecified() As Boolean
+            Get
+                Return Me.updatedateSpecifiedField
+            End Get
+            Set
+                Me.updatedateSpecifiedField = value
+                Me.RaisePropertyChanged("updatedateSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=12)>  _
+        Public Property insertuser() As String
+            Get
+                Return Me.insertuserField
+            End Get
+            Set
+                Me.insertuserField = value
+                Me.RaisePropertyChanged("insertuser")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=13)>  _
+        Public Property updateuser() As String
+            Get
+                Return Me.updateuserField
+            End Get
+            Set
+                Me.updateuserField = value
+                Me.RaisePropertyChanged("updateuser")
+            End Set
+        End Property
+        
         Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
         
         Protected Sub RaisePropertyChanged(ByVal propertyName As String)
@@ -8302,6 +8951,249 @@ Namespace PCJupiterXLProd
     Partial Public Class frequencymodificationRequest
         Inherits Object
         Implements System.ComponentModel.INotifyPropertyChanged
+        
+        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            Dim propertyChanged As System.ComponentModel.PropertyChangedEventHandler = Me.PropertyChangedEvent
+            If (Not (propertyChanged) Is Nothing) Then
+                propertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+            End If
+        End Sub
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9037.0"),  _
+     System.SerializableAttribute(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
+    Partial Public Class geotechnics
+        Inherits Object
+        Implements System.ComponentModel.INotifyPropertyChanged
+        
+        Private boreholeidField As Integer
+        
+        Private boreholeidSpecifiedField As Boolean
+        
+        Private geotechidField As Integer
+        
+        Private geotechidSpecifiedField As Boolean
+        
+        Private boreholenoField As String
+        
+        Private geotechtypeField As String
+        
+        Private seriesField As Integer
+        
+        Private seriesSpecifiedField As Boolean
+        
+        Private guidField As String
+        
+        Private guidBoreholeField As String
+        
+        Private insertdateField As Date
+        
+        Private insertdateSpecifiedField As Boolean
+        
+        Private updatedateField As Date
+        
+        Private updatedateSpecifiedField As Boolean
+        
+        Private insertuserField As String
+        
+        Private updateuserField As String
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
+        Public Property boreholeid() As Integer
+            Get
+                Return Me.boreholeidField
+            End Get
+            Set
+                Me.boreholeidField = value
+                Me.RaisePropertyChanged("boreholeid")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property boreholeidSpecified() As Boolean
+            Get
+                Return Me.boreholeidSpecifiedField
+            End Get
+            Set
+                Me.boreholeidSpecifiedField = value
+                Me.RaisePropertyChanged("boreholeidSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=1)>  _
+        Public Property geotechid() As Integer
+            Get
+                Return Me.geotechidField
+            End Get
+            Set
+                Me.geotechidField = value
+                Me.RaisePropertyChanged("geotechid")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property geotechidSpecified() As Boolean
+            Get
+                Return Me.geotechidSpecifiedField
+            End Get
+            Set
+                Me.geotechidSpecifiedField = value
+                Me.RaisePropertyChanged("geotechidSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=2)>  _
+        Public Property boreholeno() As String
+            Get
+                Return Me.boreholenoField
+            End Get
+            Set
+                Me.boreholenoField = value
+                Me.RaisePropertyChanged("boreholeno")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=3)>  _
+        Public Property geotechtype() As String
+            Get
+                Return Me.geotechtypeField
+            End Get
+            Set
+                Me.geotechtypeField = value
+                Me.RaisePropertyChanged("geotechtype")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=4)>  _
+        Public Property series() As Integer
+            Get
+                Return Me.seriesField
+            End Get
+            Set
+                Me.seriesField = value
+                Me.RaisePropertyChanged("series")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property seriesSpecified() As Boolean
+            Get
+                Return Me.seriesSpecifiedField
+            End Get
+            Set
+                Me.seriesSpecifiedField = value
+                Me.RaisePropertyChanged("seriesSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=5)>  _
+        Public Property guid() As String
+            Get
+                Return Me.guidField
+            End Get
+            Set
+                Me.guidField = value
+                Me.RaisePropertyChanged("guid")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=6)>  _
+        Public Property guidBorehole() As String
+            Get
+                Return Me.guidBoreholeField
+            End Get
+            Set
+                Me.guidBoreholeField = value
+                Me.RaisePropertyChanged("guidBorehole")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=7)>  _
+        Public Property insertdate() As Date
+            Get
+                Return Me.insertdateField
+            End Get
+            Set
+                Me.insertdateField = value
+                Me.RaisePropertyChanged("insertdate")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property insertdateSpecified() As Boolean
+            Get
+                Return Me.insertdateSpecifiedField
+            End Get
+            Set
+                Me.insertdateSpecifiedField = value
+                Me.RaisePropertyChanged("insertdateSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=8)>  _
+        Public Property updatedate() As Date
+            Get
+                Return Me.updatedateField
+            End Get
+            Set
+                Me.updatedateField = value
+                Me.RaisePropertyChanged("updatedate")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property updatedateSpecified() As Boolean
+            Get
+                Return Me.updatedateSpecifiedField
+            End Get
+            Set
+                Me.updatedateSpecifiedField = value
+                Me.RaisePropertyChanged("updatedateSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=9)>  _
+        Public Property insertuser() As String
+            Get
+                Return Me.insertuserField
+            End Get
+            Set
+                Me.insertuserField = value
+                Me.RaisePropertyChanged("insertuser")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=10)>  _
+        Public Property updateuser() As String
+            Get
+                Return Me.updateuserField
+            End Get
+            Set
+                Me.updateuserField = value
+                Me.RaisePropertyChanged("updateuser")
+            End Set
+        End Property
         
         Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
         
@@ -9135,6 +10027,14 @@ Namespace PCJupiterXLProd
         
         Private updateuserField As String
         
+        Private quantificationlimitField As Double
+        
+        Private quantificationlimitSpecifiedField As Boolean
+        
+        Private reportedquantificationlimitField As Double
+        
+        Private reportedquantificationlimitSpecifiedField As Boolean
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property guidGrwairsample() As String
@@ -9747,6 +10647,54 @@ Namespace PCJupiterXLProd
             End Set
         End Property
         
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=32)>  _
+        Public Property quantificationlimit() As Double
+            Get
+                Return Me.quantificationlimitField
+            End Get
+            Set
+                Me.quantificationlimitField = value
+                Me.RaisePropertyChanged("quantificationlimit")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property quantificationlimitSpecified() As Boolean
+            Get
+                Return Me.quantificationlimitSpecifiedField
+            End Get
+            Set
+                Me.quantificationlimitSpecifiedField = value
+                Me.RaisePropertyChanged("quantificationlimitSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=33)>  _
+        Public Property reportedquantificationlimit() As Double
+            Get
+                Return Me.reportedquantificationlimitField
+            End Get
+            Set
+                Me.reportedquantificationlimitField = value
+                Me.RaisePropertyChanged("reportedquantificationlimit")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property reportedquantificationlimitSpecified() As Boolean
+            Get
+                Return Me.reportedquantificationlimitSpecifiedField
+            End Get
+            Set
+                Me.reportedquantificationlimitSpecifiedField = value
+                Me.RaisePropertyChanged("reportedquantificationlimitSpecified")
+            End Set
+        End Property
+        
         Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
         
         Protected Sub RaisePropertyChanged(ByVal propertyName As String)
@@ -9768,7 +10716,7 @@ Namespace PCJupiterXLProd
         
         Private actionField As String
         
-        Private grwairanalysisField As grwairanalysis
+        Private grwairanalysisField As GRWAirAnalysis
         
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
@@ -9784,7 +10732,7 @@ Namespace PCJupiterXLProd
         
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=1)>  _
-        Public Property grwairanalysis() As grwairanalysis
+        Public Property grwairanalysis() As GRWAirAnalysis
             Get
                 Return Me.grwairanalysisField
             End Get
@@ -11445,7 +12393,7 @@ Namespace PCJupiterXLProd
         
         Private actionField As String
         
-        Private grwairsampleremarkField As grwairsampleremark
+        Private grwairsampleremarkField As GRWAirSampleRemark
         
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
@@ -11461,7 +12409,7 @@ Namespace PCJupiterXLProd
         
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=1)>  _
-        Public Property grwairsampleremark() As grwairsampleremark
+        Public Property grwairsampleremark() As GRWAirSampleRemark
             Get
                 Return Me.grwairsampleremarkField
             End Get
@@ -11607,6 +12555,14 @@ Namespace PCJupiterXLProd
         Private amountField As Double
         
         Private amountSpecifiedField As Boolean
+        
+        Private quantificationlimitField As Double
+        
+        Private quantificationlimitSpecifiedField As Boolean
+        
+        Private reportedquantificationlimitField As Double
+        
+        Private reportedquantificationlimitSpecifiedField As Boolean
         
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
@@ -12313,6 +13269,54 @@ Namespace PCJupiterXLProd
             Set
                 Me.amountSpecifiedField = value
                 Me.RaisePropertyChanged("amountSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=37)>  _
+        Public Property quantificationlimit() As Double
+            Get
+                Return Me.quantificationlimitField
+            End Get
+            Set
+                Me.quantificationlimitField = value
+                Me.RaisePropertyChanged("quantificationlimit")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property quantificationlimitSpecified() As Boolean
+            Get
+                Return Me.quantificationlimitSpecifiedField
+            End Get
+            Set
+                Me.quantificationlimitSpecifiedField = value
+                Me.RaisePropertyChanged("quantificationlimitSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=38)>  _
+        Public Property reportedquantificationlimit() As Double
+            Get
+                Return Me.reportedquantificationlimitField
+            End Get
+            Set
+                Me.reportedquantificationlimitField = value
+                Me.RaisePropertyChanged("reportedquantificationlimit")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property reportedquantificationlimitSpecified() As Boolean
+            Get
+                Return Me.reportedquantificationlimitSpecifiedField
+            End Get
+            Set
+                Me.reportedquantificationlimitSpecifiedField = value
+                Me.RaisePropertyChanged("reportedquantificationlimitSpecified")
             End Set
         End Property
         
@@ -13865,6 +14869,14 @@ Namespace PCJupiterXLProd
         
         Private detectionlimitSpecifiedField As Boolean
         
+        Private quantificationlimitField As Double
+        
+        Private quantificationlimitSpecifiedField As Boolean
+        
+        Private reportedquantificationlimitField As Double
+        
+        Private reportedquantificationlimitSpecifiedField As Boolean
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property attribute() As String
@@ -14522,6 +15534,54 @@ Namespace PCJupiterXLProd
             Set
                 Me.detectionlimitSpecifiedField = value
                 Me.RaisePropertyChanged("detectionlimitSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=34)>  _
+        Public Property quantificationlimit() As Double
+            Get
+                Return Me.quantificationlimitField
+            End Get
+            Set
+                Me.quantificationlimitField = value
+                Me.RaisePropertyChanged("quantificationlimit")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property quantificationlimitSpecified() As Boolean
+            Get
+                Return Me.quantificationlimitSpecifiedField
+            End Get
+            Set
+                Me.quantificationlimitSpecifiedField = value
+                Me.RaisePropertyChanged("quantificationlimitSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=35)>  _
+        Public Property reportedquantificationlimit() As Double
+            Get
+                Return Me.reportedquantificationlimitField
+            End Get
+            Set
+                Me.reportedquantificationlimitField = value
+                Me.RaisePropertyChanged("reportedquantificationlimit")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property reportedquantificationlimitSpecified() As Boolean
+            Get
+                Return Me.reportedquantificationlimitSpecifiedField
+            End Get
+            Set
+                Me.reportedquantificationlimitSpecifiedField = value
+                Me.RaisePropertyChanged("reportedquantificationlimitSpecified")
             End Set
         End Property
         
@@ -17655,6 +18715,25 @@ Namespace PCJupiterXLProd
                 Me.RaisePropertyChanged("lithsamp")
             End Set
         End Property
+        
+        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            Dim propertyChanged As System.ComponentModel.PropertyChangedEventHandler = Me.PropertyChangedEvent
+            If (Not (propertyChanged) Is Nothing) Then
+                propertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+            End If
+        End Sub
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9037.0"),  _
+     System.SerializableAttribute(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
+    Partial Public Class lithstra
+        Inherits Object
+        Implements System.ComponentModel.INotifyPropertyChanged
         
         Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
         
@@ -26826,6 +27905,14 @@ Namespace PCJupiterXLProd
         
         Private unitSpecifiedField As Boolean
         
+        Private quantificationlimitField As Double
+        
+        Private quantificationlimitSpecifiedField As Boolean
+        
+        Private reportedquantificationlimitField As Double
+        
+        Private reportedquantificationlimitSpecifiedField As Boolean
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property detectionlimit() As Double
@@ -27483,6 +28570,54 @@ Namespace PCJupiterXLProd
             Set
                 Me.unitSpecifiedField = value
                 Me.RaisePropertyChanged("unitSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=34)>  _
+        Public Property quantificationlimit() As Double
+            Get
+                Return Me.quantificationlimitField
+            End Get
+            Set
+                Me.quantificationlimitField = value
+                Me.RaisePropertyChanged("quantificationlimit")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property quantificationlimitSpecified() As Boolean
+            Get
+                Return Me.quantificationlimitSpecifiedField
+            End Get
+            Set
+                Me.quantificationlimitSpecifiedField = value
+                Me.RaisePropertyChanged("quantificationlimitSpecified")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=35)>  _
+        Public Property reportedquantificationlimit() As Double
+            Get
+                Return Me.reportedquantificationlimitField
+            End Get
+            Set
+                Me.reportedquantificationlimitField = value
+                Me.RaisePropertyChanged("reportedquantificationlimit")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property reportedquantificationlimitSpecified() As Boolean
+            Get
+                Return Me.reportedquantificationlimitSpecifiedField
+            End Get
+            Set
+                Me.reportedquantificationlimitSpecifiedField = value
+                Me.RaisePropertyChanged("reportedquantificationlimitSpecified")
             End Set
         End Property
         
@@ -31284,6 +32419,8 @@ Namespace PCJupiterXLProd
         
         Private resultDetailField As String
         
+        Private resultCodeField As String
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property resultReason() As String
@@ -31305,6 +32442,18 @@ Namespace PCJupiterXLProd
             Set
                 Me.resultDetailField = value
                 Me.RaisePropertyChanged("resultDetail")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=2)>  _
+        Public Property resultCode() As String
+            Get
+                Return Me.resultCodeField
+            End Get
+            Set
+                Me.resultCodeField = value
+                Me.RaisePropertyChanged("resultCode")
             End Set
         End Property
         

@@ -78,7 +78,7 @@ Namespace BBoringTest20
             ' implements the contract. Without it, a later change to either overload's signature
             ' could silently redirect this call.
             Dim retVal As JupiterUtilities2.BBoringTest20.isAliveResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).isAlive(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -97,7 +97,7 @@ Namespace BBoringTest20
             ' overload. Through the interface the contract name reaches it. The same holds for
             ' every wrapper below that casts Me.
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -113,7 +113,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.LocalityReadRequest = New JupiterUtilities2.BBoringTest20.LocalityReadRequest()
             inValue.readStruktur = readStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.LocalityReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).LocalityRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -187,7 +187,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeUpdateRequest = New JupiterUtilities2.BBoringTest20.BoreholeUpdateRequest()
             inValue.updateStruktur = updateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -203,7 +203,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeDeleteRequest()
             inValue.deleteStruktur = deleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -219,7 +219,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BorhLocalityDeleteRequest = New JupiterUtilities2.BBoringTest20.BorhLocalityDeleteRequest()
             inValue.deleteStruktur = deleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BorhLocalityDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BorhLocalityDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -235,7 +235,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.LocalityCreateRequest = New JupiterUtilities2.BBoringTest20.LocalityCreateRequest()
             inValue.createStruktur = createStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.LocalityCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).LocalityCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -247,7 +247,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.LocalityUpdateRequest = New JupiterUtilities2.BBoringTest20.LocalityUpdateRequest()
             inValue.updateStruktur = updateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.LocalityUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).LocalityUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -259,7 +259,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.LocalityDeleteRequest = New JupiterUtilities2.BBoringTest20.LocalityDeleteRequest()
             inValue.deleteStruktur = deleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.LocalityDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).LocalityDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -276,7 +276,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.PlantLocalityDeleteRequest = New JupiterUtilities2.BBoringTest20.PlantLocalityDeleteRequest()
             inValue.deleteStruktur = deleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.PlantLocalityDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).PlantLocalityDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -292,7 +292,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SearchBoreholeBoundingBoxRequest = New JupiterUtilities2.BBoringTest20.SearchBoreholeBoundingBoxRequest()
             inValue.boundingbox = boundingbox
             Dim retVal As JupiterUtilities2.BBoringTest20.SearchBoreholeBoundingBoxResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SearchBoreholeBoundingBox(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -308,7 +308,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeEnvironmentReadRequest = New JupiterUtilities2.BBoringTest20.BoreholeEnvironmentReadRequest()
             inValue.boreholeEnvironmentReadStruktur = boreholeEnvironmentReadStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeEnvironmentReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeEnvironmentRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -320,7 +320,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeEnvironmentUpdateRequest = New JupiterUtilities2.BBoringTest20.BoreholeEnvironmentUpdateRequest()
             inValue.boreholeEnvironmentUpdateStruktur = boreholeEnvironmentUpdateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeEnvironmentUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeEnvironmentUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -332,7 +332,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeEnvironmentCreateRequest = New JupiterUtilities2.BBoringTest20.BoreholeEnvironmentCreateRequest()
             inValue.boreholeEnvironmentCreateStruktur = boreholeEnvironmentCreateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeEnvironmentCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeEnvironmentCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -349,7 +349,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeConstructionReadRequest = New JupiterUtilities2.BBoringTest20.BoreholeConstructionReadRequest()
             inValue.boreholeConstructionReadStruktur = boreholeConstructionReadStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeConstructionReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeConstructionRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -361,7 +361,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeConstructionCreateRequest = New JupiterUtilities2.BBoringTest20.BoreholeConstructionCreateRequest()
             inValue.boreholeConstructionCreateStruktur = boreholeConstructionCreateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeConstructionCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeConstructionCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -373,7 +373,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeConstructionUpdateRequest = New JupiterUtilities2.BBoringTest20.BoreholeConstructionUpdateRequest()
             inValue.boreholeConstructionUpdateStruktur = boreholeConstructionUpdateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeConstructionUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeConstructionUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -389,7 +389,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeologyReadRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeologyReadRequest()
             inValue.boreholeGeologyReadStruktur = boreholeGeologyReadStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeologyReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeologyRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -401,7 +401,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeologyCreateRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeologyCreateRequest()
             inValue.boreholeGeologyCreateStruktur = boreholeGeologyCreateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeologyCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeologyCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -413,7 +413,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeologyUpdateRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeologyUpdateRequest()
             inValue.boreholeGeologyUpdateStruktur = boreholeGeologyUpdateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeologyUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeologyUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -429,7 +429,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeologyFossilsDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeologyFossilsDeleteRequest()
             inValue.boreholeGeologyFossilsDeleteStruktur = boreholeGeologyFossilsDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeologyFossilsDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeologyFossilsDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -445,7 +445,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleSiteCreateRequest = New JupiterUtilities2.BBoringTest20.SampleSiteCreateRequest()
             inValue.sampleSiteCreateStruktur = sampleSiteCreateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleSiteCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleSiteCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -457,7 +457,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleSiteReadRequest = New JupiterUtilities2.BBoringTest20.SampleSiteReadRequest()
             inValue.sampleSiteReadStruktur = sampleSiteReadStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleSiteReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleSiteRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -469,7 +469,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleSiteUpdateRequest = New JupiterUtilities2.BBoringTest20.SampleSiteUpdateRequest()
             inValue.sampleSiteUpdateStruktur = sampleSiteUpdateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleSiteUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleSiteUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -481,7 +481,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleSiteDeleteRequest = New JupiterUtilities2.BBoringTest20.SampleSiteDeleteRequest()
             inValue.sampleSiteDeleteStruktur = sampleSiteDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleSiteDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleSiteDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -493,7 +493,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleSiteLocalityDeleteRequest = New JupiterUtilities2.BBoringTest20.SampleSiteLocalityDeleteRequest()
             inValue.sampleSiteLocalityDeleteStruktur = sampleSiteLocalityDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleSiteLocalityDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleSiteLocalityDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -509,7 +509,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.WaterSampleCreateRequest = New JupiterUtilities2.BBoringTest20.WaterSampleCreateRequest()
             inValue.waterSampleCreateStruktur = waterSampleCreateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.WaterSampleCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).WaterSampleCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -521,7 +521,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.WaterSampleReadRequest = New JupiterUtilities2.BBoringTest20.WaterSampleReadRequest()
             inValue.waterSampleReadStruktur = waterSampleReadStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.WaterSampleReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).WaterSampleRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -533,7 +533,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.WaterSampleUpdateRequest = New JupiterUtilities2.BBoringTest20.WaterSampleUpdateRequest()
             inValue.waterSampleUpdateStruktur = waterSampleUpdateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.WaterSampleUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).WaterSampleUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -545,7 +545,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.WaterSampleDeleteRequest = New JupiterUtilities2.BBoringTest20.WaterSampleDeleteRequest()
             inValue.waterSampleDeleteStruktur = waterSampleDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.WaterSampleDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).WaterSampleDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -557,7 +557,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SoilSampleCreateRequest = New JupiterUtilities2.BBoringTest20.SoilSampleCreateRequest()
             inValue.soilSampleCreateStruktur = soilSampleCreateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SoilSampleCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SoilSampleCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -569,7 +569,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SoilSampleReadRequest = New JupiterUtilities2.BBoringTest20.SoilSampleReadRequest()
             inValue.soilSampleReadStruktur = soilSampleReadStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SoilSampleReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SoilSampleRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -581,7 +581,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SoilSampleUpdateRequest = New JupiterUtilities2.BBoringTest20.SoilSampleUpdateRequest()
             inValue.soilSampleUpdateStruktur = soilSampleUpdateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SoilSampleUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SoilSampleUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -593,7 +593,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SoilSampleDeleteRequest = New JupiterUtilities2.BBoringTest20.SoilSampleDeleteRequest()
             inValue.soilSampleDeleteStruktur = soilSampleDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SoilSampleDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SoilSampleDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -610,7 +610,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.AirSampleCreateRequest = New JupiterUtilities2.BBoringTest20.AirSampleCreateRequest()
             inValue.arg0 = arg0
             Dim retVal As JupiterUtilities2.BBoringTest20.AirSampleCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).AirSampleCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -622,7 +622,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.AirSampleReadRequest = New JupiterUtilities2.BBoringTest20.AirSampleReadRequest()
             inValue.airSampleReadStruktur = airSampleReadStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.AirSampleReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).AirSampleRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -634,7 +634,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.AirSampleUpdateRequest = New JupiterUtilities2.BBoringTest20.AirSampleUpdateRequest()
             inValue.airSampleUpdateStruktur = airSampleUpdateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.AirSampleUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).AirSampleUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -646,7 +646,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.AirSampleDeleteRequest = New JupiterUtilities2.BBoringTest20.AirSampleDeleteRequest()
             inValue.airSampleDeleteStruktur = airSampleDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.AirSampleDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).AirSampleDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -662,7 +662,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleSupplRemarksDeleteRequest = New JupiterUtilities2.BBoringTest20.SampleSupplRemarksDeleteRequest()
             inValue.supplRemarksDeleteStruktur = supplRemarksDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleSupplRemarksDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleSupplRemarksDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -678,7 +678,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleApprovalRequest = New JupiterUtilities2.BBoringTest20.SampleApprovalRequest()
             inValue.sampleApprovalStruktur = sampleApprovalStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleApprovalResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleApproval(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -694,7 +694,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleQualityMarkRequest = New JupiterUtilities2.BBoringTest20.SampleQualityMarkRequest()
             inValue.sampleQualityMarkUpdateStruktur = sampleQualityMarkUpdateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleQualityMarkResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleQualityMark(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -706,7 +706,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleFinishedRequest = New JupiterUtilities2.BBoringTest20.SampleFinishedRequest()
             inValue.sampleFinishedStruktur = sampleFinishedStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleFinishedResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleFinished(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -723,7 +723,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.ProjectPhaseCreateRequest = New JupiterUtilities2.BBoringTest20.ProjectPhaseCreateRequest()
             inValue.createStruktur = createStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.ProjectPhaseCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).ProjectPhaseCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -735,7 +735,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.ProjectPhaseUpdateRequest = New JupiterUtilities2.BBoringTest20.ProjectPhaseUpdateRequest()
             inValue.updateStruktur = updateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.ProjectPhaseUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).ProjectPhaseUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -747,7 +747,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.ProjectPhaseReadRequest = New JupiterUtilities2.BBoringTest20.ProjectPhaseReadRequest()
             inValue.readStruktur = readStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.ProjectPhaseReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).ProjectPhaseRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -759,7 +759,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.ProjectPhaseDeleteRequest = New JupiterUtilities2.BBoringTest20.ProjectPhaseDeleteRequest()
             inValue.deleteStruktur = deleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.ProjectPhaseDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).ProjectPhaseDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -775,7 +775,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleSearchByProjectPhaseRequest = New JupiterUtilities2.BBoringTest20.SampleSearchByProjectPhaseRequest()
             inValue.sampleSearch = sampleSearch
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleSearchByProjectPhaseResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleSearchByProjectPhase(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -790,7 +790,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleSearchByLocalityRequest = New JupiterUtilities2.BBoringTest20.SampleSearchByLocalityRequest()
             inValue.sampleSearch = sampleSearch
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleSearchByLocalityResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleSearchByLocality(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -827,7 +827,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.AnalysisProcessingUpdateRequest = New JupiterUtilities2.BBoringTest20.AnalysisProcessingUpdateRequest()
             inValue.analysisProcessingUpdateStruktur = analysisProcessingUpdateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.AnalysisProcessingUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).AnalysisProcessingUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -843,7 +843,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeotechReportReadRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeotechReportReadRequest()
             inValue.readStruktur = readStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeotechReportReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeotechReportRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -855,7 +855,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeotechReportCreateRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeotechReportCreateRequest()
             inValue.createStruktur = createStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeotechReportCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeotechReportCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -867,7 +867,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeotechReportUpdateRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeotechReportUpdateRequest()
             inValue.updateStruktur = updateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeotechReportUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeotechReportUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -879,7 +879,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeotechReportDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeotechReportDeleteRequest()
             inValue.deleteStruktur = deleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeotechReportDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeotechReportDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -891,7 +891,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeotechReportListRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeotechReportListRequest()
             inValue.listStruktur = listStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeotechReportListResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeotechReportList(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -907,7 +907,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.LocalityGeotechDocReadRequest = New JupiterUtilities2.BBoringTest20.LocalityGeotechDocReadRequest()
             inValue.readStruktur = readStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.LocalityGeotechDocReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).LocalityGeotechDocRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -919,7 +919,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.LocalityGeotechDocListRequest = New JupiterUtilities2.BBoringTest20.LocalityGeotechDocListRequest()
             inValue.listStruktur = listStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.LocalityGeotechDocListResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).LocalityGeotechDocList(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -931,7 +931,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.LocalityGeotechDocCreateRequest = New JupiterUtilities2.BBoringTest20.LocalityGeotechDocCreateRequest()
             inValue.createStruktur = createStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.LocalityGeotechDocCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).LocalityGeotechDocCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -943,7 +943,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.LocalityGeotechDocUpdateRequest = New JupiterUtilities2.BBoringTest20.LocalityGeotechDocUpdateRequest()
             inValue.updateStruktur = updateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.LocalityGeotechDocUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).LocalityGeotechDocUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -955,7 +955,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.LocalityGeotechDocDeleteRequest = New JupiterUtilities2.BBoringTest20.LocalityGeotechDocDeleteRequest()
             inValue.deleteStruktur = deleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.LocalityGeotechDocDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).LocalityGeotechDocDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -971,7 +971,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeotechCreateRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeotechCreateRequest()
             inValue.boreholeGeotechCreateStruktur = boreholeGeotechCreateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeotechCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeotechCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -983,7 +983,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeotechReadRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeotechReadRequest()
             inValue.boreholeGeotechReadStruktur = boreholeGeotechReadStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeotechReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeotechRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -995,7 +995,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeotechUpdateRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeotechUpdateRequest()
             inValue.boreholeGeotechUpdateStruktur = boreholeGeotechUpdateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeotechUpdateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeotechUpdate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1007,7 +1007,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeotechDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeotechDeleteRequest()
             inValue.boreholeGeotechDeleteStruktur = boreholeGeotechDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeotechDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeotechDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1023,7 +1023,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleAnalysisReportDeleteRequest = New JupiterUtilities2.BBoringTest20.SampleAnalysisReportDeleteRequest()
             inValue.sampleIdentifierStruktur = sampleIdentifierStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleAnalysisReportDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleAnalysisReportDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1039,7 +1039,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleRejectRequestCreateRequest = New JupiterUtilities2.BBoringTest20.SampleRejectRequestCreateRequest()
             inValue.sampleRejectRequestStruktur = sampleRejectRequestStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleRejectRequestCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleRejectRequestCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1051,7 +1051,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.SampleRejectRequestReadRequest = New JupiterUtilities2.BBoringTest20.SampleRejectRequestReadRequest()
             inValue.sampleRejectRequestReadStruktur = sampleRejectRequestReadStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.SampleRejectRequestReadResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).SampleRejectRequestRead(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1067,7 +1067,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeBoreDocCreateRequest = New JupiterUtilities2.BBoringTest20.BoreholeBoreDocCreateRequest()
             inValue.boreholeBoreDocCreateStruktur = boreholeBoreDocCreateStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeBoreDocCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeBoreDocCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1083,7 +1083,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeBoreDocDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeBoreDocDeleteRequest()
             inValue.boreholeBoreDocDeleteStruktur = boreholeBoreDocDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeBoreDocDeleteResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeBoreDocDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1099,7 +1099,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeCreateRequest = New JupiterUtilities2.BBoringTest20.BoreholeCreateRequest()
             inValue.createStruktur = createStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeCreateResponse1 = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeCreate(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1111,7 +1111,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeologyLithSampDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeologyLithSampDeleteRequest()
             inValue.boreholeLithSampDeleteStruktur = boreholeLithSampDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeologyLithSampDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeologyLithSampDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1123,7 +1123,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeologyMineralsDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeologyMineralsDeleteRequest()
             inValue.boreholeMineralsDeleteStruktur = boreholeMineralsDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeologyMineralsDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeologyMineralsDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1139,7 +1139,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeologyMinorCompsDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeologyMinorCompsDeleteRequest()
             inValue.boreholeMinorCompsDelete = boreholeMinorCompsDelete
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeologyMinorCompsDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeologyMinorCompsDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1151,7 +1151,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeGeologyAnalysesDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeGeologyAnalysesDeleteRequest()
             inValue.boreholeGeologyAnalysesDeleteStruktur = boreholeGeologyAnalysesDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeGeologyAnalysesDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeGeologyAnalysesDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1167,7 +1167,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeEnvironmentChronoDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeEnvironmentChronoDeleteRequest()
             inValue.boreHoleChronoDeleteStruktur = boreHoleChronoDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeEnvironmentChronoDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeEnvironmentChronoDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1179,7 +1179,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeEnvironmentClimateDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeEnvironmentClimateDeleteRequest()
             inValue.boreholeClimateStratigraphyDeleteStruktur = boreholeClimateStratigraphyDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeEnvironmentClimateDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeEnvironmentClimateDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1191,7 +1191,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeEnvironmentDepositDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeEnvironmentDepositDeleteRequest()
             inValue.boreholeDepositEnvironmentDeleteStruktur = boreholeDepositEnvironmentDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeEnvironmentDepositDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeEnvironmentDepositDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1203,7 +1203,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeConstructionIntakeDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeConstructionIntakeDeleteRequest()
             inValue.boreholeIntakeDeleteStruktur = boreholeIntakeDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeConstructionIntakeDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeConstructionIntakeDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1215,7 +1215,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeConstructionScreenDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeConstructionScreenDeleteRequest()
             inValue.boreholeScreenDeleteStruktur = boreholeScreenDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeConstructionScreenDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeConstructionScreenDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1227,7 +1227,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeConstructionCasingDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeConstructionCasingDeleteRequest()
             inValue.boreholeCasingDeleteStruktur = boreholeCasingDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeConstructionCasingDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeConstructionCasingDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1243,7 +1243,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeConstructionWatlevMPDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeConstructionWatlevMPDeleteRequest()
             inValue.boreholeWatlevMPDeleteStruktur = boreholeWatlevMPDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeConstructionWatlevMPDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeConstructionWatlevMPDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1255,7 +1255,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeConstructionGroutDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeConstructionGroutDeleteRequest()
             inValue.boreholeGroutDeleteStruktur = boreholeGroutDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeConstructionGroutDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeConstructionGroutDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1267,7 +1267,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeConstructionBorhDiamDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeConstructionBorhDiamDeleteRequest()
             inValue.boreholeBorhDiamDeleteStruktur = boreholeBorhDiamDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeConstructionBorhDiamDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeConstructionBorhDiamDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1279,7 +1279,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeConstructionDrilMethDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeConstructionDrilMethDeleteRequest()
             inValue.boreholeDrilMethDeleteStruktur = boreholeDrilMethDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeConstructionDrilMethDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeConstructionDrilMethDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
         
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -1291,7 +1291,7 @@ Namespace BBoringTest20
             Dim inValue As JupiterUtilities2.BBoringTest20.BoreholeConstructionGravPackDeleteRequest = New JupiterUtilities2.BBoringTest20.BoreholeConstructionGravPackDeleteRequest()
             inValue.boreholeGravPackDeleteStruktur = boreholeGravPackDeleteStruktur
             Dim retVal As JupiterUtilities2.BBoringTest20.BoreholeConstructionGravPackDeleteResponse = CType(Me,JupiterUtilities2.BBoringTest20.BBoring).BoreholeConstructionGravPackDelete(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
     End Class
 End Namespace

@@ -1,0 +1,133 @@
+Option Compare Text
+
+''' <summary>
+''' One grouting of an abandoned borehole (Jupiter table ABANDGROUT), wrapped like Grout.
+''' </summary>
+Partial Public Class AbandGrout
+    Inherits JupiterObject
+
+    Public Property GUID_BOREHOLE As Guid
+    Public Property BOREHOLEID As Long
+    Public Property BOREHOLENO As String
+    Public Property GUID As Guid
+    Public Property GROUTID As Long
+    Public Property GROUTNO As Long
+    Public Property STRINGNO As Long
+    Public Property TOP As Double
+    Public Property BOTTOM As Double
+    Public Property MATERIAL As String
+    Public Property INSERTDATE As Date
+    Public Property UPDATEDATE As Date
+    Public Property INSERTUSER As String
+    Public Property UPDATEUSER As String
+
+    Public Borehole As Borehole
+
+    Public Sub New()
+    End Sub
+
+    Public Sub New(Borehole As Borehole, DataRow As DataRow)
+        Try
+            Me.Borehole = Borehole
+            Me.DataRow = DataRow
+            Load(DataRow)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Public Sub New(Borehole As Borehole, JupiterGuid As Guid)
+        Try
+            Me.Borehole = Borehole
+            Me.Borehole.JupiterDataSet.LoadEmpty("AbandGrout")
+            DataRow = Me.Borehole.JupiterDataSet.AbandGroutDataTab.NewRow
+            Load(DataRow)
+            GUID_BOREHOLE = Me.Borehole.GUID
+            GUID = JupiterGuid
+            UpdateRow()
+            Me.Borehole.JupiterDataSet.AbandGroutDataTab.Rows.Add(DataRow)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Private Sub Load(DataRow As DataRow)
+        Try
+            GUID_BOREHOLE = Utilities.Strings.ngz(DataRow("GUID_BOREHOLE"), Guid.Empty)
+            BOREHOLEID = Utilities.Strings.nz(DataRow("BOREHOLEID"), -999)
+            BOREHOLENO = Utilities.Strings.nz(DataRow("BOREHOLENO"), "")
+            GUID = Utilities.Strings.ngz(DataRow("GUID"), Guid.Empty)
+            GROUTID = Utilities.Strings.nz(DataRow("GROUTID"), -999)
+            GROUTNO = Utilities.Strings.nz(DataRow("GROUTNO"), -999)
+            STRINGNO = Utilities.Strings.nz(DataRow("STRINGNO"), -999)
+            TOP = Utilities.Strings.nz(DataRow("TOP"), -999)
+            BOTTOM = Utilities.Strings.nz(DataRow("BOTTOM"), -999)
+            MATERIAL = Utilities.Strings.nz(DataRow("MATERIAL"), "")
+            INSERTDATE = Utilities.Strings.nz(DataRow("INSERTDATE"), #1/1/1900#)
+            UPDATEDATE = Utilities.Strings.nz(DataRow("UPDATEDATE"), #1/1/1900#)
+            INSERTUSER = Utilities.Strings.nz(DataRow("INSERTUSER"), "")
+            UPDATEUSER = Utilities.Strings.nz(DataRow("UPDATEUSER"), "")
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Public Sub UpdateRow()
+        Try
+            DataRow("GUID_BOREHOLE") = Utilities.Strings.nulv(GUID_BOREHOLE, Guid.Empty)
+            DataRow("BOREHOLEID") = Utilities.Strings.nulv(BOREHOLEID, -999)
+            DataRow("BOREHOLENO") = Utilities.Strings.nulv(BOREHOLENO, "")
+            DataRow("GUID") = Utilities.Strings.nulv(GUID, Guid.Empty)
+            DataRow("GROUTID") = Utilities.Strings.nulv(GROUTID, -999)
+            DataRow("GROUTNO") = Utilities.Strings.nulv(GROUTNO, -999)
+            DataRow("STRINGNO") = Utilities.Strings.nulv(STRINGNO, -999)
+            DataRow("TOP") = Utilities.Strings.nulv(TOP, -999)
+            DataRow("BOTTOM") = Utilities.Strings.nulv(BOTTOM, -999)
+            DataRow("MATERIAL") = Utilities.Strings.nulv(MATERIAL, "")
+            DataRow("INSERTDATE") = Utilities.Strings.nulv(INSERTDATE, #1/1/1900#)
+            DataRow("UPDATEDATE") = Utilities.Strings.nulv(UPDATEDATE, #1/1/1900#)
+            DataRow("INSERTUSER") = Utilities.Strings.nulv(INSERTUSER, "")
+            DataRow("UPDATEUSER") = Utilities.Strings.nulv(UPDATEUSER, "")
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Builds the service record from the row, not from the properties. A column that is missing
+    ''' or DBNull leaves its member unset; any failed conversion returns Nothing.
+    ''' </summary>
+    Public Function JupiterObj() As PCJupiterXLProd.abandgrout
+        Dim Table As DataTable = DataRow.Table
+        Dim JObj As New PCJupiterXLProd.abandgrout
+        Try
+            If Table.Columns.Contains("GUID_BOREHOLE") AndAlso Not IsDBNull(DataRow("GUID_BOREHOLE")) Then JObj.guidBorehole = DataRow("GUID_BOREHOLE").ToString
+            If Table.Columns.Contains("BOREHOLEID") AndAlso Not IsDBNull(DataRow("BOREHOLEID")) Then JObj.boreholeid = CLng(DataRow("BOREHOLEID")) : JObj.boreholeidSpecified = True
+            If Table.Columns.Contains("BOREHOLENO") AndAlso Not IsDBNull(DataRow("BOREHOLENO")) Then JObj.boreholeno = Trim(DataRow("BOREHOLENO"))
+            If Table.Columns.Contains("GUID") AndAlso Not IsDBNull(DataRow("GUID")) Then JObj.guid = DataRow("GUID").ToString
+            If Table.Columns.Contains("GROUTID") AndAlso Not IsDBNull(DataRow("GROUTID")) Then JObj.groutid = CLng(DataRow("GROUTID")) : JObj.groutidSpecified = True
+            If Table.Columns.Contains("GROUTNO") AndAlso Not IsDBNull(DataRow("GROUTNO")) Then JObj.groutno = CLng(DataRow("GROUTNO"))
+            If Table.Columns.Contains("STRINGNO") AndAlso Not IsDBNull(DataRow("STRINGNO")) Then JObj.stringno = CLng(DataRow("STRINGNO")) : JObj.stringnoSpecified = True
+            If Table.Columns.Contains("TOP") AndAlso Not IsDBNull(DataRow("TOP")) Then JObj.top = CDbl(DataRow("TOP")) : JObj.topSpecified = True
+            If Table.Columns.Contains("BOTTOM") AndAlso Not IsDBNull(DataRow("BOTTOM")) Then JObj.bottom = CDbl(DataRow("BOTTOM")) : JObj.bottomSpecified = True
+            If Table.Columns.Contains("MATERIAL") AndAlso Not IsDBNull(DataRow("MATERIAL")) Then JObj.material = Trim(DataRow("MATERIAL"))
+            If Table.Columns.Contains("INSERTDATE") AndAlso Not IsDBNull(DataRow("INSERTDATE")) Then JObj.insertdate = CDate(DataRow("INSERTDATE")) : JObj.insertdateSpecified = True
+            If Table.Columns.Contains("UPDATEDATE") AndAlso Not IsDBNull(DataRow("UPDATEDATE")) Then JObj.updatedate = CDate(DataRow("UPDATEDATE")) : JObj.updatedateSpecified = True
+            If Table.Columns.Contains("INSERTUSER") AndAlso Not IsDBNull(DataRow("INSERTUSER")) Then JObj.insertuser = Trim(DataRow("INSERTUSER"))
+            If Table.Columns.Contains("UPDATEUSER") AndAlso Not IsDBNull(DataRow("UPDATEUSER")) Then JObj.updateuser = Trim(DataRow("UPDATEUSER"))
+            Return JObj
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
+    Public Shared Function FindByGuid(ByVal Guid As Guid) As Predicate(Of AbandGrout)
+        Return Function(AbandGrout2 As AbandGrout) AbandGrout2.GUID = Guid
+    End Function
+
+    ' The string number must match and the top lie within 0.015.
+    Public Shared Function FindByTop(ByVal StringNo As Integer, ByVal Top As Double) As Predicate(Of AbandGrout)
+        Return Function(AbandGrout2 As AbandGrout) AbandGrout2.STRINGNO = StringNo AndAlso Math.Abs(AbandGrout2.TOP - Top) < 0.015
+    End Function
+
+End Class
