@@ -310,7 +310,7 @@ Partial Public Class FormMap
             Map.ClearMapLayers()
             ClearProjectData()
             LoadMapTree()
-            LoadMapList()
+            cFormMain.LoadMapList()
             RefreshMap()
 
             ' The previous selection is restored only if a node with the same value still exists

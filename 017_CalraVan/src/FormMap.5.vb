@@ -296,7 +296,7 @@ Partial Public Class FormMap
             Next
             Map.MapDataSet.Save()
 
-            LoadMap(Nothing)
+            Map.LoadMap(Nothing)
 
         Catch ex As Exception
             MsgBox(ex.ToString)

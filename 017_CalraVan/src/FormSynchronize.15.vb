@@ -83,8 +83,8 @@ Partial Public Class FormSynchronize
                             ' These lists are form fields taken from this project's setup. Every
                             ' point and intake below this project tests its type against them, so
                             ' they must be set before any recursion into the project.
-                            sValidBoreholePointTypes = ValidBoreholePointTypes(Projects1, xProject.Setup)
-                            sValidSampleSitePointTypes = ValidSampleSitePointTypes(Projects1, xProject.Setup)
+                            sValidBoreholePointTypes = FormSynchronize2.ValidBoreholePointTypes(Projects1, xProject.Setup)
+                            sValidSampleSitePointTypes = FormSynchronize2.ValidSampleSitePointTypes(Projects1, xProject.Setup)
 
                             If xValue.RowState = DataRowState.Added Then
 

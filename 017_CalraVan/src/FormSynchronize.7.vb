@@ -48,7 +48,7 @@ Partial Public Class FormSynchronize
             ' This first pass only counts the matching boreholes, so the progress bar has its
             ' maximum before any query runs.
             For Each Project1 In ProjectList.Projects
-                sValidBoreholePointTypes = ValidBoreholePointTypes(Projects1, Project1.Setup)
+                sValidBoreholePointTypes = FormSynchronize2.ValidBoreholePointTypes(Projects1, Project1.Setup)
                 For Each Point1 In Project1.Points
                     If Not ActivePointsOnly Or Point1.Active Then
                         ' Point types are a comma-delimited list with a leading and a trailing
@@ -60,7 +60,7 @@ Partial Public Class FormSynchronize
             cFormMain.ProgressBegin("Loading Jupiter Sample Keys", 0, PointCount)
 
             For Each Project1 In ProjectList.Projects
-                sValidPointTypes = ValidBoreholePointTypes(ProjectList, Project1.Setup)
+                sValidPointTypes = FormSynchronize2.ValidBoreholePointTypes(ProjectList, Project1.Setup)
                 For Each Point1 In Project1.Points
                     If Not ActivePointsOnly Or Point1.Active Then
                         If InStr(sValidPointTypes, "," & Point1.PointType & ",", CompareMethod.Text) > 0 Then
@@ -192,7 +192,7 @@ NextAnalysisSample:
             ' In the second phase, sample sites are counted separately because they use their own
             ' list of valid point types.
             For Each Project1 In ProjectList.Projects
-                sValidPointTypes = ValidSampleSitePointTypes(ProjectList, Project1.Setup)
+                sValidPointTypes = FormSynchronize2.ValidSampleSitePointTypes(ProjectList, Project1.Setup)
                 For Each Point1 In Project1.Points
                     If Not ActivePointsOnly Or Point1.Active Then
                         If InStr(sValidPointTypes, "," & Point1.PointType & ",", CompareMethod.Text) > 0 Then

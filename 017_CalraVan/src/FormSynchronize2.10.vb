@@ -55,7 +55,7 @@ Partial Public Class FormSynchronize2
     ''' <summary>
     ''' Same format and failure rules as ValidPlantPointTypes, for borehole types.
     ''' </summary>
-    Private Function ValidBoreholePointTypes(ProjectList As PointUtilities.ProjectList, Setup As String) As String
+    Friend Shared Function ValidBoreholePointTypes(ProjectList As PointUtilities.ProjectList, Setup As String) As String
         Dim Result As String
         Try
             Result = ""
@@ -73,7 +73,7 @@ Partial Public Class FormSynchronize2
     ''' <summary>
     ''' Same format and failure rules as ValidPlantPointTypes, for sample-site types.
     ''' </summary>
-    Private Function ValidSampleSitePointTypes(ProjectList As PointUtilities.ProjectList, Setup As String) As String
+    Friend Shared Function ValidSampleSitePointTypes(ProjectList As PointUtilities.ProjectList, Setup As String) As String
         Dim Result As String
         Try
             Result = ""

@@ -1,5 +1,6 @@
 // Stand-in for SharpMap.Forms.MapBox (SharpMap is not served): a control that shows its Map, pans and
-// zooms with the mouse, and answers feature queries at a clicked point or box.
+// zooms with the mouse, answers feature queries at a clicked point or box, and draws a polygon (clicks add
+// vertices, a double-click ends it) that it hands on as GeometryDefined and as a query.
 using System;
 using System.Drawing;
 using System.Windows.Forms;
@@ -36,6 +37,7 @@ namespace SharpMap.Forms
         private Image image;
         private System.Drawing.Point? dragStart;
         private System.Drawing.Point dragNow;
+        private readonly System.Collections.Generic.List<Coordinate> vertices = new System.Collections.Generic.List<Coordinate>();
 
         public MapBox()
         {
@@ -52,7 +54,7 @@ namespace SharpMap.Forms
         public Tools ActiveTool
         {
             get => activeTool;
-            set { activeTool = value; ActiveToolChanged?.Invoke(this, EventArgs.Empty); }
+            set { activeTool = value; vertices.Clear(); ActiveToolChanged?.Invoke(this, EventArgs.Empty); }
         }
 
         public Image Image => image;
@@ -83,7 +85,14 @@ namespace SharpMap.Forms
         {
             base.OnPaint(e);
             if (image != null) e.Graphics.DrawImageUnscaled(image, 0, 0);
-            if (dragStart.HasValue && activeTool != Tools.Pan)
+            if (vertices.Count > 0)
+                using (var p = new Pen(SelectionForeColor, 2))
+                {
+                    var pts = vertices.ConvertAll(c => map.WorldToImage(c)).ToArray();
+                    if (pts.Length > 1) e.Graphics.DrawLines(p, pts);
+                    foreach (var pt in pts) e.Graphics.DrawRectangle(p, pt.X - 2, pt.Y - 2, 4, 4);
+                }
+            if (dragStart.HasValue && activeTool != Tools.Pan && activeTool != Tools.DrawPolygon)
             {
                 var r = Rect(dragStart.Value, dragNow);
                 using (var b = new SolidBrush(SelectionBackColor)) e.Graphics.FillRectangle(b, r);
@@ -157,9 +166,30 @@ namespace SharpMap.Forms
                     case Tools.DrawPoint:
                         GeometryDefined?.Invoke(new NetTopologySuite.Geometries.Point(world.X, world.Y));
                         break;
+                    case Tools.DrawPolygon:
+                        // The second click of a double-click lands on the vertex the first one added.
+                        if (vertices.Count == 0 || !vertices[vertices.Count - 1].Equals2D(world)) vertices.Add(world);
+                        break;
                 }
             }
             MouseUp?.Invoke(world, e);
+            Invalidate();
+        }
+
+        /// <summary>A double-click ends the polygon being drawn: GeometryDefined, then a query of the layers with it.</summary>
+        protected override void OnMouseDoubleClick(MouseEventArgs e)
+        {
+            base.OnMouseDoubleClick(e);
+            if (activeTool != Tools.DrawPolygon) return;
+            if (vertices.Count >= 3)
+            {
+                var ring = new System.Collections.Generic.List<Coordinate>(vertices) { vertices[0] };
+                var polygon = new NetTopologySuite.Geometries.Polygon(new NetTopologySuite.Geometries.LinearRing(ring.ToArray()));
+                vertices.Clear();
+                GeometryDefined?.Invoke(polygon);
+                Query((layer, ds) => layer.ExecuteIntersectionQuery(polygon, ds));
+            }
+            else vertices.Clear();
             Invalidate();
         }
 
@@ -174,7 +204,9 @@ namespace SharpMap.Forms
         }
 
         /// <summary>Asks the query layer(s) for the features in the box and raises MapQueried for each answer.</summary>
-        public void Query(NetTopologySuite.Geometries.Envelope box)
+        public void Query(NetTopologySuite.Geometries.Envelope box) => Query((layer, ds) => layer.ExecuteIntersectionQuery(box, ds));
+
+        private void Query(Action<ICanQueryLayer, FeatureDataSet> ask)
         {
             MapQueryStarted?.Invoke(this, EventArgs.Empty);
             for (int i = map.Layers.Count - 1; i >= 0; i--)
@@ -183,7 +215,7 @@ namespace SharpMap.Forms
                     : MapQueryMode == MapQueryType.VisibleLayers ? map.Layers[i].Enabled : true;
                 if (!asked || !(map.Layers[i] is ICanQueryLayer layer) || !layer.IsQueryEnabled) continue;
                 var ds = new FeatureDataSet();
-                layer.ExecuteIntersectionQuery(box, ds);
+                ask(layer, ds);
                 if (ds.Tables.Count > 0)
                 {
                     ds.Tables[0].TableName = layer.LayerName;
