@@ -1,3 +1,6 @@
+-- GG20GIS: SQLite schema of the GIS export database (sys.ConnectGIS), as GISDataSet reads it.
+-- Run by db/create.sh into the DBServer stand-in's data folder (one file per DBShort).
+
 CREATE TABLE [GIS] (
   [GISId] GUID PRIMARY KEY,
   [GIS] TEXT,
