@@ -470,11 +470,24 @@ CREATE TABLE [foPages] (
 CREATE TABLE [Reports] (
   [ReportId] GUID PRIMARY KEY,
   [DBFormat] TEXT,
-  [Report] TEXT,
-  [Title] TEXT,
-  [Description] TEXT,
   [Sequence] INTEGER,
-  [SQLSelect] TEXT
+  [Report] TEXT,
+  [Description] TEXT,
+  [Title] TEXT,
+  [FileMask] TEXT,
+  [Setup] TEXT,
+  [SQLSelect] TEXT,
+  [SectionTitle] TEXT,
+  [DisplayHeader] BIT,
+  [DisplaySectionNumbers] BIT,
+  [DisplayToc] BIT,
+  [PageSizeId] GUID,
+  [TitleStyleId] GUID,
+  [SectionTitleStyleId] GUID,
+  [BodyStyleId] GUID,
+  [DisplayParameters] BIT,
+  [ParameterStyleId] GUID,
+  [Locked] BIT
 );
 CREATE TABLE [ReportDescriptions] (
   [ReportId] GUID,
@@ -482,6 +495,166 @@ CREATE TABLE [ReportDescriptions] (
   [Report] TEXT,
   [Title] TEXT,
   PRIMARY KEY ([ReportId], [Setup])
+);
+CREATE TABLE [ReportHeader] (
+  [HeaderId] GUID PRIMARY KEY,
+  [ReportId] GUID,
+  [HeaderText] TEXT,
+  [HeaderStyleId] GUID,
+  [PageText] TEXT,
+  [PageStyleId] GUID,
+  [LogoWidth] DOUBLE,
+  [LogoHeight] DOUBLE,
+  [LogoDisplay] BIT,
+  [Active] BIT
+);
+CREATE TABLE [ReportFooter] (
+  [FooterId] GUID PRIMARY KEY,
+  [ReportId] GUID,
+  [FooterText] TEXT,
+  [FooterStyleId] GUID,
+  [PageText] TEXT,
+  [PageStyleId] GUID,
+  [LogoWidth] DOUBLE,
+  [LogoHeight] DOUBLE,
+  [LogoDisplay] BIT,
+  [Active] BIT
+);
+CREATE TABLE [ReportBlocks] (
+  [BlockId] GUID PRIMARY KEY,
+  [DBFormat] TEXT,
+  [Sequence] INTEGER,
+  [BlockName] TEXT,
+  [Description] TEXT,
+  [Locked] BIT
+);
+CREATE TABLE [ReportBlockReferences] (
+  [ReportBlockId] GUID PRIMARY KEY,
+  [ReportId] GUID,
+  [BlockId] GUID,
+  [Active] BIT
+);
+CREATE TABLE [ReportTables] (
+  [TableId] GUID PRIMARY KEY,
+  [BlockId] GUID,
+  [TableName] TEXT,
+  [Title] TEXT,
+  [Info] TEXT,
+  [TableTypeId] INTEGER,
+  [SQLSelect] TEXT,
+  [NoDataText] TEXT,
+  [NewPage] BIT,
+  [Shrink] BIT,
+  [PageSizeId] GUID,
+  [TitleStyleId] GUID,
+  [TableStyleId] GUID,
+  [CaptionStyleId] GUID,
+  [CaptionWidth] DOUBLE,
+  [DisplayCaptions] BIT,
+  [UnitStyleId] GUID,
+  [UnitWidth] DOUBLE,
+  [DisplayUnits] BIT,
+  [ValueStyleId] GUID,
+  [ValueWidth] DOUBLE,
+  [MaxColumns] INTEGER,
+  [ChartId] GUID,
+  [MapId] GUID,
+  [DrawingId] GUID,
+  [RowCount] INTEGER,
+  [ColumnCount] INTEGER,
+  [ImageWidth] DOUBLE,
+  [ImageHeight] DOUBLE
+);
+CREATE TABLE [ReportTableReferences] (
+  [ReportTableId] GUID PRIMARY KEY,
+  [ReportId] GUID,
+  [TableId] GUID,
+  [sTableId] GUID,
+  [Sequence] INTEGER,
+  [Active] BIT
+);
+CREATE TABLE [ReportColumns] (
+  [ColumnId] GUID PRIMARY KEY,
+  [TableId] GUID,
+  [Sequence] INTEGER,
+  [ControlId] GUID,
+  [ColumnName] TEXT,
+  [DataType] TEXT,
+  [ColumnType] INTEGER,
+  [Caption] TEXT,
+  [CaptionStyleId] GUID,
+  [Unit] TEXT,
+  [UnitStyleId] GUID,
+  [ValueStyleId] GUID,
+  [MaxLength] INTEGER,
+  [Width] DOUBLE,
+  [Height] DOUBLE,
+  [Format] TEXT,
+  [ValueMask] TEXT,
+  [ShowDuplicates] BIT,
+  [RowSource] TEXT,
+  [ShowListValue] BIT,
+  [NullValueText] TEXT,
+  [NullValueStyleId] GUID,
+  [NewPageOnBreak] BIT,
+  [Active] BIT
+);
+CREATE TABLE [ReportConditions] (
+  [ConditionId] GUID PRIMARY KEY,
+  [TableId] GUID,
+  [Sequence] INTEGER,
+  [Condition] TEXT,
+  [Description] TEXT,
+  [ConditionType] INTEGER,
+  [TestColumn] TEXT,
+  [TestValue1] TEXT,
+  [TestValue2] TEXT,
+  [TestValueColumn1] TEXT,
+  [TestValueColumn2] TEXT,
+  [TestValues] TEXT,
+  [RowForeColor] INTEGER,
+  [RowForeColorColumn] TEXT,
+  [RowBackColor] INTEGER,
+  [RowBackColorColumn] TEXT,
+  [CellForeColor] INTEGER,
+  [CellForeColorColumn] TEXT,
+  [CellBackColor] INTEGER,
+  [CellBackColorColumn] TEXT,
+  [VB] TEXT,
+  [Active] BIT
+);
+CREATE VIEW qryReportColumns AS SELECT ReportColumns.*, ReportTables.BlockId FROM ReportColumns INNER JOIN ReportTables ON ReportColumns.TableId = ReportTables.TableId;
+CREATE VIEW qryReportConditions AS SELECT ReportConditions.*, ReportTables.BlockId FROM ReportConditions INNER JOIN ReportTables ON ReportConditions.TableId = ReportTables.TableId;
+CREATE TABLE [ReportPageSizes] (
+  [PageSizeId] GUID PRIMARY KEY,
+  [PageSizeName] TEXT,
+  [PageSize] INTEGER,
+  [Orientation] INTEGER,
+  [LeftMargin] DOUBLE,
+  [RightMargin] DOUBLE,
+  [TopMargin] DOUBLE,
+  [BottomMargin] DOUBLE,
+  [FooterHeight] DOUBLE,
+  [HeaderHeight] DOUBLE
+);
+CREATE TABLE [ReportStyles] (
+  [StyleId] GUID PRIMARY KEY,
+  [Style] TEXT,
+  [StyleType] INTEGER,
+  [FontFamily] TEXT,
+  [FontSize] DOUBLE,
+  [FontSizeExcel] DOUBLE,
+  [FontForegroundColor] INTEGER,
+  [FontBackgroundColor] INTEGER,
+  [FontWeightBold] BIT,
+  [FontStyleItalic] BIT,
+  [TableBackgroundColor] INTEGER,
+  [TableBorderColor] INTEGER,
+  [TableBorderThickness] DOUBLE,
+  [TableCellBackgroundColor] INTEGER,
+  [TableCellBorderColor] INTEGER,
+  [TableCellBorderThickness] DOUBLE,
+  [TableCellWrap] BIT
 );
 CREATE TABLE [Log] (
   [SessionId] GUID PRIMARY KEY,

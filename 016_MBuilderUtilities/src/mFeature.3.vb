@@ -244,7 +244,7 @@ Partial Public Class mFeature
     ''' Otherwise the active categories are added. A parent table without a data table also takes
     ''' the category path.
     ''' </summary>
-    Public Sub Add(Model As Model)
+    Public Sub Add(Model As devDept.Eyeshot.Model)
         Try
             If IsNothing(PTab) And Not IsNothing(DTab) Then
                 ' Select with no filter returns all current rows; deleted rows are left out.

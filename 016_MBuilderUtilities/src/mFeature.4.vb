@@ -115,7 +115,7 @@ Partial Public Class mFeature
 restart:
         ' Removing a layer invalidates the For Each enumerator, so each removal restarts the scan
         ' from the first layer. The loop ends after a full pass finds no match.
-        For Each Layer As Layer In Model.Layers
+        For Each Layer As devDept.Eyeshot.Layer In Model.Layers
           ' Option Compare Text makes this prefix test case-insensitive. It also matches the
           ' _TextN, _Points, category and map tile layers, because they all start with the feature
           ' layer name.

@@ -210,7 +210,7 @@ Public Module mUtilities
 
     End Sub
 
-    Public Sub OpenFile(Model As Model,
+    Public Sub OpenFile(Model As devDept.Eyeshot.Model,
                         Filename As String,
                         Optional LayerName As String = "",
                         Optional Color As Color = Nothing)
@@ -319,7 +319,7 @@ Public Module mUtilities
 
     End Function
 
-    Public Sub AddLayer(Model As Model,
+    Public Sub AddLayer(Model As devDept.Eyeshot.Model,
                         ByRef LayerName As String,
                         Visible As Boolean)
 
@@ -335,7 +335,7 @@ Public Module mUtilities
 
             ' An existing layer is left as it is, and Visible applies only to a new layer.
             If Not Model.Layers.Contains(LayerName) Then
-                Dim GLayer As New Layer(LayerName)
+                Dim GLayer As New devDept.Eyeshot.Layer(LayerName)
                 GLayer.Visible = Visible
                 Model.Layers.Add(GLayer)
             End If
@@ -345,7 +345,7 @@ Public Module mUtilities
         End Try
     End Sub
 
-    Public Sub AddLayer(Model As Model,
+    Public Sub AddLayer(Model As devDept.Eyeshot.Model,
                              LayerName As String,
                              Visible As Boolean,
                              Color As Color,
@@ -356,7 +356,7 @@ Public Module mUtilities
             ' Unlike the other overload, this one uses the name as given. An existing layer keeps
             ' its own color, line type and weight.
             If Not Model.Layers.Contains(LayerName) Then
-                Dim GLayer As New Layer(LayerName)
+                Dim GLayer As New devDept.Eyeshot.Layer(LayerName)
                 GLayer.Visible = Visible
                 GLayer.Color = Color
                 ' An empty LineType leaves the layer's default line type.
@@ -370,7 +370,7 @@ Public Module mUtilities
         End Try
     End Sub
 
-    Public Sub AddInterSection(Model As Model,
+    Public Sub AddInterSection(Model As devDept.Eyeshot.Model,
                                Block As Block,
                                q As Quad,
                                SourceLayers As List(Of String),
@@ -428,7 +428,7 @@ Public Module mUtilities
         End Try
     End Sub
 
-    Public Sub AddDifference(Model As Model,
+    Public Sub AddDifference(Model As devDept.Eyeshot.Model,
                              Block As Block,
                              SourceSolid As Solid,
                              SourceLayers As List(Of String),

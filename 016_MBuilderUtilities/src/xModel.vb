@@ -115,7 +115,7 @@ Public Class xModel
                             ' Section back from MBuilder.Section.
                             MBuilder.Section.Save()
                             ' Vertical quad from z 0 down to -40, with Distance 0.
-                            Dim xSection As New mSection(MBuilder, MBuilder.Section.SectionId, MBuilder.Section.Section, x1, y1, 0, x2, y2, -40, 0, True)
+                            Dim xSection As New mSection(MBuilder, MBuilder.Section.SectionId, MBuilder.Section.SectionName, x1, y1, 0, x2, y2, -40, 0, True)
                             xSection.Add(Me, Nothing, CStr(0), CStr(1), Color.White, "", 1.0F)
                             ' Resetting MBAction stops the overlay; the list still holds both
                             ' points until it is cleared.

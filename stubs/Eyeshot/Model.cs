@@ -22,7 +22,8 @@ namespace devDept.Eyeshot
     public enum actionType { None = 0, SelectByPick = 1, SelectByBox = 2, SelectVisibleByPick = 3, SelectVisibleByBox = 4, Zoom = 5, ZoomWindow = 6, Pan = 7, Rotate = 8 }
     public enum viewType { Top, Bottom, Front, Rear, Left, Right, Isometric, Dimetric, Trimetric, Other }
     public enum displayType { Wireframe, Shaded, Rendered, Flat, HiddenLines }
-    public enum viewportLayoutType { SingleViewport, TwoViewportsVertical, TwoViewportsHorizontal, ThreeViewports, FourViewports, Stacked }
+    // Values as the model builder reads them (mBuilder.SetViewportLayout): 1 one viewport, 2-3 two, 4-7 and 9 three, 8 four.
+    public enum viewportLayoutType { Single = 1, TwoHorizontal = 2, TwoVertical = 3, ThreeOneOnBottom = 4, ThreeOneOnTop = 5, ThreeOneOnLeft = 6, ThreeOneOnRight = 7, Four = 8, Stacked = 9, FourEqual = 10 }
 
     public class Layer
     {
@@ -150,8 +151,21 @@ namespace devDept.Eyeshot
         public List<ToolBar> ToolBars = new List<ToolBar> { new ToolBar() };
         public Legend[] Legends = new Legend[0];
         public Point Location; public Size Size;
+        public BackgroundSettings Background = new BackgroundSettings();
+        public CoordinateSystemIcon CoordinateSystemIcon; public OriginSymbol OriginSymbol; public ViewCubeIcon ViewCubeIcon;
+        public RotateSettings Rotate; public ZoomSettings Zoom; public PanSettings Pan; public NavigationSettings Navigation;
+        public SavedViewsManager SavedViews;
         internal Model Owner;
         public Viewport() { }
+        public Viewport(Point location, Size size, BackgroundSettings background, Camera camera, ToolBar[] toolBars, displayType displayMode,
+                        bool b1, bool b2, bool b3, bool b4, Grid[] grids, bool b5, RotateSettings rotate, ZoomSettings zoom, PanSettings pan,
+                        NavigationSettings navigation, SavedViewsManager savedViews, viewType view)
+        {
+            Location = location; Size = size; Background = background; Camera = camera; ToolBars = new List<ToolBar>(toolBars); DisplayMode = displayMode;
+            Grids = new List<Grid>(grids); Rotate = rotate; Zoom = zoom; Pan = pan; Navigation = navigation; SavedViews = savedViews;
+        }
+        /// <summary>Keeps up to its capacity of saved cameras.</summary>
+        public class SavedViewsManager : List<Camera> { public SavedViewsManager(int capacity) : base(capacity) { } }
         public void ZoomFit() { if (Owner != null) Owner.ZoomFit(this); }
         public Viewport(Point location, Size size) { Location = location; Size = size; }
         public Grid Grid => Grids.Count > 0 ? Grids[0] : null;
@@ -176,12 +190,19 @@ namespace devDept.Eyeshot
         public Point2D Min = new Point2D(-100, -100), Max = new Point2D(100, 100);
         public double Step = 10; public bool AutoStep, AutoSize, AlwaysBehind, Visible = true;
         public Plane Plane = Plane.XY; public Color MajorLineColor = Color.Gray;
+        public Grid() { }
+        public Grid(Point2D min, Point2D max, double step, Plane plane, Color lineColor, Color axisXColor, Color axisYColor, bool autoStep, bool visible,
+                    bool autoSize, bool alwaysBehind, int minNumberOfLines, int maxNumberOfLines, int majorLinesEvery, Color majorLineColor,
+                    Color fillColor, bool b, Color borderColor)
+        { Min = min; Max = max; Step = step; Plane = plane; AutoStep = autoStep; Visible = visible; AutoSize = autoSize; AlwaysBehind = alwaysBehind; MajorLineColor = majorLineColor; }
     }
 
     public class ToolBar
     {
         public enum positionType { TopLeft, TopCenter, TopRight, BottomLeft, BottomCenter, BottomRight, VerticalTopLeft, VerticalMiddleLeft, VerticalBottomLeft, VerticalTopRight, VerticalMiddleRight, VerticalBottomRight }
-        public bool Visible = true;
+        public bool Visible = true; public positionType Position = positionType.TopRight; public ToolBarButton[] Buttons = new ToolBarButton[0];
+        public ToolBar() { }
+        public ToolBar(positionType position, bool visible, ToolBarButton[] buttons) { Position = position; Visible = visible; Buttons = buttons; }
         /// <summary>The area the toolbar takes on screen; this stand-in draws none.</summary>
         public Rectangle Bounds = Rectangle.Empty;
         public bool Contains(Point p) => Visible && Bounds.Contains(p);
@@ -225,8 +246,16 @@ namespace devDept.Eyeshot
 
     /// <summary>The viewport control: keeps entities, layers, blocks, materials and labels and draws them
     /// as a wireframe seen through the active viewport's camera.</summary>
-    public partial class Model : UserControl
+    public partial class Model : UserControl, System.ComponentModel.ISupportInitialize
     {
+        public ProgressBar ProgressBar;
+        /// <summary>The designer hands in the viewports between BeginInit and EndInit.</summary>
+        public void BeginInit() { Viewports.Clear(); }
+        public void EndInit() { if (Viewports.Count == 0) Viewports.Add(new Viewport()); foreach (var v in Viewports) v.Owner = this; }
+        public BackgroundSettings Background => ActiveViewport.Background;
+        public CoordinateSystemIcon CoordinateSystemIcon => ActiveViewport.CoordinateSystemIcon;
+        public OriginSymbol OriginSymbol => ActiveViewport.OriginSymbol;
+        public ViewCubeIcon ViewCubeIcon => ActiveViewport.ViewCubeIcon;
         public EntityList Entities = new EntityList();
         public LayerKeyedCollection Layers = new LayerKeyedCollection();
         public BlockKeyedCollection Blocks = new BlockKeyedCollection();
@@ -238,7 +267,7 @@ namespace devDept.Eyeshot
         public ClippingPlane ClippingPlane1 = new ClippingPlane(), ClippingPlane2 = new ClippingPlane(), ClippingPlane3 = new ClippingPlane(),
                              ClippingPlane4 = new ClippingPlane(), ClippingPlane5 = new ClippingPlane(), ClippingPlane6 = new ClippingPlane();
         public RenderContextBase renderContext = new RenderContextBase();
-        public viewportLayoutType LayoutMode = viewportLayoutType.SingleViewport;
+        public viewportLayoutType LayoutMode = viewportLayoutType.Single;
         public Color AmbientLight = Color.FromArgb(50, 50, 50);
         public LightSettings Light1 = new LightSettings { Active = true }, Light2 = new LightSettings(), Light3 = new LightSettings(),
                              Light4 = new LightSettings(), Light5 = new LightSettings(), Light6 = new LightSettings();
@@ -250,7 +279,7 @@ namespace devDept.Eyeshot
         /// <summary>Makes one viewport per pane of LayoutMode, each with its own camera.</summary>
         public void UpdateViewportsSizeAndLocation()
         {
-            int n = LayoutMode == viewportLayoutType.SingleViewport ? 1 : LayoutMode == viewportLayoutType.ThreeViewports ? 3 : LayoutMode == viewportLayoutType.FourViewports ? 4 : 2;
+            var l = LayoutMode; int n = l == viewportLayoutType.Single ? 1 : l <= viewportLayoutType.TwoVertical ? 2 : l >= viewportLayoutType.Four && l != viewportLayoutType.Stacked ? 4 : 3;
             while (Viewports.Count < n) Viewports.Add(new Viewport { Owner = this });
             while (Viewports.Count > n) Viewports.RemoveAt(Viewports.Count - 1);
             foreach (var v in Viewports) v.Owner = this;
