@@ -206,7 +206,7 @@ CheckSampleNo:
                 End If
             Next
 
-            AnalysisSample = New AnalysisSample(Point, Nothing)
+            AnalysisSample = New AnalysisSample(Point)
             AnalysisSample.MediumId = Me.AnalysisMediaList.SelectedValue
             AnalysisSample.SampleDate = Me.SampleDate.Value
             AnalysisSample.SampleNo = SampleNo2
@@ -228,7 +228,7 @@ CheckSampleNo:
             ' sample.
             If Not IsNothing(AnalysisGroup) Then
                 For Each Parameter In AnalysisGroup.AnalysisGroupParameters
-                    Dim AnalysisValue As New AnalysisValue(AnalysisSample, Nothing)
+                    Dim AnalysisValue As New AnalysisValue(AnalysisSample)
                     AnalysisValue.Sequence = Parameter.Sequence
                     AnalysisValue.ParameterId = Parameter.ParameterId
                     AnalysisValue.MethodId = Parameter.MethodId
@@ -357,7 +357,7 @@ CheckSampleNo:
                     .UpdateRow()
 
                     For Each Parameter In AnalysisGroup.AnalysisGroupParameters
-                        Dim AnalysisValue As New AnalysisValue(AnalysisSample, Nothing)
+                        Dim AnalysisValue As New AnalysisValue(AnalysisSample)
                         AnalysisValue.Sequence = Parameter.Sequence
                         AnalysisValue.ParameterId = Parameter.ParameterId
                         AnalysisValue.MethodId = Parameter.MethodId

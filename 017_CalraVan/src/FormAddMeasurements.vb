@@ -330,7 +330,7 @@ Public Class FormAddMeasurements
                         ' with minute 0 are kept. Seconds are not checked.
                         If (DT >= RefDT) AndAlso (DT.Minute = 0) AndAlso (DT.Hour Mod 4 = 0) Then
                             For Each Measurement As PointUtilities.Measurement In Point.Measurements
-                                Dim Key As String = nz(Measurement.Measurement, Measurement.AliasName)
+                                Dim Key As String = nz(Measurement.MeasurementName, Measurement.AliasName)
                                 ' The column is looked up before the Active test. A measurement
                                 ' with no matching column throws, ends the import at the message
                                 ' box and skips Save.

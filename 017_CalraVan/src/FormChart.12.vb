@@ -104,8 +104,8 @@ Partial Public Class FormChart
                     ' image. Value and text are both the marker name.
                     For Each Marker As Marker In MarkerList.List
                         Dim Item As New Telerik.WinControls.UI.RadListDataItem
-                        Item.Value = Marker.Marker
-                        Item.Text = Marker.Marker
+                        Item.Value = Marker.d
+                        Item.Text = Marker.d
                         Item.Image = Marker.Image
                         Item.ImageAlignment = ContentAlignment.MiddleLeft
                         Item.TextAlignment = ContentAlignment.MiddleLeft
@@ -161,8 +161,8 @@ Partial Public Class FormChart
                     EditorElement.DropDownSizingMode = SizingMode.RightBottom
                     For Each Marker As Marker In MarkerList.List
                         Dim Item As New Telerik.WinControls.UI.RadListDataItem
-                        Item.Value = Marker.Marker
-                        Item.Text = Marker.Marker
+                        Item.Value = Marker.d
+                        Item.Text = Marker.d
                         Item.Image = Marker.Image
                         Item.ImageAlignment = ContentAlignment.MiddleLeft
                         Item.TextAlignment = ContentAlignment.MiddleLeft

@@ -29,12 +29,12 @@ Partial Public Class FormChart
             PrintDialog.Document.PrinterSettings.FromPage = 1
             PrintDialog.Document.PrinterSettings.ToPage = 1
             PrintDialog.PrinterSettings.PrintRange = PrintRange.AllPages
-            PrintDocument.DocumentName = Chart.Chart
-            PrintDocument.PrinterSettings.PrintFileName = Sys.WrkPath & "\" & Chart.Chart & ".pdf"
+            PrintDocument.DocumentName = Chart.dd
+            PrintDocument.PrinterSettings.PrintFileName = Sys.WrkPath & "\" & Chart.dd & ".pdf"
 
             ' Find returns Nothing when no page size has this id. The fallback size below then
             ' applies.
-            Chart.ChartPageSize = Chart.ChartPageSizes.Find(ChartPageSize.FindByPageSizeId(Chart.PageSizeId))
+            Chart.ChartPageSize = Chart.ChartPageSizes.Find(ChartUtilities2.ChartPageSize.FindByPageSizeId(Chart.PageSizeId))
             Chart.Page = 0
             Dim Width As Single
             Dim Height As Single
@@ -148,7 +148,7 @@ Partial Public Class FormChart
             PrintPreviewDialog.Document.PrinterSettings.ToPage = Chart.Pages
 
 
-            Chart.ChartPageSize = Chart.ChartPageSizes.Find(ChartPageSize.FindByPageSizeId(Chart.PageSizeId))
+            Chart.ChartPageSize = Chart.ChartPageSizes.Find(ChartUtilities2.ChartPageSize.FindByPageSizeId(Chart.PageSizeId))
             Chart.Page = 0
             Dim Width As Single
             Dim Height As Single
@@ -201,7 +201,7 @@ Partial Public Class FormChart
     Public Sub PDF()
         Try
             If Not IsNothing(Chart) Then
-                Chart.ChartPageSize = Chart.ChartPageSizes.Find(ChartPageSize.FindByPageSizeId(Chart.PageSizeId))
+                Chart.ChartPageSize = Chart.ChartPageSizes.Find(ChartUtilities2.ChartPageSize.FindByPageSizeId(Chart.PageSizeId))
                 ' Nothing is exported or shown when the chart has no pages.
                 If Chart.Pages > 0 Then
                     Chart.Pdf()
@@ -266,7 +266,7 @@ Partial Public Class FormChart
 
         Try
 
-            Dim CA As ChartArea = Chart.ChartAreas.Find(ChartArea.FindByClick(e.X, e.Y))
+            Dim CA As ChartArea = Chart.ChartAreas.Find(ChartUtilities2.ChartArea.FindByClick(e.X, e.Y))
 
             If Not IsNothing(CA) Then
                 CurrentChartArea = CA

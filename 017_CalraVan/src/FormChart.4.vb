@@ -28,7 +28,7 @@ Partial Public Class FormChart
             ChartTreeView.AllowDragDrop = True
             'Root
             Dim ChartNode As New RadTreeNode()
-            ChartNode.Text = Chart.Chart
+            ChartNode.Text = Chart.dd
             ChartNode.CheckType = CheckType.None
             ChartNode.Tag = Chart
             ChartNode.Value = Chart.ChartId

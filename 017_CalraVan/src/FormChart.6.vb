@@ -36,7 +36,7 @@ Partial Public Class FormChart
         GetChartPropertyStore(PropertyGrid.SelectedObject, Chart)
         ' The node label follows the edited name. Chart and page size nodes have no check state to
         ' refresh.
-        TreeNode.Text = Chart.Chart
+        TreeNode.Text = Chart.dd
 
       ElseIf TypeOf TreeNode.Tag Is ChartBlock Then
         Dim ChartBlock As ChartBlock = TreeNode.Tag
@@ -139,7 +139,7 @@ Partial Public Class FormChart
 
       PropertyStore.Add(New PropertyStoreItem(GetType(Guid), "ChartId", Chart.ChartId, "", "01. General"))
       PropertyStore.Add(New PropertyStoreItem(GetType(Integer), "Sequence", Chart.Sequence, "", "01. General"))
-      PropertyStore.Add(New PropertyStoreItem(GetType(String), "Chart", Chart.Chart, "", "01. General"))
+      PropertyStore.Add(New PropertyStoreItem(GetType(String), "Chart", Chart.dd, "", "01. General"))
       PropertyStore.Add(New PropertyStoreItem(GetType(String), "Title", Chart.Title, "", "01. General"))
       PropertyStore.Add(New PropertyStoreItem(GetType(Font), "TitleFont", Chart.TitleFont, "", "01. General"))
       PropertyStore.Add(New PropertyStoreItem(GetType(Color), "TitleForeColor", Chart.TitleForeColor, "", "01. General"))
@@ -212,7 +212,7 @@ Partial Public Class FormChart
       ' item without a matching line here means the edit is shown but never stored.
       Chart.ChartId = ps("ChartId").Value
       Chart.Sequence = ps("Sequence").Value
-      Chart.Chart = ps("Chart").Value
+      Chart.dd = ps("Chart").Value
       Chart.Title = ps("Title").Value
       Chart.TitleFont = ps("TitleFont").Value
       Chart.TitleForeColor = ps("TitleForeColor").Value

@@ -144,7 +144,7 @@ Public Class FormChartAdd
         Dim Err As String = ""
 
         Try
-            FromChartName.Text = FromChart.Chart
+            FromChartName.Text = FromChart.dd
 
             FromAreaList.DataSource = FromChart.ChartAreas.OrderBy(Function(ChartAreas) ChartAreas.Sequence)
             FromAreaList.ValueMember = "AreaId"

@@ -342,13 +342,13 @@ Partial Public Class FormImportExport
             ' An empty Filename opens the save dialog. A given name is used directly and any
             ' existing file is overwritten by the exporter.
             If Filename = "" Then
-                If FileFormat = Import.FileFormat.Excel2007 Then
+                If FileFormat = Import.FileFormat.ExcelFile Then
                     Me.SaveFileDialog.Filter = "Excel (*.xls)|*.xls"
-                ElseIf FileFormat = Import.FileFormat.ExcelML Then
+                ElseIf FileFormat = Import.FileFormat.ExcelMLFile Then
                     Me.SaveFileDialog.Filter = "Excel (*.xls)|*.xls"
-                ElseIf FileFormat = Import.FileFormat.CSV Then
+                ElseIf FileFormat = Import.FileFormat.CSVFile Then
                     Me.SaveFileDialog.Filter = "CSV (*.csv)|*.csv"
-                ElseIf FileFormat = Import.FileFormat.PDF Then
+                ElseIf FileFormat = Import.FileFormat.PdfFile Then
                     Me.SaveFileDialog.Filter = "PDF (*.pdf)|*.pdf"
                 End If
                 If Me.SaveFileDialog.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
@@ -360,9 +360,9 @@ Partial Public Class FormImportExport
             End If
 
             Select Case FileFormat
-                Case Import.FileFormat.Excel2007
+                Case Import.FileFormat.ExcelFile
 
-                Case Import.FileFormat.ExcelML
+                Case Import.FileFormat.ExcelMLFile
                     'Instantiate the exporter.
                     Dim exporter As ExportToExcelML
                     exporter = New ExportToExcelML(Me.RadGridInput)
@@ -373,14 +373,14 @@ Partial Public Class FormImportExport
                     ' The sheet is named after the selected tree node.
                     exporter.SheetName = Me.ImportTreeView.SelectedNode.Text
                     exporter.RunExport(Filename)
-                Case Import.FileFormat.CSV
+                Case Import.FileFormat.CSVFile
                     Dim exportToCSV1 As New ExportToCSV(Me.RadGridInput)
                     ' Fields are separated with semicolons, not commas.
                     exportToCSV1.ColumnDelimiter = ";"
                     exportToCSV1.HiddenColumnOption = Export.HiddenOption.DoNotExport
                     exportToCSV1.SummariesExportOption = SummariesOption.DoNotExport
                     exportToCSV1.RunExport(Filename)
-                Case Import.FileFormat.PDF
+                Case Import.FileFormat.PdfFile
                     Dim exportToPDF1 As New ExportToPDF(Me.RadGridInput)
                     exportToPDF1.HiddenColumnOption = Export.HiddenOption.DoNotExport
                     exportToPDF1.SummariesExportOption = SummariesOption.ExportOnlyBottom

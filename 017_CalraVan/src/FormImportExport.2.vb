@@ -57,7 +57,7 @@ Partial Public Class FormImportExport
 
             ' For FileType.Other the source is the file itself, so this must follow the Filename
             ' assignment above.
-            If Import.DBType1 = ImportUtilities2.Import.FileType.Other Then
+            If Import.DBType1 = ImportUtilities2.Import.FileType.File Then
                 Import.DBName1 = Import.Filename
             End If
 
@@ -245,7 +245,7 @@ Partial Public Class FormImportExport
 
                 ' A target file name is only built for file targets that have a file mask;
                 ' otherwise DBName2 and the log name keep the definition's values.
-                If Import.DBType2 = FileType.Other And Import.FileMask <> "" Then
+                If Import.DBType2 = FileType.File And Import.FileMask <> "" Then
                     Dim Path, DBName, Extension, Name As String
 
                     DBName = metaMisc.Substitute(Import.FileMask, cFormData.DataRow, False, "Is Null")

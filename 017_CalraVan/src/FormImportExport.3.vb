@@ -453,7 +453,7 @@ Partial Public Class FormImportExport
 
                 ' Data is reloaded unless the import is a shape-file import of a type other than
                 ' DirVectorData. In that case the table already held by the definition is shown.
-                If Import.Type = ImportUtilities2.Import.ImportType.DirVectorData Or Import.DBType1 <> ImportUtilities2.Import.FileType.shape Then
+                If Import.Type = ImportUtilities2.Import.ImportType.DirVectorData Or Import.DBType1 <> ImportUtilities2.Import.FileType.Shape Then
                     ImportDefinition.LoadData(Import.TestRows1, True)
                 End If
                 FillInWindow(ImportDefinition.Table1, ImportDefinition.Filter)

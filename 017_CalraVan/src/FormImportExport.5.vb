@@ -80,9 +80,9 @@ Partial Public Class FormImportExport
             ' present in DSet1) or (lookup on, database import, DSet1 has any table). The ElseIf
             ' adds an Excel "All Sheets" case; with DisplayLookup off no drop-downs are built.
             If DisplayLookup = True AndAlso Not ImportDefinition.Table1 = "" AndAlso Import.DSet1.Tables.Contains(ImportDefinition.Table1) _
-                OrElse DisplayLookup = True AndAlso Import.Type = Import.ImportType.Database AndAlso Import.DSet1.Tables.Count > 0 Then
+                OrElse DisplayLookup = True AndAlso Import.Type = Import.ImportType.DatabaseImport AndAlso Import.DSet1.Tables.Count > 0 Then
                 Add = True
-            ElseIf DisplayLookup = True AndAlso Import.Type = Import.ImportType.Excel AndAlso InStr(ImportDefinition.Table1, "All Sheets", CompareMethod.Text) > 0 AndAlso Import.DSet1.Tables.Count > 0 Then
+            ElseIf DisplayLookup = True AndAlso Import.Type = Import.ImportType.ExcelImport AndAlso InStr(ImportDefinition.Table1, "All Sheets", CompareMethod.Text) > 0 AndAlso Import.DSet1.Tables.Count > 0 Then
                 Add = True
             Else
                 Add = False
@@ -135,7 +135,7 @@ Partial Public Class FormImportExport
 
                 ' For "All Sheets" only the columns of the first table are offered, and Value is
                 ' the bare column name, for example "Name", not "Sheet1.Name".
-                If Import.Type = Import.ImportType.Excel AndAlso InStr(ImportDefinition.Table1, "All Sheets", CompareMethod.Text) > 0 Then
+                If Import.Type = Import.ImportType.ExcelImport AndAlso InStr(ImportDefinition.Table1, "All Sheets", CompareMethod.Text) > 0 Then
                     For Each DCol As DataColumn In Import.DSet1.Tables(0).Columns
                         NewRow = ColumnTab.NewRow
                         NewRow("Table") = ImportDefinition.Table1

@@ -113,7 +113,7 @@ Partial Public Class FormImportExport
             Dim cnt = DBNames1.Length
             Dim i = 0
 
-            If Me.Import.DBFormat1 = FileFormat.SegY Then
+            If Me.Import.DBFormat1 = Import.FileFormat.SegYFile Then
                 Dim SegY = CType(Import.Object1, SegYUtilities.SegY)
                 Dim Filename = FindPath(SegY.Filename) & "\" & FindName(SegY.Filename) & "_REVISED." & FindExtension(SegY.Filename)
             Else

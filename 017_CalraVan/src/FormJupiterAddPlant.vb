@@ -363,7 +363,7 @@ Public Class FormJupiterAddPlant
         Try
             Me.Cursor = Cursors.WaitCursor
 
-            Message("Gemmer anlægsoplysninger ...")
+            cFormMain.Message("Gemmer anlægsoplysninger ...")
             ' A failed plant save exits before any firm links are touched.
             For Each D2DataRow As DataRow In DRWPlantTab.Rows
                 D2DataRow("PlantName") = nulv(Plantname.Text, "")
@@ -390,7 +390,7 @@ Public Class FormJupiterAddPlant
                 If ErrMess <> "" Then MsgBox(ErrMess, MsgBoxStyle.Critical, Nothing) : Exit Sub
             Next
 
-            Message("Gemmer firmaoplysninger ...")
+            cFormMain.Message("Gemmer firmaoplysninger ...")
             ' The flags start True so a role with no DRWFIRMREF row yet gets a new link when a
             ' firm is chosen. The loop below sets a flag to False when the existing link already
             ' matches or the choice was cleared.
@@ -532,7 +532,7 @@ Public Class FormJupiterAddPlant
             DRWFirmRefTable.Save(ErrMess)
             If ErrMess <> "" Then MsgBox(ErrMess, MsgBoxStyle.Critical) : Exit Sub
 
-            Message("Anlæg opdateret ...")
+            cFormMain.Message("Anlæg opdateret ...")
 
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -567,7 +567,7 @@ Public Class FormJupiterAddPlant
 
             'New PlantGuid
             PlantGuid = Guid.NewGuid
-            Message("Opretter anlæg ...")
+            cFormMain.Message("Opretter anlæg ...")
 
             'Load records        
             LoadDRWPlant()
@@ -589,7 +589,7 @@ Public Class FormJupiterAddPlant
             DRWPlantTable.Save(ErrMess)
             If ErrMess <> "" Then MsgBox(ErrMess, MsgBoxStyle.Critical, Nothing) : Exit Sub
 
-            Message("Tilføjer virksomhedstype ...")
+            cFormMain.Message("Tilføjer virksomhedstype ...")
             DRWPlantCompanyTypeTable = New dbTable(ConnectData, "SELECT DRWPlantCompanyType.* FROM DRWPlantCompanyType WHERE DRWPlantCompanyType.GUID_DRWPLANT = '{" & PlantGuid.ToString & "}'", "DRWPlantCompanyType", False, False, ErrMess)
             DRWPlantCompanyTypeTab = DRWPlantCompanyTypeTable.DataTable
             Dim DRWPlantCompanyTypeNew As DataRow = DRWPlantCompanyTypeTab.NewRow
@@ -625,7 +625,7 @@ Public Class FormJupiterAddPlant
         Try
             Me.Cursor = Cursors.WaitCursor
 
-            Message("Sletter virksomhedstyper ...")
+            cFormMain.Message("Sletter virksomhedstyper ...")
             ' The company types are selected by PlantId here, while the other tables use
             ' PlantGuid.
             DRWPlantCompanyTypeTable = New dbTable(ConnectData, "SELECT DRWPlantCompanyType.* FROM DRWPlantCompanyType WHERE DRWPlantCompanyType.PlantId = " & PlantId, "DRWPlantCompanyType", False, False, ErrMess)
@@ -637,21 +637,21 @@ Public Class FormJupiterAddPlant
             DRWPlantCompanyTypeTable.Save(ErrMess)
             If ErrMess <> "" Then MsgBox(ErrMess, MsgBoxStyle.Critical, Nothing) : Exit Sub
 
-            Message("Sletter firmaoplysninger ...")
+            cFormMain.Message("Sletter firmaoplysninger ...")
             For Each T As DataRow In DRWFirmRefTab.Rows
                 T.Delete()
             Next
             DRWFirmRefTable.Save(ErrMess)
             If ErrMess <> "" Then MsgBox(ErrMess, MsgBoxStyle.Critical, Nothing) : Exit Sub
 
-            Message("Sletter Anlægsoplysninger ...")
+            cFormMain.Message("Sletter Anlægsoplysninger ...")
             For Each D2DataRow As DataRow In DRWPlantTab.Rows
                 D2DataRow.Delete()
             Next
             DRWPlantTable.Save(ErrMess)
             If ErrMess <> "" Then MsgBox(ErrMess, MsgBoxStyle.Critical, Nothing) : Exit Sub
 
-            Message("Anlæg slettet ...")
+            cFormMain.Message("Anlæg slettet ...")
 
             ' This resets the fields after the deletion.
             DRWPlantPUT()

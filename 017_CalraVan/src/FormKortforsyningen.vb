@@ -318,7 +318,7 @@ Public Class FormKortforsyningen
             Loading = False
 
             SectionList.Text = ""
-            SectionList.DataSource = Project.Sections.OrderBy(Function(Section) Section.Section)
+            SectionList.DataSource = Project.Sections.OrderBy(Function(Section) Section.SectionName)
             SectionList.ValueMember = "SectionId"
             SectionList.DisplayMember = "Section"
 
@@ -369,7 +369,7 @@ Public Class FormKortforsyningen
             SurfaceList.Text = ""
             ' Only active surfaces that are not collated are offered, ordered by Sequence and then
             ' by name.
-            SurfaceList.DataSource = Project.Surfaces.Where(Function(Surface) Surface.Active = True AndAlso Surface.Collate = False).OrderBy(Function(Surface) Surface.Sequence).ThenBy(Function(Surface) Surface.Surface)
+            SurfaceList.DataSource = Project.Surfaces.Where(Function(Surface) Surface.Active = True AndAlso Surface.Collate = False).OrderBy(Function(Surface) Surface.Sequence).ThenBy(Function(Surface) Surface.bag)
             SurfaceList.ValueMember = "SurfaceId"
             SurfaceList.DisplayMember = "Display"
 

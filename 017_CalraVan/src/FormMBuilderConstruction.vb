@@ -211,11 +211,11 @@ Public Class FormMBuilderConstruction
             ConstructionList.ValueMember = "ConstructionId"
             ConstructionList.DisplayMember = "Construction"
             SurfaceList1.Text = ""
-            SurfaceList1.DataSource = Project.Surfaces.OrderBy(Function(Surface) Surface.Sequence).ThenBy(Function(Surface) Surface.Surface)
+            SurfaceList1.DataSource = Project.Surfaces.OrderBy(Function(Surface) Surface.Sequence).ThenBy(Function(Surface) Surface.bag)
             SurfaceList1.ValueMember = "SurfaceId"
             SurfaceList1.DisplayMember = "Display"
             SurfaceList2.Text = ""
-            SurfaceList2.DataSource = Project.Surfaces.OrderBy(Function(Surface) Surface.Sequence).ThenBy(Function(Surface) Surface.Surface)
+            SurfaceList2.DataSource = Project.Surfaces.OrderBy(Function(Surface) Surface.Sequence).ThenBy(Function(Surface) Surface.bag)
             SurfaceList2.ValueMember = "SurfaceId"
             SurfaceList2.DisplayMember = "Display"
             ' Last step

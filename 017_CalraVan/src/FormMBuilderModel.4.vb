@@ -105,8 +105,8 @@ Partial Public Class FormMBuilderModel
 
             ' The loop variable has no As clause, so it is the form's Section field; after the
             ' loop that field holds the last section in name order.
-            For Each Section In Project.Sections.OrderBy(Function(Section) Section.Section)
-                Dim N As New RadTreeNode(Section.Section)
+            For Each Section In Project.Sections.OrderBy(Function(Section) Section.SectionName)
+                Dim N As New RadTreeNode(Section.SectionName)
                 N.Value = Section.SectionId
                 N.Tag = Section
                 N.CheckType = CheckType.CheckBox
@@ -147,8 +147,8 @@ Partial Public Class FormMBuilderModel
 
             ' Same for Surface: the form's Surface field ends up as the last surface by Sequence.
             For Each Surface In Project.Surfaces.OrderBy(Function(Surface) Surface.Sequence)
-                NodeSurfaceLayer = New RadTreeNode(Surface.Surface)
-                NodeSurfaceLayer.Text = Surface.Surface & " - " & Surface.TB
+                NodeSurfaceLayer = New RadTreeNode(Surface.bag)
+                NodeSurfaceLayer.Text = Surface.bag & " - " & Surface.TB
                 NodeSurfaceLayer.Value = Surface.SurfaceId
                 NodeSurfaceLayer.Tag = Surface
                 NodeSurfaceLayer.CheckType = CheckType.CheckBox
@@ -370,7 +370,7 @@ Partial Public Class FormMBuilderModel
             GlobalSettings.cFormMain.Msg.Text = "Removing Strata"
             GlobalSettings.cFormMain.ProgressBegin("Removing Strata: ", 0, Project.Surfaces.Count)
             For Each SurfaceItem As PointUtilities.Surface In Project.Surfaces
-                GlobalSettings.cFormMain.ProgressIncrement("Surface: " & SurfaceItem.Surface, 1)
+                GlobalSettings.cFormMain.ProgressIncrement("Surface: " & SurfaceItem.bag, 1)
                 ' Aborting here skips the save, so surfaces already cleared in this run are not
                 ' stored.
                 If GlobalSettings.cFormMain.Abort Then Exit Sub

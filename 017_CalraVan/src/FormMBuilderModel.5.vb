@@ -79,7 +79,7 @@ Partial Public Class FormMBuilderModel
                     If Not IsNothing(Surface.Layer) Then
                         Debug.WriteLine(Point.PointNo & " " & Surface.Sequence.ToString & " " & Surface.Layer.Layer & " " & Surface.TB)
                     Else
-                        Debug.WriteLine(Point.PointNo & " " & Surface.Sequence.ToString & " " & Surface.Surface & " " & Surface.TB)
+                        Debug.WriteLine(Point.PointNo & " " & Surface.Sequence.ToString & " " & Surface.bag & " " & Surface.TB)
 
                     End If
 
@@ -207,7 +207,7 @@ Partial Public Class FormMBuilderModel
                     cFormMain.ProgressIncrement("Point: " & Point.PointNo, 1)
                     If cFormMain.Abort Then Exit Sub
                     For Each Surface As Surface In Project2.Surfaces.OrderBy(Function(s) s.Sequence)
-                        Debug.WriteLine(Project.ProjectNo & " " & Point.PointNo & " " & Surface.Sequence.ToString & " " & Surface.Surface & " " & Surface.SurfaceValues.Count.ToString)
+                        Debug.WriteLine(Project.ProjectNo & " " & Point.PointNo & " " & Surface.Sequence.ToString & " " & Surface.bag & " " & Surface.SurfaceValues.Count.ToString)
                         Dim FRef As Single
                         Dim FRefZ As Single
                         If Surface.GetValue(Point.X1, Point.Y1, Surface.Distance, FRef, FRefZ) Then
@@ -217,7 +217,7 @@ Partial Public Class FormMBuilderModel
                             ' can create a stratum with Depth1 still -999.
                             Dim Stratum As Stratum = Point.Strata.Find(Stratum.FindByInterpretationAndLayerNo(Interpretation, Surface.Sequence))
                             If IsNothing(Stratum) Then
-                                Stratum = New Stratum(Point, Interpretation, -999, -999, Surface.Sequence, Surface.Surface, "")
+                                Stratum = New Stratum(Point, Interpretation, -999, -999, Surface.Sequence, Surface.bag, "")
                                 Point.Strata.Add(Stratum)
                             End If
 
@@ -230,7 +230,7 @@ Partial Public Class FormMBuilderModel
                                 Stratum.Depth2 = Depth
                             End If
                             Stratum.FRefZ = FRef
-                            Stratum.Description = Surface.Surface
+                            Stratum.Description = Surface.bag
 
                             Stratum.UpdateRow()
                             Count += 1

@@ -83,7 +83,7 @@ Partial Public Class FormMBuilderModel
 
             properties.Add(New PropertyStoreItem(GetType(System.Guid), "ProjectId", Section.ProjectId, "", "01. Data"))
             properties.Add(New PropertyStoreItem(GetType(Guid), "SectionId", Section.SectionId, "", "01. Data"))
-            properties.Add(New PropertyStoreItem(GetType(String), "Section", Section.Section, "", "01. Data"))
+            properties.Add(New PropertyStoreItem(GetType(String), "Section", Section.SectionName, "", "01. Data"))
             properties.Add(New PropertyStoreItem(GetType(String), "Description1", Section.Description1, "", "01. Data"))
             properties.Add(New PropertyStoreItem(GetType(String), "Description2", Section.Description2, "", "01. Data"))
             properties.Add(New PropertyStoreItem(GetType(String), "Description3", Section.Description3, "", "01. Data"))
@@ -113,7 +113,7 @@ Partial Public Class FormMBuilderModel
             Section.ProjectId = ps("ProjectId").Value
             Section.SectionId = ps("SectionId").Value
 
-            Section.Section = ps("Section").Value
+            Section.SectionName = ps("Section").Value
             Section.Description1 = ps("Description1").Value
             Section.Description2 = ps("Description2").Value
             Section.Description3 = ps("Description3").Value
@@ -183,7 +183,7 @@ Partial Public Class FormMBuilderModel
             properties.Add(New PropertyStoreItem(GetType(Guid), "ProjectId", Surface.ProjectId, "", "01. Data"))
             properties.Add(New PropertyStoreItem(GetType(Guid), "SurfaceId", Surface.SurfaceId, "", "01. Data"))
             properties.Add(New PropertyStoreItem(GetType(Integer), "Sequence", Surface.Sequence, "", "01. Data"))
-            properties.Add(New PropertyStoreItem(GetType(String), "Surface", Surface.Surface, "", "01. Data"))
+            properties.Add(New PropertyStoreItem(GetType(String), "Surface", Surface.bag, "", "01. Data"))
             properties.Add(New PropertyStoreItem(GetType(Integer), "Projection", Surface.Projection, "", "01. Data"))
             properties.Add(New PropertyStoreItem(GetType(Guid), "LayerId", Surface.LayerId, "", "01. Data"))
             properties.Add(New PropertyStoreItem(GetType(String), "TB", Surface.TB, "", "01. Data"))
@@ -211,7 +211,7 @@ Partial Public Class FormMBuilderModel
             Surface.SurfaceId = ps("SurfaceId").Value
 
             Surface.Sequence = ps("Sequence").Value
-            Surface.Surface = ps("Surface").Value
+            Surface.bag = ps("Surface").Value
             Surface.Projection = ps("Projection").Value
             Surface.LayerId = ps("LayerId").Value
             Surface.TB = ps("TB").Value

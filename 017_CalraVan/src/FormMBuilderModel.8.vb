@@ -31,7 +31,7 @@ Partial Public Class FormMBuilderModel
 
             ElseIf TypeOf LNode.Tag Is Section Then
                 GetSectionPropertyStore(PropertyGrid.SelectedObject, LNode.Tag)
-                LNode.Text = CType(LNode.Tag, Section).Section
+                LNode.Text = CType(LNode.Tag, Section).SectionName
                 LNode.Checked = CType(LNode.Tag, Section).Active
 
             ElseIf TypeOf LNode.Tag Is Selection Then
@@ -41,7 +41,7 @@ Partial Public Class FormMBuilderModel
 
             ElseIf TypeOf LNode.Tag Is Surface Then
                 GetSurfacePropertyStore(PropertyGrid.SelectedObject, LNode.Tag)
-                LNode.Text = CType(LNode.Tag, Surface).Surface
+                LNode.Text = CType(LNode.Tag, Surface).bag
                 LNode.Checked = CType(LNode.Tag, Surface).Active
 
             ElseIf TypeOf LNode.Tag Is SurfaceLayer Then

@@ -187,12 +187,12 @@ Partial Public Class FormMBuilderModel
             ' calls below and Me.Section.ClearSurfaceValues() inside WriteValuesToSection rely on
             ' that. Declaring a new loop variable would leave them pointing at the previously
             ' selected section.
-            For Each Section In (From Section In Project.Sections Where Section.Active Order By Section.Section)
-                cFormMain.ProgressIncrement(Me.Section.Section, 1)
+            For Each Section In (From Section In Project.Sections Where Section.Active Order By Section.SectionName)
+                cFormMain.ProgressIncrement(Me.Section.SectionName, 1)
                 If cFormMain.Abort Then Exit For
                 ' Only active sections whose name contains "Cross" are sampled,
                 ' case-insensitively. Other active sections still advance the progress bar.
-                If InStr(Me.Section.Section, "Cross", vbTextCompare) > 0 Then
+                If InStr(Me.Section.SectionName, "Cross", vbTextCompare) > 0 Then
                     WriteValuesToSection(Me.Section.ProjectId, Me.Section.SectionId, Me.Section.AlignmentId, Me.Section.Station1, Me.Section.Station2)
                 End If
             Next
@@ -244,7 +244,7 @@ Partial Public Class FormMBuilderModel
                     ' Reset for each surface, so a run of consecutive values never spans two
                     ' surfaces.
                     OldSectionValue = Nothing
-                    cFormMain.ProgressIncrement(Surface.Surface, 1)
+                    cFormMain.ProgressIncrement(Surface.bag, 1)
                     PointDataSet.LoadDataByProjectId8s(Surface, Section, Alignment)
                     If Not Surface.NoOrder Then
                         NoOrder = True

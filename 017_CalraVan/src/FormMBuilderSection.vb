@@ -216,7 +216,7 @@ Public Class FormMBuilderSection
             End If
 
             SectionList.Text = ""
-            SectionList.DataSource = Project.Sections.OrderBy(Function(Section) (Section.Section))
+            SectionList.DataSource = Project.Sections.OrderBy(Function(Section) (Section.SectionName))
             SectionList.ValueMember = "SectionId"
             SectionList.DisplayMember = "Section"
 
@@ -303,7 +303,7 @@ Public Class FormMBuilderSection
             Project.Sections.Add(NewSection)
             NewSection.Save()
 
-            SectionList.DataSource = Project.Sections.OrderBy(Function(Section) (Section.Section))
+            SectionList.DataSource = Project.Sections.OrderBy(Function(Section) (Section.SectionName))
             SectionList.ValueMember = "SectionId"
             SectionList.DisplayMember = "Section"
 
@@ -371,7 +371,7 @@ Public Class FormMBuilderSection
             Project.Sections.Remove(Me.Section)
 
             SectionList.Text = ""
-            SectionList.DataSource = Project.Sections.OrderBy(Function(Section) (Section.Section))
+            SectionList.DataSource = Project.Sections.OrderBy(Function(Section) (Section.SectionName))
             SectionList.ValueMember = "SectionId"
             SectionList.DisplayMember = "Section"
 
@@ -388,7 +388,7 @@ Public Class FormMBuilderSection
         Try
             ' World coordinates are shifted by the model origin X0/Y0. For example, x1 = 1000 with
             ' X0 = 900 gives 100. The section spans the model's Z1 to Z2.
-            FormMBuilder.cMSection = New MBuilderUtilities.mSection(MBuilder, Section.SectionId, Section.Section, Section.x1 - MBuilder.X0, Section.y1 - MBuilder.Y0, MBuilder.Z1, Section.x2 - MBuilder.X0, Section.y2 - MBuilder.Y0, MBuilder.Z2, Section.Distance, True)
+            FormMBuilder.cMSection = New MBuilderUtilities.mSection(MBuilder, Section.SectionId, Section.SectionName, Section.x1 - MBuilder.X0, Section.y1 - MBuilder.Y0, MBuilder.Z1, Section.x2 - MBuilder.X0, Section.y2 - MBuilder.Y0, MBuilder.Z2, Section.Distance, True)
             FormMBuilder.cMSection.ZoomToSection(FormMBuilder.ViewportLayout1)
 
         Catch ex As Exception
@@ -402,7 +402,7 @@ Public Class FormMBuilderSection
 
         Try
             ' Blank or non-numeric fields are stored as -999 through GetVal.
-            Section.Section = SectionList.Text
+            Section.SectionName = SectionList.Text
             Section.SearchMode = CInt(PointSearchMethodList.SelectedValue)
             Section.AlignmentId = CType(AlignmentList.SelectedValue, Guid)
             Section.Station1 = GetVal(Station1.Text)

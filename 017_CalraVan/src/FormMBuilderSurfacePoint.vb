@@ -198,7 +198,7 @@ Public Class FormMBuilderSurfacePoint
 
             SectionList.Text = ""
 
-            SectionList.DataSource = Project.Sections.OrderBy(Function(Section) Section.Section)
+            SectionList.DataSource = Project.Sections.OrderBy(Function(Section) Section.SectionName)
             SectionList.ValueMember = "SectionId"
             SectionList.DisplayMember = "Section"
             SectionList.SelectedValue = FormMBuilder.SectionId
@@ -208,7 +208,7 @@ Public Class FormMBuilderSurfacePoint
 
             SurfaceList.Text = ""
 
-            SurfaceList.DataSource = Project.Surfaces.OrderBy(Function(Surface) Surface.Surface)
+            SurfaceList.DataSource = Project.Surfaces.OrderBy(Function(Surface) Surface.bag)
             SurfaceList.ValueMember = "SurfaceId"
             SurfaceList.DisplayMember = "Surface"
 
@@ -261,7 +261,7 @@ Public Class FormMBuilderSurfacePoint
                     DRow = DTab.NewRow
                     DRow("ProjectId") = Project.ProjectId
                     DRow("StringId") = Section.SectionId
-                    DRow("String") = Section.Section
+                    DRow("String") = Section.SectionName
 
                     DTab.Rows.Add(DRow)
 

@@ -197,7 +197,7 @@ Partial Public Class FormMain
                 _DB.DBShort = "CalraVan-" & ProjectNo
                 _DB.DBType = DB.DatabaseType.MSAccess
                 _DB.DBConnect = sys.DbPath & "\CalraVan-" & ProjectNo & ".mdb"
-                _DB.DBFormat = DBFormats.Find(DBFormat.FindByDBFormat("CalraVan"))
+                _DB.DBFormat = DBFormats.Find(MetaDataUtilities2.DBFormat.FindByDBFormat("CalraVan"))
 
             ElseIf Not IsNothing(_Node.Tag) Then
                 If TypeOf (_Node.Tag) Is DBFormat Then

@@ -100,7 +100,7 @@ Partial Public Class FormMain
                 Dim ChartID As Guid = CType(ChartList.SelectedNode.Value, Guid)
                 ' A node with no Tag gives Guid.Empty, so the lookup simply finds no database.
                 Dim dbid As Guid = CType(nz(ChartList.SelectedNode.Tag, Guid.Empty), Guid)
-                chartDB = DBList.Find(DB.FindByDBID(dbid))
+                chartDB = DBSettings.DBList.Find(DB.FindByDBID(dbid))
                 ' Falls back to the database open in cFormData. If that is also Nothing, FormChart
                 ' is built with a Nothing database.
                 If IsNothing(chartDB) AndAlso Not IsNothing(cFormData.DB) Then

@@ -129,7 +129,7 @@ Partial Public Class FormMain
     ''' Active state. Without it, only active items get nodes and no checkboxes.
     ''' </summary>
     Public Sub LoadDbList(Optional DesignView As Boolean = False)
-        Dim dt As New Data.DataTable
+        Dim dt As New System.Data.DataTable
         Dim dr As System.Data.DataRow
         Dim nodeSetup As New RadTreeNode
         Dim nodeDBFormat As New RadTreeNode

@@ -493,7 +493,7 @@ Public Class FormParameters
                             Prm.Value = Nz(Prm.Value, Prm.DefaultValue, #1/1/1900#)
                         ElseIf Prm.DataType = "Boolean" Then
                             ' Unlike Refresh, a Boolean default is not applied here.
-                            Prm.Value = bz(Prm.Value)
+                            Prm.Value = bz(Prm.Value, False)
                         Else
                             Prm.Value = Nz(Prm.Value, Prm.DefaultValue)
                         End If

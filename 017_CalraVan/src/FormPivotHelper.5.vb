@@ -19,7 +19,7 @@ Partial Public Class FormPivotHelper
             ' to it later.
             OpenFileDialog.CheckFileExists = False
             OpenFileDialog.Multiselect = False
-            OpenFileDialog.InitialDirectory = DefPath
+            OpenFileDialog.InitialDirectory = Sys.DefPath
             ' When a file was already chosen, the dialog reopens on that name. Otherwise it
             ' proposes the form title with the .PivotXml extension, so a title Wells gives
             ' Wells.PivotXml.
@@ -199,7 +199,7 @@ Partial Public Class FormPivotHelper
             End If
             ' Single quotes in FormId are doubled so the value stays inside the SQL literal. An id
             ' a'b is sent as 'a''b'.
-            Dim db As dbTable = New dbTable(ConnectSystem, "Select * From qryForms Where FormId = '" & MetaForm.FormId.ToString.Replace("'", "''") & "'", "Forms", True, False, FileName, Nothing)
+            Dim db As dbTable = New dbTable(Sys.ConnectSystem, "Select * From qryForms Where FormId = '" & MetaForm.FormId.ToString.Replace("'", "''") & "'", "Forms", True, False, FileName, Nothing)
             Dim t As DataTable = db.DataTable
             For Each r As DataRow In t.Rows
                 Dim MForm As New MetaDataUtilities2.metaForm(MetaDB, r)

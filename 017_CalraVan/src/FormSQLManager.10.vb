@@ -116,7 +116,7 @@ Partial Public Class FormSQLManager
                     SB_View.Append(View.SQLCreate(DB.DBType, CheckExist))
                     ' Each view is granted to every role in metaDB, not to a per-view role list.
                     ' Tables, by contrast, are granted only to their own MetaDBTableRoles.
-                    For Each role As metaDBRole In metaDB.metaDBRoles()
+                    For Each role As metaDBRole In metaDB.metaDBRoles
                         SB_Role.Append(View.SQLGrantRoleAccess(role.Role, DB.DBType))
                     Next
                 Next
@@ -149,7 +149,7 @@ Partial Public Class FormSQLManager
                 Next
                 For Each View As metaDBView In metaDB.metaDBViews.OrderBy(Function(metaDBView) metaDBView.Sequence)
                     SB_View.Append(View.SQLCreate(DB.DBType, CheckExist))
-                    For Each role As metaDBRole In metaDB.metaDBRoles()
+                    For Each role As metaDBRole In metaDB.metaDBRoles
                         SB_Role.Append(View.SQLGrantRoleAccess(role.Role, DB.DBType))
                     Next
                 Next
@@ -165,7 +165,7 @@ Partial Public Class FormSQLManager
                     Next
                 Next
                 For Each View As metaDBView In metaDB.metaDBViews.OrderBy(Function(metaDBView) metaDBView.Sequence)
-                    For Each role As metaDBRole In metaDB.metaDBRoles()
+                    For Each role As metaDBRole In metaDB.metaDBRoles
                         SB_Role.Append(View.SQLGrantRoleAccess(role.Role, DB.DBType))
                     Next
                 Next

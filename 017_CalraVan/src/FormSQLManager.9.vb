@@ -112,7 +112,7 @@ Partial Public Class FormSQLManager
         ' "bore,,well," tests only "bore" and "well".
         Strings = DatabaseTreeView.Filter.ToString.Split(",")
 
-        For Each Str In Strings
+        For Each Str As String In Strings
             If Str <> "" AndAlso InStr(DisplayString, Str) > 0 Then Return True
         Next
 

@@ -24,7 +24,7 @@ Public Class FormStanCodeConverter
             Sys = FormData.Sys
 
 
-            Dim CurrentFormat = CalraVan.GlobalSettings.DBFormats.Find(Function(DBFormat) DBFormat.DBFormat = "CalraVan")
+            Dim CurrentFormat = Global.CalraVan.GlobalSettings.DBFormats.Find(Function(DBFormat) DBFormat.DBFormat = "CalraVan")
             ' Without a CalraVan format the list stays empty and Language is skipped, so the
             ' designer texts remain.
             If IsNothing(CurrentFormat) Then Exit Sub
@@ -35,8 +35,8 @@ Public Class FormStanCodeConverter
             DBList.ValueMember = "DBShort"
             DBList.DisplayMember = "DBShort"
 
-            If Not IsNothing(CalraVan.GlobalSettings.cFormData) Then
-                DB = CalraVan.GlobalSettings.cFormData.DB
+            If Not IsNothing(Global.CalraVan.GlobalSettings.cFormData) Then
+                DB = Global.CalraVan.GlobalSettings.cFormData.DB
                 ' Setting SelectedValue raises SelectedIndexChanged, which loads the project list
                 ' for this database.
                 DBList.SelectedValue = DB.DBShort

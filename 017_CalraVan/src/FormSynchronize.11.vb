@@ -63,7 +63,7 @@ Partial Public Class FormSynchronize
                 End If
             Next
             Return Nothing
-        Catch ex As Exception
+        Catch ex As System.Exception
             ' Errors are shown and reported as Nothing, so callers see a failure the same way as
             ' "not found".
             MsgBox(ex.ToString)
@@ -116,7 +116,7 @@ Partial Public Class FormSynchronize
                 Return Nothing
             End If
             Return Nothing
-        Catch ex As Exception
+        Catch ex As System.Exception
             MsgBox(ex.ToString)
             Return Nothing
         End Try
@@ -164,7 +164,7 @@ Partial Public Class FormSynchronize
                 Return Nothing
             End If
             Return Nothing
-        Catch ex As Exception
+        Catch ex As System.Exception
             MsgBox(ex.ToString)
             Return Nothing
         End Try
@@ -212,7 +212,7 @@ Partial Public Class FormSynchronize
                 Return Nothing
             End If
             Return Nothing
-        Catch ex As Exception
+        Catch ex As System.Exception
             MsgBox(ex.ToString)
             Return Nothing
         End Try
@@ -249,7 +249,7 @@ Partial Public Class FormSynchronize
                 Return Nothing
             End If
             Return Nothing
-        Catch ex As Exception
+        Catch ex As System.Exception
             MsgBox(ex.ToString)
             Return Nothing
         End Try
@@ -305,7 +305,7 @@ Partial Public Class FormSynchronize
                 ' Selecting the counterpart lets DBTree2's selection handler fill PropertyGrid2.
                 If Not IsNothing(TargetNode) Then TargetNode.Selected = True
             End If
-        Catch ex As Exception
+        Catch ex As System.Exception
             MsgBox(ex.ToString)
         End Try
     End Sub
@@ -348,7 +348,7 @@ Partial Public Class FormSynchronize
                     PropertyGrid2.SelectedObject = SelNode.Tag
                 End If
             End If
-        Catch ex As Exception
+        Catch ex As System.Exception
             MsgBox(ex.ToString)
         End Try
     End Sub
@@ -385,7 +385,7 @@ Partial Public Class FormSynchronize
                 TargetNode = FindNode(DBTree1, SelNode.Value)
                 If Not IsNothing(TargetNode) Then TargetNode.Selected = True
             End If
-        Catch ex As Exception
+        Catch ex As System.Exception
             MsgBox(ex.ToString)
         End Try
     End Sub
@@ -441,7 +441,7 @@ Partial Public Class FormSynchronize
                     NodeCheckPhase(ProjectNode, Phase, Node.Checked)
                 End If
             End If
-        Catch ex As Exception
+        Catch ex As System.Exception
             MsgBox(ex.ToString)
         End Try
     End Sub

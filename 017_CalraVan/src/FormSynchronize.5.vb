@@ -110,7 +110,7 @@ Partial Public Class FormSynchronize
                 For Each SA_Section As Section In SA_Project.Sections
                     SA_Section.ProjectId = SB_Project.ProjectId
                     SA_Section.UpdateRowKeys()
-                    Dim SB_Section As Section = SB_Project.Sections.Find(Section.FindBySection(SA_Section.Section))
+                    Dim SB_Section As Section = SB_Project.Sections.Find(Section.FindBySection(SA_Section.SectionName))
                     If IsNothing(SB_Section) Then Continue For
                     SA_Section.SectionId = SB_Section.SectionId
                     SA_Section.UpdateRowKeys()

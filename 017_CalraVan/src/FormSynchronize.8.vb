@@ -3371,7 +3371,7 @@ Partial Public Class FormSynchronize
                     ' section is inactive.
                     For Each Section As Section In (From pSection In Project.Sections Where pSection.Active = True)
                         Dim nSection1 As New Telerik.WinControls.UI.RadTreeNode
-                        nSection1.Text = nz(Section.Section, "-")
+                        nSection1.Text = nz(Section.SectionName, "-")
                         If DisplayCheckboxes Then
                             nSection1.CheckType = Telerik.WinControls.UI.CheckType.CheckBox
                         End If

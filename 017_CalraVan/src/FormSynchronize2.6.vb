@@ -158,7 +158,7 @@ Partial Public Class FormSynchronize2
                         Section1.UpdateRowKeys()
                         ' Sections are paired by name only. A renamed section comes across as a
                         ' new one.
-                        Dim Section2 = Project2.Sections.Find(PointUtilities.Section.FindBySection(Section1.Section))
+                        Dim Section2 = Project2.Sections.Find(PointUtilities.Section.FindBySection(Section1.SectionName))
                         If Not IsNothing(Section2) Then
                             Section1.SectionId = Section2.SectionId
                             Section1.UpdateRowKeys()

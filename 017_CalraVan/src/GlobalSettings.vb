@@ -286,7 +286,7 @@ Module GlobalSettings
         Dim rows() As DataRow
         Dim row2 As DataRow
         Dim x As Integer
-        Dim dbrow As DBFormat.DBRow
+        Dim dbrow As DataRow
         Dim NewDB As DB
         Dim row As DataRow
 

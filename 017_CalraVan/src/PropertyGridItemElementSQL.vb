@@ -85,7 +85,7 @@ Public Class PropertyGridItemElementSQL
                 Me.Parameters = cImportDefinition.Import.Parameters
                 ' SQLSource decides which of the parent import's two connections this definition's
                 ' SQL runs against.
-                If cImportDefinition.SQLSource = Import.SQLSource.Source1 Then
+                If cImportDefinition.SQLSource = Import.SQLSource.SourceDatabase Then
                     GlobalSettings.cFormSQLManager = New FormSQLManager(GlobalSettings.sys, cImportDefinition.Import.Connect1, cImportDefinition.Import.MetaDB1, Me.Data, Me.Parameters, FormSQLManager.SQLManagerDisplayType.Advanced)
                 Else
                     GlobalSettings.cFormSQLManager = New FormSQLManager(GlobalSettings.sys, cImportDefinition.Import.Connect2, cImportDefinition.Import.MetaDB2, Me.Data, Me.Parameters, FormSQLManager.SQLManagerDisplayType.Advanced)

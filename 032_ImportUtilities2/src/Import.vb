@@ -1582,6 +1582,20 @@ DB1Sniffer:
         MimoConnectorClose2 = 256
         SegYImport = 300
         SegYExport = 301
+        SQLInsert = 400
+        SQLDeleteInsert = 401
+        DataMapper = 410
+        LoadFiles = 420
+        LoadFilesXML = 421
+        LoadZip = 422
+        ExcelOpenXML = 430
+        Vector = 500
+        DirVectorData = 501
+        SpatialQuery = 510
+        OGRQuery = 511
+        GISSERVER_SDE = 520
+        GISSERVER_NET = 521
+        MP = 600
     End Enum
 
     ''' <summary>
@@ -1595,6 +1609,8 @@ DB1Sniffer:
         File = 7
         WebService = 200
         WebServiceGEUS = 2010
+        Shape = 300
+        Folder = 310
     End Enum
 
     ''' <summary>
