@@ -714,3 +714,6 @@ INSERT INTO Forms (FormId, DBFormat, FormName, FormNo, FormTitle, FormDescriptio
 INSERT INTO Pages (PageId, DBFormat, PageNo, PageName, PageTitle, PageDescription, Name, Title, Description, Sequence, FormRelationId, SplitView, SplitDistance) VALUES ('a0000000-0000-0000-0000-000000000001', 'CalraVan', 1, 'Points', 'Points', 'Points', 'Points', 'Points', 'Points', 1, 'b0000000-0000-0000-0000-000000000001', 0, 200);
 INSERT INTO PageDescriptions (PageId, Setup, PageName, PageTitle, Description) VALUES ('a0000000-0000-0000-0000-000000000001', 'DK', 'Boringer', 'Boringer', 'Boringer'), ('a0000000-0000-0000-0000-000000000001', 'UK', 'Points', 'Points', 'Points'), ('a0000000-0000-0000-0000-000000000001', 'US', 'Points', 'Points', 'Points');
 INSERT INTO FormRelations (FormRelationId, sFormRelationId, DBFormat, FormId, Sequence, Folder, Bold, Italic, Expand, Active, Remark) VALUES ('b0000000-0000-0000-0000-000000000001', NULL, 'CalraVan', NULL, 1, 1, 1, 0, 1, 1, ''), ('b0000000-0000-0000-0000-000000000002', 'b0000000-0000-0000-0000-000000000001', 'CalraVan', 'f0000000-0000-0000-0000-000000000001', 1, 0, 0, 0, 1, 1, '');
+CREATE TABLE [Logo] (
+  [LogoImage] TEXT
+);
