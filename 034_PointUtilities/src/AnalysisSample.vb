@@ -1,6 +1,7 @@
 Option Compare Text
 Imports Utilities.Strings
 Imports DBUtilities
+Imports JupiterUtilities3
 
 ''' <summary>
 ''' One analysis sample of a point, bound to a row of the point's AnalysisSamplesDataTab, with the
@@ -28,7 +29,10 @@ Public Class AnalysisSample
     Public Property LaboratoryCVR As String
     Public Property ReportNo As String
     Public Property BarCode As String
-    Public Property ProjectCode As String
+    ''' <summary>
+    ''' The code of the sample's AnalysisProject (-999 when none); its JupiterId is the Jupiter project.
+    ''' </summary>
+    Public Property ProjectCode As Integer
     Public Property PhaseId As Guid
     Public Property PlannedId As Guid
     Public Property GroupId As Guid
@@ -42,6 +46,7 @@ Public Class AnalysisSample
     Public Property JupiterId As Long
     Public Property JupiterGuid As Guid
     Public Property JupiterDate As Date
+    Public Property DataSourceId As Guid
 
 #End Region
 
@@ -166,7 +171,7 @@ Public Class AnalysisSample
             LaboratoryCVR = nz(DataRow("LaboratoryCVR"), "")
             ReportNo = nz(DataRow("ReportNo"), "")
             BarCode = nz(DataRow("BarCode"), "")
-            ProjectCode = nz(DataRow("ProjectCode"), "")
+            ProjectCode = nz(DataRow("ProjectCode"), -999)
             PhaseId = nz(DataRow("PhaseId"), Guid.Empty)
             PlannedId = nz(DataRow("PlannedId"), Guid.Empty)
             GroupId = nz(DataRow("GroupId"), Guid.Empty)
@@ -211,7 +216,7 @@ Public Class AnalysisSample
             DataRow("LaboratoryCVR") = nulv(LaboratoryCVR, "")
             DataRow("ReportNo") = nulv(ReportNo, "")
             DataRow("BarCode") = nulv(BarCode, "")
-            DataRow("ProjectCode") = nulv(ProjectCode, "")
+            DataRow("ProjectCode") = nulv(ProjectCode, -999)
             DataRow("PhaseId") = nulv(PhaseId, Guid.Empty)
             DataRow("PlannedId") = nulv(PlannedId, Guid.Empty)
             DataRow("GroupId") = nulv(GroupId, Guid.Empty)
@@ -379,6 +384,331 @@ Public Class AnalysisSample
             MsgBox(ex.ToString)
         End Try
     End Sub
+
+#Region " Jupiter "
+
+    Public Sub SetDataSource(ByVal DataSourceId As Guid)
+        Try
+            Me.DataSourceId = DataSourceId
+            DataRow("DataSourceId") = DataSourceId
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The ProjectCode of the project list's AnalysisProject whose JupiterId is the given Jupiter
+    ''' project; -999 when none is.
+    ''' </summary>
+    Public Function StProject(ByVal JupiterProject As String) As Integer
+        Try
+            If IsNothing(Project) OrElse IsNothing(Project.ProjectList) OrElse JupiterProject = "" Then Return -999
+            Dim AnalysisProject As AnalysisProject = Project.ProjectList.AnalysisProjects.Find(AnalysisProject.FindByJupiterId(JupiterProject))
+            If IsNothing(AnalysisProject) Then Return -999
+            Return AnalysisProject.ProjectCode
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            Return -999
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The Jupiter project of the sample's ProjectCode: the AnalysisProject's JupiterId, for samples of
+    ''' other points than boreholes its Standat code where it has one; "ANDET" when there is none.
+    ''' </summary>
+    Public Function JupiterProject(ByVal Borehole As Boolean) As String
+        Try
+            Dim AnalysisProject As AnalysisProject = Nothing
+            If Not IsNothing(Project) AndAlso Not IsNothing(Project.ProjectList) Then AnalysisProject = Project.ProjectList.AnalysisProjects.Find(AnalysisProject.FindByProjectcode(ProjectCode))
+            If IsNothing(AnalysisProject) Then Return "ANDET"
+            If Not Borehole AndAlso AnalysisProject.Standat <> "" Then Return AnalysisProject.Standat
+            Return nz(AnalysisProject.JupiterId, "ANDET")
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            Return "ANDET"
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The Jupiter project of the sample's ProjectCode as shown in the trees ("" when none).
+    ''' </summary>
+    Public Function JupiterProject2() As String
+        Dim Text As String = JupiterProject(True)
+        If Text = "ANDET" AndAlso ProjectCode = -999 Then Return ""
+        Return Text
+    End Function
+
+    ''' <summary>
+    ''' The report number as the Jupiter samples give it (their JupiterReportNo): the text after the
+    ''' first colon, trimmed.
+    ''' </summary>
+    Public Function JupiterReportNo() As String
+        Dim Ret As String = nz(ReportNo, "")
+        Dim Index As Integer = InStr(Ret, ":")
+        If Index > 0 Then Ret = Mid(Ret, Index + 1)
+        Return Trim(Ret)
+    End Function
+
+    ''' <summary>
+    ''' Takes the keys and the sample columns of a Jupiter sample. Medium is 1 (soil), 2 (water) or 3
+    ''' (air); a sample whose MediumId already is of that kind (water 2, 4, 5; air 3, 6) keeps it.
+    ''' </summary>
+    Private Sub LoadFromJupiter(ByVal SampleId As Long, ByVal Guid As Guid, ByVal SampleDate As Date, ByVal Laboratory As Long, ByVal ReferenceNo As String,
+                                ByVal Top As Double, ByVal Bottom As Double, ByVal IntakeNo As Long, ByVal Project As String, ByVal Medium As Integer)
+        Try
+            JupiterId = SampleId
+            JupiterGuid = Guid
+            Me.SampleDate = SampleDate
+            LaboratoryId = Laboratory
+            ReportNo = nz(ReferenceNo, "")
+            Depth1 = Top
+            Depth2 = Bottom
+            Me.IntakeNo = IntakeNo
+            ProjectCode = StProject(nz(Project, ""))
+            Select Case Medium
+                Case 1 : If MediumId <> 1 Then MediumId = 1
+                Case 2 : If MediumId <> 2 AndAlso MediumId <> 4 AndAlso MediumId <> 5 Then MediumId = 2
+                Case 3 : If MediumId <> 3 AndAlso MediumId <> 6 Then MediumId = 3
+            End Select
+            UpdateRow()
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Public Sub LoadFromJupiter(ByVal S As GRWChemSample)
+        PurposeId = S.PURPOSE
+        LoadFromJupiter(S.SAMPLEID, S.GUID, S.SAMPLEDATE, S.LABORATORY, S.LABORATORIYREFNO, S.TOP, S.BOTTOM, S.INTAKENO, S.PROJECT, 2)
+    End Sub
+
+    Public Sub LoadFromJupiter(ByVal S As GRWAirSample)
+        StopDate = S.SAMPLEDATEEND
+        LoadFromJupiter(S.SAMPLEID, S.GUID, S.SAMPLEDATE, S.LABORATORY, S.REFERENCENO, S.SAMPLETOP, S.SAMPLEBOTTOM, S.INTAKENO, S.PROJECT, 3)
+    End Sub
+
+    Public Sub LoadFromJupiter(ByVal S As GRWSoilSample)
+        LoadFromJupiter(S.SAMPLEID, S.GUID, S.SAMPLEDATE, S.LABORATORY, S.REFERENCENO, S.SAMPLETOP, S.SAMPLEBOTTOM, S.INTAKENO, S.PROJECT, 1)
+    End Sub
+
+    Public Sub LoadFromJupiter(ByVal S As POIWaterSample)
+        PurposeId = S.PURPOSE
+        LoadFromJupiter(S.SAMPLEID, S.GUID, S.SAMPLEDATE, S.LABORATORY, S.REFERENCENO, S.SAMPLETOP, S.SAMPLEBOTTOM, IntakeNo, S.PROJECT, 2)
+    End Sub
+
+    Public Sub LoadFromJupiter(ByVal S As POIAirSample)
+        StopDate = S.SAMPLEDATEEND
+        LoadFromJupiter(S.SAMPLEID, S.GUID, S.SAMPLEDATE, S.LABORATORY, S.REFERENCENO, S.SAMPLETOP, S.SAMPLEBOTTOM, IntakeNo, S.PROJECT, 3)
+    End Sub
+
+    Public Sub LoadFromJupiter(ByVal S As POISoilSample)
+        LoadFromJupiter(S.SAMPLEID, S.GUID, S.SAMPLEDATE, S.LABORATORY, S.REFERENCENO, S.SAMPLETOP, S.SAMPLEBOTTOM, IntakeNo, S.PROJECT, 1)
+    End Sub
+
+    Public Sub LoadFromJupiter(ByVal S As PLTChemSample)
+        PurposeId = S.PURPOSE
+        LoadFromJupiter(S.SAMPLEID, S.GUID, S.SAMPLEDATE, S.LABORATORY, S.JOURNALNO, Depth1, Depth2, IntakeNo, S.PROJECT, 2)
+    End Sub
+
+    Public Sub LoadFromJupiter(ByVal S As PLTAirSample)
+        StopDate = S.SAMPLEDATEEND
+        LoadFromJupiter(S.SAMPLEID, S.GUID, S.SAMPLEDATE, S.LABORATORY, S.REFERENCENO, Depth1, Depth2, IntakeNo, S.PROJECT, 3)
+    End Sub
+
+    ''' <summary>
+    ''' Writes the sample into a Jupiter sample (the caller sets its PROJECT) and calls its UpdateRow.
+    ''' </summary>
+    Public Sub SaveToJupiter(ByVal S As GRWChemSample, ByVal DataOwner As String)
+        Try
+            S.SAMPLEDATE = SampleDate
+            S.LABORATORY = LaboratoryId
+            S.LABORATORIYREFNO = ReportNo
+            S.TOP = Depth1
+            S.BOTTOM = Depth2
+            S.INTAKENO = IntakeNo
+            S.PURPOSE = PurposeId
+            S.DATAOWNER = DataOwner
+            S.UpdateRow()
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Public Sub SaveToJupiter(ByVal S As GRWAirSample, ByVal DataOwner As String)
+        Try
+            S.SAMPLEDATE = SampleDate
+            S.SAMPLEDATEEND = StopDate
+            S.LABORATORY = LaboratoryId
+            S.REFERENCENO = ReportNo
+            S.SAMPLETOP = Depth1
+            S.SAMPLEBOTTOM = Depth2
+            S.INTAKENO = IntakeNo
+            S.DATAOWNER = DataOwner
+            S.UpdateRow()
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Public Sub SaveToJupiter(ByVal S As GRWSoilSample, ByVal DataOwner As String)
+        Try
+            S.SAMPLEDATE = SampleDate
+            S.LABORATORY = LaboratoryId
+            S.REFERENCENO = ReportNo
+            S.SAMPLETOP = Depth1
+            S.SAMPLEBOTTOM = Depth2
+            S.INTAKENO = IntakeNo
+            S.UpdateRow()
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Public Sub SaveToJupiter(ByVal S As POIWaterSample, ByVal DataOwner As String)
+        Try
+            S.SAMPLEDATE = SampleDate
+            S.LABORATORY = LaboratoryId
+            S.REFERENCENO = ReportNo
+            S.SAMPLETOP = Depth1
+            S.SAMPLEBOTTOM = Depth2
+            S.PURPOSE = PurposeId
+            S.UpdateRow()
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Public Sub SaveToJupiter(ByVal S As POIAirSample, ByVal DataOwner As String)
+        Try
+            S.SAMPLEDATE = SampleDate
+            S.SAMPLEDATEEND = StopDate
+            S.LABORATORY = LaboratoryId
+            S.REFERENCENO = ReportNo
+            S.SAMPLETOP = Depth1
+            S.SAMPLEBOTTOM = Depth2
+            S.UpdateRow()
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Public Sub SaveToJupiter(ByVal S As POISoilSample, ByVal DataOwner As String)
+        Try
+            S.SAMPLEDATE = SampleDate
+            S.LABORATORY = LaboratoryId
+            S.REFERENCENO = ReportNo
+            S.SAMPLETOP = Depth1
+            S.SAMPLEBOTTOM = Depth2
+            S.UpdateRow()
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Writes the sample into the content of a BBoring web-service sample: the sample columns, and the
+    ''' point as a borehole (DGU number, intake, depths, data owner) or as a sample site (its Jupiter id).
+    ''' </summary>
+    Private Sub SaveToJupiter(ByVal Sample As JupiterUtilities2.BBoringProd20.sampleStruktur, ByVal BoreholeId As JupiterUtilities2.BBoringProd20.boreholeIdentifierStruktur,
+                              ByVal SampleSiteId As JupiterUtilities2.BBoringProd20.sampleSiteIdentifierStruktur, ByVal Borehole As Boolean, ByVal DataOwner As String)
+        Try
+            Sample.sampleDate = Format(SampleDate, "yyyy-MM-dd")
+            Sample.laboratory = LaboratoryId.ToString
+            Sample.referenceNo = ReportNo
+            If Borehole Then
+                BoreholeId.boreholeNo = nz(Point.PublicNo, Point.PointNo)
+                BoreholeId.dataOwner = DataOwner
+                BoreholeId.intakeNo = IntakeNo
+                BoreholeId.intakeNoSpecified = IntakeNo > -999
+                BoreholeId.sampleTop = Depth1
+                BoreholeId.sampleTopSpecified = Depth1 > -999
+                BoreholeId.sampleBottom = Depth2
+                BoreholeId.sampleBottomSpecified = Depth2 > -999
+            Else
+                SampleSiteId.sampleSiteId = Point.JupiterId
+                SampleSiteId.sampleTop = Depth1
+                SampleSiteId.sampleTopSpecified = Depth1 > -999
+                SampleSiteId.sampleBottom = Depth2
+                SampleSiteId.sampleBottomSpecified = Depth2 > -999
+            End If
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Public Sub SaveToJupiter(ByVal Content As JupiterUtilities2.BBoringProd20.soilSampleContentStruktur, ByVal Borehole As Boolean, ByVal DataOwner As String)
+        If IsNothing(Content.SampleStruktur) Then Content.SampleStruktur = New JupiterUtilities2.BBoringProd20.sampleStruktur
+        If IsNothing(Content.BoreholeIdentifierStruktur) Then Content.BoreholeIdentifierStruktur = New JupiterUtilities2.BBoringProd20.boreholeIdentifierStruktur
+        If IsNothing(Content.SampleSiteIdentifierStruktur) Then Content.SampleSiteIdentifierStruktur = New JupiterUtilities2.BBoringProd20.sampleSiteIdentifierStruktur
+        SaveToJupiter(Content.SampleStruktur, Content.BoreholeIdentifierStruktur, Content.SampleSiteIdentifierStruktur, Borehole, DataOwner)
+    End Sub
+
+    Public Sub SaveToJupiter(ByVal Content As JupiterUtilities2.BBoringProd20.waterSampleContentStruktur, ByVal Borehole As Boolean, ByVal DataOwner As String)
+        If IsNothing(Content.SampleStruktur) Then Content.SampleStruktur = New JupiterUtilities2.BBoringProd20.sampleStruktur
+        If IsNothing(Content.BoreholeIdentifierStruktur) Then Content.BoreholeIdentifierStruktur = New JupiterUtilities2.BBoringProd20.boreholeIdentifierStruktur
+        If IsNothing(Content.SampleSiteIdentifierStruktur) Then Content.SampleSiteIdentifierStruktur = New JupiterUtilities2.BBoringProd20.sampleSiteIdentifierStruktur
+        SaveToJupiter(Content.SampleStruktur, Content.BoreholeIdentifierStruktur, Content.SampleSiteIdentifierStruktur, Borehole, DataOwner)
+    End Sub
+
+    Public Sub SaveToJupiter(ByVal Content As JupiterUtilities2.BBoringProd20.airSampleContentStruktur, ByVal Borehole As Boolean, ByVal DataOwner As String)
+        If IsNothing(Content.SampleStruktur) Then Content.SampleStruktur = New JupiterUtilities2.BBoringProd20.sampleStruktur
+        If IsNothing(Content.BoreholeIdentifierStruktur) Then Content.BoreholeIdentifierStruktur = New JupiterUtilities2.BBoringProd20.boreholeIdentifierStruktur
+        If IsNothing(Content.SampleSiteIdentifierStruktur) Then Content.SampleSiteIdentifierStruktur = New JupiterUtilities2.BBoringProd20.sampleSiteIdentifierStruktur
+        SaveToJupiter(Content.SampleStruktur, Content.BoreholeIdentifierStruktur, Content.SampleSiteIdentifierStruktur, Borehole, DataOwner)
+    End Sub
+
+    ''' <summary>
+    ''' True when the columns SaveToJupiter writes hold the sample's values (dates to the day, depths
+    ''' within 0.005); the first difference is logged.
+    ''' </summary>
+    Private Function EqualJupiter(ByVal SampleDate As Date, ByVal Laboratory As Long, ByVal ReferenceNo As String, ByVal Top As Double, ByVal Project As String,
+                                  ByVal LogFile As LogUtilities.LogFile) As Boolean
+        Try
+            Dim Difference As String = ""
+            If Math.Abs(DateDiff(DateInterval.Day, SampleDate, Me.SampleDate)) >= 1 Then
+                Difference = "Different Sample Date"
+            ElseIf Laboratory <> LaboratoryId Then
+                Difference = "Different Laboratory"
+            ElseIf nz(ReferenceNo, "") <> nz(ReportNo, "") Then
+                Difference = "Different Report No"
+            ElseIf Math.Abs(Top - Depth1) > 0.005 Then
+                Difference = "Different Depth"
+            ElseIf nz(Project, "") <> JupiterProject(True) AndAlso nz(Project, "") <> JupiterProject(False) Then
+                Difference = "Different Project"
+            End If
+            If Difference = "" Then Return True
+            If Not IsNothing(LogFile) Then LogFile.AddMessage("Check", "PointNo: " & If(IsNothing(Point), "", Point.PointNo), "SampleNo: " & SampleNo, Difference)
+            Return False
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            Return False
+        End Try
+    End Function
+
+    Public Function EqualJupiter(ByVal S As GRWChemSample, ByVal DataOwner As String, ByVal LogFile As LogUtilities.LogFile) As Boolean
+        Return EqualJupiter(S.SAMPLEDATE, S.LABORATORY, S.LABORATORIYREFNO, S.TOP, S.PROJECT, LogFile)
+    End Function
+
+    Public Function EqualJupiter(ByVal S As GRWAirSample, ByVal DataOwner As String, ByVal LogFile As LogUtilities.LogFile) As Boolean
+        Return EqualJupiter(S.SAMPLEDATE, S.LABORATORY, S.REFERENCENO, S.SAMPLETOP, S.PROJECT, LogFile)
+    End Function
+
+    Public Function EqualJupiter(ByVal S As GRWSoilSample, ByVal DataOwner As String, ByVal LogFile As LogUtilities.LogFile) As Boolean
+        Return EqualJupiter(S.SAMPLEDATE, S.LABORATORY, S.REFERENCENO, S.SAMPLETOP, S.PROJECT, LogFile)
+    End Function
+
+    Public Function EqualJupiter(ByVal S As POIWaterSample, ByVal DataOwner As String, ByVal LogFile As LogUtilities.LogFile) As Boolean
+        Return EqualJupiter(S.SAMPLEDATE, S.LABORATORY, S.REFERENCENO, S.SAMPLETOP, S.PROJECT, LogFile)
+    End Function
+
+    Public Function EqualJupiter(ByVal S As POIAirSample, ByVal DataOwner As String, ByVal LogFile As LogUtilities.LogFile) As Boolean
+        Return EqualJupiter(S.SAMPLEDATE, S.LABORATORY, S.REFERENCENO, S.SAMPLETOP, S.PROJECT, LogFile)
+    End Function
+
+    Public Function EqualJupiter(ByVal S As POISoilSample, ByVal DataOwner As String, ByVal LogFile As LogUtilities.LogFile) As Boolean
+        Return EqualJupiter(S.SAMPLEDATE, S.LABORATORY, S.REFERENCENO, S.SAMPLETOP, S.PROJECT, LogFile)
+    End Function
+
+#End Region
 
     Public Shared Function FindBySampleId(ByVal SampleId As Guid) As Predicate(Of AnalysisSample)
         Return Function(AnalysisSample As AnalysisSample) SampleId = AnalysisSample.SampleId

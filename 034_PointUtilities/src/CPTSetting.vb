@@ -73,6 +73,7 @@ Public Class CPTSetting
     Public Property CPTInterpretationId2 As Guid
     Public Property Interpretation1 As String
     Public Property Interpretation2 As String
+    Public Property DataSourceId As Guid
 
     Public Sub New()
     End Sub
@@ -317,6 +318,27 @@ Public Class CPTSetting
     Public Sub Save()
         UpdateRow()
         Project.PointDataSet.Save(Nothing, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Copies the other project's settings row into this one and reloads.
+    ''' </summary>
+    Public Sub Copy(CPTSetting As CPTSetting, Optional OverwriteIfNull As Boolean = False)
+        Try
+            DBUtilities.dbMisc.CopyDataRow(CPTSetting.DataRow, DataRow, OverwriteIfNull)
+            Load(DataRow)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Public Sub SetDataSource(DataSourceId As Guid)
+        Try
+            Me.DataSourceId = DataSourceId
+            DataRow("DataSourceId") = DataSourceId
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
     End Sub
 
     Public Sub Delete()

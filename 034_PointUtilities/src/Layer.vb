@@ -84,6 +84,18 @@ Public Class Layer
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Copies the other layer's row into this one and reloads.
+    ''' </summary>
+    Public Sub Copy(Layer As Layer, Optional OverwriteIfNull As Boolean = False)
+        Try
+            DBUtilities.dbMisc.CopyDataRow(Layer.DataRow, DataRow, OverwriteIfNull)
+            Load(DataRow)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
     Public Sub Load(DataRow As DataRow)
         Try
             LayerId = nz(DataRow.Item("LayerId"), Guid.Empty)

@@ -11,7 +11,8 @@ Imports MetaDataUtilities2
 ''' in the way Syntax is, or from a row of a PointDataSet that already holds the series.
 ''' </summary>
 Public Class LayerSeries
-    Public RowState As DataRowState = DataRowState.Unchanged
+    Inherits PointObject
+
     Public Property SeriesId As Guid
     Public Property Series As String
     Public Property Description As String
@@ -40,7 +41,6 @@ Public Class LayerSeries
     Public GrainSizeClassificationValuesTable As dbTable
     Public GrainSizeClassificationValuesDataTab As DataTable
     Public PointDataSet As PointDataSet
-    Public DataRow As DataRow
     Private ConnectData As String
     Private MetaDatabase As metaDB = Nothing
 
@@ -66,6 +66,32 @@ Public Class LayerSeries
             LayersTab = PointDataSet.LayersDataTab
             GrainSizeClassificationsDataTab = PointDataSet.GrainSizeClassificationsDataTab
             GrainSizeClassificationValuesDataTab = PointDataSet.GrainSizeClassificationValuesDataTab
+            Load(DataRow)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds a new series row to the PointDataSet's LayerSeries table, with a new SeriesId.
+    ''' </summary>
+    Public Sub New(PointDataSet As PointDataSet)
+        Me.New(PointDataSet, PointDataSet.LayerSeriesDataTab.NewRow)
+        Try
+            SeriesId = Guid.NewGuid
+            UpdateRow()
+            LayerSeriesTab.Rows.Add(DataRow)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Copies the other series' row into this one and reloads it with its layers.
+    ''' </summary>
+    Public Sub Copy(LayerSeries As LayerSeries, Optional OverwriteIfNull As Boolean = False)
+        Try
+            dbMisc.CopyDataRow(LayerSeries.DataRow, DataRow, OverwriteIfNull)
             Load(DataRow)
         Catch ex As Exception
             MsgBox(ex.ToString)

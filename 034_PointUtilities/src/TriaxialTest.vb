@@ -13,6 +13,8 @@ Public Class TriaxialTest
     Public Property TestNo As Integer
     Public Property TestDate As Date
     Public Property Remark As String
+    Public Property Distance As Single
+    Public Property DataSourceId As Guid
     Public Sample As Sample
     Public TriaxialTestStages As New List(Of TriaxialTestStage)
 
@@ -26,6 +28,52 @@ Public Class TriaxialTest
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Adds a new row for the sample, with a new TestId.
+    ''' </summary>
+    Public Sub New(Sample As Sample)
+        Try
+            Me.Sample = Sample
+            DataRow = Sample.Point.PointDataSet.TriaxialTestsDataTab.NewRow
+            Load(DataRow)
+            SampleId = Sample.SampleId
+            TestId = Guid.NewGuid
+            UpdateRow()
+            Sample.Point.PointDataSet.TriaxialTestsDataTab.Rows.Add(DataRow)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Copies the other test's row into this one and reloads; with KeepKey this test keeps its own
+    ''' SampleId and TestId.
+    ''' </summary>
+    Public Sub Copy(TriaxialTest As TriaxialTest, Optional OverwriteIfNull As Boolean = False, Optional KeepKey As Boolean = False)
+        Try
+            Dim cSampleId As Guid = SampleId
+            Dim cTestId As Guid = TestId
+            DBUtilities.dbMisc.CopyDataRow(TriaxialTest.DataRow, DataRow, OverwriteIfNull)
+            Load(DataRow)
+            If KeepKey Then
+                SampleId = cSampleId
+                TestId = cTestId
+                UpdateRowKeys()
+            End If
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Public Sub SetDataSource(DataSourceId As Guid)
+        Try
+            Me.DataSourceId = DataSourceId
+            DataRow("DataSourceId") = DataSourceId
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
     Public Sub Load(DataRow As DataRow)
         Try
             TestId = nz(DataRow("TestId"), Guid.Empty)
@@ -33,12 +81,22 @@ Public Class TriaxialTest
             TestNo = nz(DataRow("TestNo"), -999)
             TestDate = nz(DataRow("TestDate"), #1/1/1900#)
             Remark = nz(DataRow("Remark"), "")
+            Distance = nz(DataRow("Distance"), -999)
             TriaxialTestStages.Clear()
             If DataRow.Table.DataSet IsNot Nothing AndAlso DataRow.Table.DataSet.Relations.Contains("TriaxialTestTriaxialTestStages") Then
                 For Each DR As DataRow In DataRow.GetChildRows("TriaxialTestTriaxialTestStages")
                     TriaxialTestStages.Add(New TriaxialTestStage(Me, DR))
                 Next
             End If
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Public Sub UpdateRowKeys()
+        Try
+            DataRow("TestId") = nulv(TestId, Guid.Empty)
+            DataRow("SampleId") = nulv(SampleId, Guid.Empty)
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
@@ -51,6 +109,7 @@ Public Class TriaxialTest
             DataRow("TestNo") = nulv(TestNo, -999)
             DataRow("TestDate") = nulv(TestDate, #1/1/1900#)
             DataRow("Remark") = nulv(Remark, "")
+            DataRow("Distance") = nulv(Distance, -999)
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
@@ -66,6 +125,13 @@ Public Class TriaxialTest
 
     Public Shared Function FindByTestId(TestId As Guid) As Predicate(Of TriaxialTest)
         Return Function(Item As TriaxialTest) Item.TestId = TestId
+    End Function
+
+    ''' <summary>
+    ''' Distances are Single, so they match within 1e-4.
+    ''' </summary>
+    Public Shared Function FindByDistance(Distance As Single) As Predicate(Of TriaxialTest)
+        Return Function(Item As TriaxialTest) Math.Abs(Item.Distance - Distance) < 0.0001
     End Function
 
 End Class

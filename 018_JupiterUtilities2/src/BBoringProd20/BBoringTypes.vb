@@ -21,6 +21,8 @@ Namespace BBoringProd20
         
         Private AnalysisStrukturField As analysisStruktur()
         
+        Private BoreholeIdentifierStrukturField As boreholeIdentifierStruktur
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property SampleStruktur() As sampleStruktur
@@ -78,6 +80,18 @@ Namespace BBoringProd20
             Set
                 Me.AnalysisStrukturField = value
                 Me.RaisePropertyChanged("AnalysisStruktur")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=5)>  _
+        Public Property BoreholeIdentifierStruktur() As boreholeIdentifierStruktur
+            Get
+                Return Me.BoreholeIdentifierStrukturField
+            End Get
+            Set
+                Me.BoreholeIdentifierStrukturField = value
+                Me.RaisePropertyChanged("BoreholeIdentifierStruktur")
             End Set
         End Property
         
@@ -749,6 +763,8 @@ Namespace BBoringProd20
         
         Private YUtmField As String
         
+        Private drillBorNoField As String
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property boreholeNo() As String
@@ -890,6 +906,18 @@ Namespace BBoringProd20
             Set
                 Me.YUtmField = value
                 Me.RaisePropertyChanged("YUtm")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=12)>  _
+        Public Property drillBorNo() As String
+            Get
+                Return Me.drillBorNoField
+            End Get
+            Set
+                Me.drillBorNoField = value
+                Me.RaisePropertyChanged("drillBorNo")
             End Set
         End Property
         
@@ -1105,6 +1133,12 @@ Namespace BBoringProd20
         
         Private diameterNoField As String
         
+        Private boreholeNoField As String
+        
+        Private topField As Double
+        
+        Private bottomField As Double
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property Length() As String
@@ -1126,6 +1160,42 @@ Namespace BBoringProd20
             Set
                 Me.diameterNoField = value
                 Me.RaisePropertyChanged("diameterNo")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=2)>  _
+        Public Property boreholeNo() As String
+            Get
+                Return Me.boreholeNoField
+            End Get
+            Set
+                Me.boreholeNoField = value
+                Me.RaisePropertyChanged("boreholeNo")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=3)>  _
+        Public Property top() As Double
+            Get
+                Return Me.topField
+            End Get
+            Set
+                Me.topField = value
+                Me.RaisePropertyChanged("top")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=4)>  _
+        Public Property bottom() As Double
+            Get
+                Return Me.bottomField
+            End Get
+            Set
+                Me.bottomField = value
+                Me.RaisePropertyChanged("bottom")
             End Set
         End Property
         
@@ -1152,6 +1222,12 @@ Namespace BBoringProd20
         
         Private casingNoField As String
         
+        Private boreholeNoField As String
+        
+        Private topField As Double
+        
+        Private bottomField As Double
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property Length() As String
@@ -1173,6 +1249,42 @@ Namespace BBoringProd20
             Set
                 Me.casingNoField = value
                 Me.RaisePropertyChanged("casingNo")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=2)>  _
+        Public Property boreholeNo() As String
+            Get
+                Return Me.boreholeNoField
+            End Get
+            Set
+                Me.boreholeNoField = value
+                Me.RaisePropertyChanged("boreholeNo")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=3)>  _
+        Public Property top() As Double
+            Get
+                Return Me.topField
+            End Get
+            Set
+                Me.topField = value
+                Me.RaisePropertyChanged("top")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=4)>  _
+        Public Property bottom() As Double
+            Get
+                Return Me.bottomField
+            End Get
+            Set
+                Me.bottomField = value
+                Me.RaisePropertyChanged("bottom")
             End Set
         End Property
         
@@ -1279,6 +1391,10 @@ Namespace BBoringProd20
         
         Private gravPackNoField As String
         
+        Private topField As Double
+        
+        Private bottomField As Double
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property Length() As String
@@ -1300,6 +1416,30 @@ Namespace BBoringProd20
             Set
                 Me.gravPackNoField = value
                 Me.RaisePropertyChanged("gravPackNo")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=2)>  _
+        Public Property top() As Double
+            Get
+                Return Me.topField
+            End Get
+            Set
+                Me.topField = value
+                Me.RaisePropertyChanged("top")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=3)>  _
+        Public Property bottom() As Double
+            Get
+                Return Me.bottomField
+            End Get
+            Set
+                Me.bottomField = value
+                Me.RaisePropertyChanged("bottom")
             End Set
         End Property
         
@@ -1326,6 +1466,12 @@ Namespace BBoringProd20
         
         Private groutNoField As String
         
+        Private topField As Double
+        
+        Private bottomField As Double
+        
+        Private materialField As String
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property Length() As String
@@ -1347,6 +1493,42 @@ Namespace BBoringProd20
             Set
                 Me.groutNoField = value
                 Me.RaisePropertyChanged("groutNo")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=2)>  _
+        Public Property top() As Double
+            Get
+                Return Me.topField
+            End Get
+            Set
+                Me.topField = value
+                Me.RaisePropertyChanged("top")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=3)>  _
+        Public Property bottom() As Double
+            Get
+                Return Me.bottomField
+            End Get
+            Set
+                Me.bottomField = value
+                Me.RaisePropertyChanged("bottom")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=4)>  _
+        Public Property material() As String
+            Get
+                Return Me.materialField
+            End Get
+            Set
+                Me.materialField = value
+                Me.RaisePropertyChanged("material")
             End Set
         End Property
         
@@ -1373,6 +1555,8 @@ Namespace BBoringProd20
         
         Private intakeNoField As String
         
+        Private boreholeNoField As String
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property Length() As String
@@ -1394,6 +1578,18 @@ Namespace BBoringProd20
             Set
                 Me.intakeNoField = value
                 Me.RaisePropertyChanged("intakeNo")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=2)>  _
+        Public Property boreholeNo() As String
+            Get
+                Return Me.boreholeNoField
+            End Get
+            Set
+                Me.boreholeNoField = value
+                Me.RaisePropertyChanged("boreholeNo")
             End Set
         End Property
         
@@ -1421,6 +1617,16 @@ Namespace BBoringProd20
         Private boreholeNoField As String
         
         Private LengthField As String
+        
+        Private rockSymbolField As String
+        
+        Private topField As Double
+        
+        Private bottomField As Double
+        
+        Private otherDescrField As String
+        
+        Private totalDescrField As String
         
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
@@ -1455,6 +1661,66 @@ Namespace BBoringProd20
             Set
                 Me.LengthField = value
                 Me.RaisePropertyChanged("Length")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=3)>  _
+        Public Property rockSymbol() As String
+            Get
+                Return Me.rockSymbolField
+            End Get
+            Set
+                Me.rockSymbolField = value
+                Me.RaisePropertyChanged("rockSymbol")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=4)>  _
+        Public Property top() As Double
+            Get
+                Return Me.topField
+            End Get
+            Set
+                Me.topField = value
+                Me.RaisePropertyChanged("top")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=5)>  _
+        Public Property bottom() As Double
+            Get
+                Return Me.bottomField
+            End Get
+            Set
+                Me.bottomField = value
+                Me.RaisePropertyChanged("bottom")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=6)>  _
+        Public Property otherDescr() As String
+            Get
+                Return Me.otherDescrField
+            End Get
+            Set
+                Me.otherDescrField = value
+                Me.RaisePropertyChanged("otherDescr")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=7)>  _
+        Public Property totalDescr() As String
+            Get
+                Return Me.totalDescrField
+            End Get
+            Set
+                Me.totalDescrField = value
+                Me.RaisePropertyChanged("totalDescr")
             End Set
         End Property
         
@@ -1590,6 +1856,10 @@ Namespace BBoringProd20
         
         Private YUtmField As Integer
         
+        Private sampleSiteNameField As String
+        
+        Private sampleSiteAddressField As String
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("localities", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property localities() As System.Nullable(Of Integer)()
@@ -1695,6 +1965,30 @@ Namespace BBoringProd20
             Set
                 Me.YUtmField = value
                 Me.RaisePropertyChanged("YUtm")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=8)>  _
+        Public Property sampleSiteName() As String
+            Get
+                Return Me.sampleSiteNameField
+            End Get
+            Set
+                Me.sampleSiteNameField = value
+                Me.RaisePropertyChanged("sampleSiteName")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=9)>  _
+        Public Property sampleSiteAddress() As String
+            Get
+                Return Me.sampleSiteAddressField
+            End Get
+            Set
+                Me.sampleSiteAddressField = value
+                Me.RaisePropertyChanged("sampleSiteAddress")
             End Set
         End Property
         
@@ -1936,6 +2230,12 @@ Namespace BBoringProd20
         
         Private screenNoField As String
         
+        Private intakeNoField As String
+        
+        Private topField As Double
+        
+        Private bottomField As Double
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property Length() As String
@@ -1957,6 +2257,42 @@ Namespace BBoringProd20
             Set
                 Me.screenNoField = value
                 Me.RaisePropertyChanged("screenNo")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=2)>  _
+        Public Property intakeNo() As String
+            Get
+                Return Me.intakeNoField
+            End Get
+            Set
+                Me.intakeNoField = value
+                Me.RaisePropertyChanged("intakeNo")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=3)>  _
+        Public Property top() As Double
+            Get
+                Return Me.topField
+            End Get
+            Set
+                Me.topField = value
+                Me.RaisePropertyChanged("top")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=4)>  _
+        Public Property bottom() As Double
+            Get
+                Return Me.bottomField
+            End Get
+            Set
+                Me.bottomField = value
+                Me.RaisePropertyChanged("bottom")
             End Set
         End Property
         
@@ -1984,6 +2320,10 @@ Namespace BBoringProd20
         Private AnalysisStrukturField As analysisStruktur()
         
         Private SampleStrukturField As sampleStruktur
+        
+        Private BoreholeIdentifierStrukturField As boreholeIdentifierStruktur
+        
+        Private SampleSiteIdentifierStrukturField As sampleSiteIdentifierStruktur
         
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
@@ -2018,6 +2358,30 @@ Namespace BBoringProd20
             Set
                 Me.SampleStrukturField = value
                 Me.RaisePropertyChanged("SampleStruktur")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=3)>  _
+        Public Property BoreholeIdentifierStruktur() As boreholeIdentifierStruktur
+            Get
+                Return Me.BoreholeIdentifierStrukturField
+            End Get
+            Set
+                Me.BoreholeIdentifierStrukturField = value
+                Me.RaisePropertyChanged("BoreholeIdentifierStruktur")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=4)>  _
+        Public Property SampleSiteIdentifierStruktur() As sampleSiteIdentifierStruktur
+            Get
+                Return Me.SampleSiteIdentifierStrukturField
+            End Get
+            Set
+                Me.SampleSiteIdentifierStrukturField = value
+                Me.RaisePropertyChanged("SampleSiteIdentifierStruktur")
             End Set
         End Property
         
@@ -2645,6 +3009,12 @@ Namespace BBoringProd20
         
         Private watlevMPNoField As String
         
+        Private boreholeNoField As String
+        
+        Private intakeNoField As Integer
+        
+        Private elevationField As Integer
+        
         '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=0)>  _
         Public Property Length() As String
@@ -2666,6 +3036,42 @@ Namespace BBoringProd20
             Set
                 Me.watlevMPNoField = value
                 Me.RaisePropertyChanged("watlevMPNo")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=2)>  _
+        Public Property boreholeNo() As String
+            Get
+                Return Me.boreholeNoField
+            End Get
+            Set
+                Me.boreholeNoField = value
+                Me.RaisePropertyChanged("boreholeNo")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=3)>  _
+        Public Property intakeNo() As Integer
+            Get
+                Return Me.intakeNoField
+            End Get
+            Set
+                Me.intakeNoField = value
+                Me.RaisePropertyChanged("intakeNo")
+            End Set
+        End Property
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, Order:=4)>  _
+        Public Property elevation() As Integer
+            Get
+                Return Me.elevationField
+            End Get
+            Set
+                Me.elevationField = value
+                Me.RaisePropertyChanged("elevation")
             End Set
         End Property
         
