@@ -12,8 +12,16 @@ Partial Public Class FormGSearch
     ''' </summary>
     Private Sub bExecute_Click(sender As Object, e As EventArgs) Handles bExecute.Click
         Try
+            Dim FormRelationId As Guid = CType(ExportList.SelectedValue, Guid)
+            ' The page is the one that holds the chosen export's form relation.
+            Dim ExportPageId As Guid = PageId
+            If ExportPageId = Guid.Empty Then
+                If IsNothing(DB.DBFormat.MetaDB) Then DB.DBFormat.MetaDB = New metaDB(Sys.ConnectSystem, DB.DBFormat.DBFormat)
+                Dim R As metaFormRelation = DB.DBFormat.MetaDB.metaFormRelations.Find(metaFormRelation.FindByFormRelationId(FormRelationId))
+                If Not IsNothing(R) Then ExportPageId = R.metaPage.PageId
+            End If
             SQL = WSQL()
-            GlobalSettings.cFormMain.OpenPage(DB, PageId, CType(ExportList.SelectedValue, Guid), SQL, False, False)
+            GlobalSettings.cFormMain.OpenPage(DB, ExportPageId, FormRelationId, SQL, False, False)
         Catch ex As Exception
         End Try
     End Sub

@@ -21,7 +21,7 @@ Partial Public Class FormImportExport
             Import.DBName1 = DBName1.Text
             ' Ini file sources stop here, so their connection is not built, FormParameters keeps
             ' its old value and the definition is not saved.
-            If ((Import.DBType1 = FileType.DBTypes.xIniFile) Or IsNothing(DBName1.SelectedItem)) Then Return
+            If ((Import.DBType1 = FileType.xIniFile) Or IsNothing(DBName1.SelectedItem)) Then Return
 
             ' InStr with CompareMethod.Text ignores case, so ".MDB" also matches. An Access file
             ' name is used as its own connection string.
@@ -66,7 +66,7 @@ Partial Public Class FormImportExport
             DBType2.Text = DB.DBType.ToString
             Import.DBType2 = DBType2.SelectedValue
             Import.DBName2 = DBName2.Text
-            If ((Import.DBType2 = FileType.DBTypes.xIniFile) Or IsNothing(DBName2.SelectedItem)) Then Return
+            If ((Import.DBType2 = FileType.xIniFile) Or IsNothing(DBName2.SelectedItem)) Then Return
 
             If InStr(Import.DBName2, ".mdb", CompareMethod.Text) > 0 Then
                 Import.Connect2 = Import.DBName2

@@ -313,7 +313,7 @@ NextFile:
                     PointDataSet.ConnectData = Me.Import.Connect2
                     PointDataSet.MetaDB = Me.Import.MetaDB2
                     ' With no matching project, Guid.Empty is passed on.
-                    Dim ProjectId As Guid = nz(ExecuteScalar(Me.Import.Connect2, "SELECT ProjectId FROM Projects WHERE ProjectNo = '" & Replace(Convert.ToString(Me.Import.Parameters(1).Value), "'", "''") & "'", "", Nothing), Guid.Empty)
+                    Dim ProjectId As Guid = nz(dbExecuteScalar.ExecuteScalar(Me.Import.Connect2, "SELECT ProjectId FROM Projects WHERE ProjectNo = '" & Replace(Convert.ToString(Me.Import.Parameters(1).Value), "'", "''") & "'", "", Nothing), Guid.Empty)
                     PointDataSet.LoadDataByProjectId6(ProjectId, False)
                     Dim Projects As New ProjectList(PointDataSet)
                     For Each Project In Projects.Projects
@@ -503,7 +503,7 @@ NextFile:
                 LogFileName = Mid(LogFileName, 1, pos1 - 1) & Mid(LogFileName, pos2 + 1)
             End If
             change(LogFileName, "__", "_")
-            change(LogFileName, "_Log", "_{" & Format(Now, "yyyyMMdd-HHmm") & "}_Log")
+            change(LogFileName, "_Log", "_{" & Microsoft.VisualBasic.Format(Now, "yyyyMMdd-HHmm") & "}_Log")
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try

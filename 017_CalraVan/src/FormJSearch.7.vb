@@ -33,7 +33,7 @@ Partial Public Class FormJSearch
         Try
 
             FR = db.DBFormat.MetaDB.PageById(PageId).FormRelationById(ExportList.SelectedValue)
-            ConnectData = Sys.GetDBConnectionString(FR.metaForm.BaseName)
+            ConnectData = Me.ConnectData
             FR.metaForm.SQLSelect = DBUtilities.dbMisc.GetSQL(ConnectData, FR.metaForm.SQLSelect)
             SQLH = New SQLHandler(ConnectData, FR.metaForm.SQLSelect)
             SQLH.WhereString = WSQL()

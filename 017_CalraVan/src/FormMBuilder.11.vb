@@ -7,8 +7,12 @@ Imports devDept.Eyeshot.Entities
 Partial Public Class FormMBuilder
     Inherits Telerik.WinControls.UI.RadForm
 
+    ''' <summary>
+    ''' The constructors load the model (FormLoad); once the form is docked its host window takes
+    ''' the model's title, which FormLoad cannot give it before the form has a parent.
+    ''' </summary>
     Private Sub FormMBuilder_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        FormLoad()
+        If Not IsNothing(Parent) Then Parent.Text = Text
     End Sub
 
     ''' <summary>

@@ -42,7 +42,7 @@ Partial Public Class FormMain
             ' named "x.mdb" also sends its files here. CompareMethod.Text makes the match
             ' case-insensitive, so ".MDB" matches too.
             If InStr(Filename, ".mdb", CompareMethod.Text) > 0 Or InStr(Filename, ".accdb", CompareMethod.Text) > 0 Or InStr(Filename, ".gpj", CompareMethod.Text) > 0 Then
-                Filetype = DBSniffer(Filename)
+                Filetype = ImportUtilities2.Import.DBSniffer(Filename)
                 ' A name that looks like a database but that DBSniffer cannot place still
                 ' opens the generic import view, with FileFormat.Unknown.
                 If Filetype = FileFormat.None Then
@@ -124,7 +124,7 @@ Partial Public Class FormMain
                 SetMenuDisplay(True)
                 'Try to sniff type
                 Dim Format As FileFormat
-                Format = ASCIISniffer(Filename)
+                Format = ImportUtilities2.Import.ASCIISniffer(Filename)
                 If Format = FileFormat.GenbankSequence Then
                     Dim cFormImportExport = New FormImportExport(sys, Filename, ImportType.IUPAC_Sequence, FileFormat.GenbankSequence)
                     DockMain.DockControl(cFormImportExport, DockPosition.Fill, DockType.Document)
@@ -199,7 +199,7 @@ Partial Public Class FormMain
                     Dim DD As HostWindow = DockMain.DockControl(cFormDraw, DockPosition.Fill, DockType.Document)
                     DD.DefaultFloatingSize = FormUtilities.FormResize(Me, New Size(800, 600))
                     DD.Select()
-                ElseIf Format = FileFormat.CalraVanGeoPackage Then
+                ElseIf Format = FileFormat.GsmFile Then
                     OpenGSMFile(Filename)
                 ElseIf Format = FileFormat.IGG2016 Then
                 End If

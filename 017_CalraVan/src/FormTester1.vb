@@ -70,7 +70,7 @@ Public Class FormTester1
         msg.Text &= vbNewLine & "Loading Project: " & Format(Now(), "HH:mm:ss.fff")
         Project = New Project(ConnectData, ProjectList.SelectedValue)
         msg.Text &= vbNewLine & "Loading Point: " & Format(Now(), "HH:mm:ss.fff")
-        Point = New PointUtilities.Point(Project, PointList.SelectedValue)
+        Point = New PointUtilities.Point(Project, CType(PointList.SelectedValue, Guid))
         msg.Text &= vbNewLine & "Ending Loading Point: " & Format(Now(), "HH:mm:ss.fff")
 
     End Sub

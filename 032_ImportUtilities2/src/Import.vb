@@ -1596,6 +1596,28 @@ DB1Sniffer:
         GISSERVER_SDE = 520
         GISSERVER_NET = 521
         MP = 600
+        ' The kinds the program's file opener names (FormMain.FileHandler); numbered from 10000 on.
+        None = -1
+        Generic_Table_database = 10000
+        IUPAC_Sequence
+        BOLD
+        Celsius
+        SegregatedBone
+        NovaFish
+        NovaSample
+        Gobi
+        DNA_Primer
+        Flexprimer
+        MotusJson
+        XForms
+        Sandbox
+        NovaBlood
+        NovaTissue
+        Receptor_place
+        Receptor_plate
+        Receptor_vial
+        Receptor_tissue
+        Sense
     End Enum
 
     ''' <summary>
@@ -1611,6 +1633,9 @@ DB1Sniffer:
         WebServiceGEUS = 2010
         Shape = 300
         Folder = 310
+        ' The kinds the import form names (FormImportExport).
+        URI = 10000
+        xIniFile
     End Enum
 
     ''' <summary>
@@ -1687,6 +1712,41 @@ DB1Sniffer:
         GsmFile = 1000
         ShlFile = 1010
         Unknown = 9999
+        ' The formats the program's file opener names (FormMain.FileHandler); numbered from 10000 on.
+        Text
+        Dansk_skaldyr
+        Foraminifera
+        Serranidae_egg
+        Squid_beaks
+        DBase
+        GenbankSequence
+        Browser
+        Bold
+        BarCodes
+        Celsius
+        Bone
+        NovaFish
+        NovaSample
+        Gobi
+        PrimerSequence
+        CroSeq_Alignment
+        GenotypePrimer
+        Flexprimer
+        Flexsite
+        XForms
+        Sandbox
+        NovaBlood
+        NovaSerum
+        NovaMicroRNA
+        NovaRNALibrary
+        NovaTissue
+        Receptor_place
+        Receptor_plate
+        Receptor_vial
+        Receptor_tissue
+        Sense
+        Drawing
+        IGG2016
     End Enum
 
     Public Enum MapningType    ' Mapningstype
