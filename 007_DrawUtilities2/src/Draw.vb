@@ -351,12 +351,12 @@ Partial Public Class Draw
                    ConnectData As String,
                    DBList As List(Of DB),
                    DrawingId As Guid,
-                   HorzScale As Object,
-                   HorzMajorGridInterval As Object,
-                   HorzMinorGridInterval As Object,
-                   VertScale As Object,
-                   VertMajorGridInterval As Object,
-                   VertMinorGridInterval As Object,
+                   Optional HorzScale As Object = Nothing,
+                   Optional HorzMajorGridInterval As Object = Nothing,
+                   Optional HorzMinorGridInterval As Object = Nothing,
+                   Optional VertScale As Object = Nothing,
+                   Optional VertMajorGridInterval As Object = Nothing,
+                   Optional VertMinorGridInterval As Object = Nothing,
                    Optional v1 As Object = "",
                    Optional v2 As Object = "",
                    Optional v3 As Object = "",
@@ -741,5 +741,64 @@ Partial Public Class Draw
             Return s
         End Get
     End Property
+
+    ''' <summary>
+    ''' Writes the drawing's properties, form and parameters into its drDrawing row and stores the
+    ''' row through its table (no SQL text).
+    ''' </summary>
+    Public Sub Save()
+        Dim ErrorMessage As String = ""
+        Try
+            For Each drDrawing As DataRow In PSet.Tables("drDrawing").Rows
+                drDrawing("Sequence") = Sequence
+                drDrawing("Drawing") = nulv(Drawing, "")
+                drDrawing("Title") = nulv(Title, "")
+                drDrawing("DrawingTypeId") = DrawingTypeId
+                drDrawing("DrawingModeId") = DrawingModeId
+                drDrawing("DocumentType") = nulv(DocumentType, "")
+                drDrawing("Setup") = nulv(Setup, "")
+                drDrawing("AvailableSetups") = nulv(AvailableSetups, "")
+                drDrawing("Table") = nulv(Table, "")
+                drDrawing("BlackAndWhite") = BlackAndWhite
+                drDrawing("Print") = Print
+                drDrawing("HorzScale") = HorzScale
+                drDrawing("HorzMajorGridInterval") = HorzMajorGridInterval
+                drDrawing("HorzMinorGridInterval") = HorzMinorGridInterval
+                drDrawing("HorzScaleRequired") = HorzScaleRequired
+                drDrawing("VertScale") = VertScale
+                drDrawing("VertMajorGridInterval") = VertMajorGridInterval
+                drDrawing("VertMinorGridInterval") = VertMinorGridInterval
+                drDrawing("VertScaleRequired") = VertScaleRequired
+                drDrawing("MultiPageView") = MultiPageView
+                drDrawing("FileMask") = nulv(FileMask, "")
+                drDrawing("Legend") = nulv(Legend, "")
+                For Each Parameter In Parameters
+                    Parameter.Update(drDrawing)
+                Next
+                If Not IsNothing(FormData) Then FormData.Save(drDrawing)
+            Next
+            Dim DBT As New dbTable With {.Connect = ConnectDraw, .TableName = "drDrawing", .DataTable = PSet.Tables("drDrawing")}
+            If Not DBT.Save(ErrorMessage) Then MsgBox(ErrorMessage)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Writes the drawing's title, name and document type into the document information of the
+    ''' PDF file just saved.
+    ''' </summary>
+    Public Sub SaveDocumentInfo(ByVal Filename As String)
+        Try
+            Using PDF As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(Filename, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Modify)
+                PDF.Info.Title = Nz(Title, "")
+                PDF.Info.Subject = Nz(Drawing, "")
+                PDF.Info.Keywords = Nz(DocumentType, "")
+                PDF.Save(Filename)
+            End Using
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
 
 End Class

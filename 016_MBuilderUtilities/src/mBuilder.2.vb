@@ -1866,6 +1866,10 @@ Public Class mBuilder
         DigitizeConstructionRectangle = 2030
         DigitizeConstructionQuad = 2040
         DigitizeConstructionPolygon = 2050
+        ' Names the section and builder forms use for the same actions.
+        Normal = None
+        SectionCutLocalLine = DigitizeSectionLine
+        SectionCutTwoPoints = DigitizeSectionLine
     End Enum
     Public Enum AxisType As Integer
         X = 0

@@ -16,6 +16,31 @@ Public Class GIS
     Shape
     Kml
     Tab
+    Geojson
+    GeoGIS_2020
+    GeoGIS_2020_WKT
+    Shp = Shape
+    GoogleEarth_KML = Kml
+  End Enum
+
+  ''' <summary>The program a GIS export is meant for (the exporter's GISApplication list).</summary>
+  Public Enum ApplicationTypeDef
+    Custom
+    GeoGIS
+    GoogleEarth
+    MapInfo
+    QGIS
+    ArcGIS
+    JUPITER
+  End Enum
+
+  ''' <summary>How a definition's categories are formed; GISDefinition.CategoryType holds 1 to 3.</summary>
+  Public Enum CategoryTypeDef
+    None = 0
+    Individual = 1
+    GetCategoriesRangeEqualInterval = 2
+    GetCategoriesRangeEqualCount = 3
+    Values = Individual
   End Enum
 
   Public Enum ShapeTypeDef
@@ -35,6 +60,21 @@ Public Class GIS
     Box3D
     Poly3D
     Shape
+    NotSet
+    unknown
+    pointz
+    pointm
+    tin
+    Area
+    GridPoint
+    GridArea
+    LineValue
+    PolylineValue
+    Model
+    Multi
+    PointType = Point
+    PolylineType = Polyline
+    PolygonType = Polygon
   End Enum
 
   Public Enum Position
@@ -55,6 +95,7 @@ Public Class GIS
   Public DBFormat As String
   Public DBName As String
   Public GISFormat As FormatTypeDef
+  Public GISApplication As ApplicationTypeDef
 
   Public GISList As GISList
   Public GISDataSet As GISDataSet

@@ -259,6 +259,13 @@ namespace devDept.Geometry
             return new Point3D(r.X, r.Y, r.Z);
         }
         public override string ToString() => X + ", " + Y + ", " + Z + ", " + W;
+        /// <summary>The axis and angle (degrees) of this rotation.</summary>
+        public void ToAxisAngle(out Vector3D axis, out double angleInDegrees)
+        {
+            double w = Math.Max(-1, Math.Min(1, W)), s = Math.Sqrt(1 - w * w);
+            angleInDegrees = 2 * Math.Acos(w) * 180 / Math.PI;
+            axis = s < 1e-12 ? new Vector3D(1, 0, 0) : new Vector3D(X / s, Y / s, Z / s);
+        }
     }
 
     public class Vector2D : Point2D

@@ -8,6 +8,7 @@ namespace devDept.Graphics
     public enum backgroundStyleType { Solid, LinearGradient, CubicGradient, Image }
     public enum colorThemeType { Default, Auto }
     public enum silhouettesDrawingType { Never = 0, LastFrame = 1, Always = 2 }
+    public enum shadowType { None, SimpleShadowMap }
     public enum textureFilteringFunctionType { Nearest = 0, Linear = 1, NearestMipmapNearest = 2, LinearMipmapLinear = 3 }
 
     /// <summary>A named material: colours and an optional texture image.</summary>

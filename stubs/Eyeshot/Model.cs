@@ -87,10 +87,12 @@ namespace devDept.Eyeshot
     }
     public class BoundingBox
     {
-        public Point3D Min, Max;
+        public Point3D Min, Max; public bool Visible;
         public BoundingBox(Point3D min, Point3D max) { Min = min; Max = max; }
     }
-    public class RenderedSettings { public silhouettesDrawingType SilhouettesDrawingMode; public bool EnvironmentMapping; }
+    public class RenderedSettings { public silhouettesDrawingType SilhouettesDrawingMode; public bool EnvironmentMapping, PlanarReflections, ShowEdges = true; public shadowType ShadowMode; }
+    /// <summary>The gizmo that moves entities; this stand-in only keeps where it stands.</summary>
+    public class ObjectManipulator { public Point3D Position; }
     public class MaterialKeyedCollection : NamedCollection<Material> { public MaterialKeyedCollection() : base(m => m.Name) { } }
 
     public class EntityList : List<Entity>
@@ -105,6 +107,8 @@ namespace devDept.Eyeshot
         public void Add(Entity entity, int layerIndex, Color color) { Add(entity, layerIndex); entity.Color = color; entity.ColorMethod = colorMethodType.byEntity; }
         public void Regen() { foreach (var e in this) e.Regen(0); }
         public void ClearSelection() { foreach (var e in this) e.Selected = false; }
+        /// <summary>BoxMin and BoxMax are worked out each time they are read, so there is nothing to keep up to date.</summary>
+        public void UpdateBoundingBox() { }
         public IEnumerable<Entity> Selected => this.Where(e => e.Selected);
         public Point3D BoxMin
         {
@@ -214,7 +218,24 @@ namespace devDept.Eyeshot
     public abstract class Label { public Point3D AnchorPoint; public bool Visible = true; public Color Color = Color.Black; public abstract string Text { get; } }
 
     public class ClippingPlaneBase { public Plane Plane; public bool Active; public ClippingPlaneBase() { } public ClippingPlaneBase(Plane plane, bool active) { Plane = plane; Active = active; } public void Enable() { Active = true; } public void Disable() { Active = false; } }
-    public class ClippingPlane : ClippingPlaneBase { public ClippingPlane() { } public ClippingPlane(Plane plane, bool active) : base(plane, active) { } }
+    /// <summary>A section plane; Edit shows it in the given colour until Apply or Cancel. The plain drawing does not clip.</summary>
+    public class ClippingPlane : ClippingPlaneBase
+    {
+        public bool Capping, ShowPlane = true, Editing; public Color CappingColor = Color.Gray, EditColor;
+        public ClippingPlane() { Plane = new Plane(); }
+        public ClippingPlane(Plane plane, bool active) : base(plane, active) { }
+        /// <summary>The plane with the given normal at distance from the origin.</summary>
+        public ClippingPlane(Vector3D normal, double distance, bool active) : base(new Plane(new Point3D(0, 0, 0), normal), active) { Distance = distance; }
+        public Vector3D Normal { get => Plane.AxisZ; set => Plane = new Plane(Plane.Origin, value); }
+        public double Distance
+        {
+            get => Vector3D.Dot(Plane.AxisZ, new Vector3D(Plane.Origin.X, Plane.Origin.Y, Plane.Origin.Z));
+            set => Plane.Origin = new Point3D(Plane.AxisZ.X * value, Plane.AxisZ.Y * value, Plane.AxisZ.Z * value);
+        }
+        public void Edit(Color color) { Editing = true; EditColor = color; }
+        public void Apply() { Editing = false; Active = true; }
+        public void Cancel() { Editing = false; }
+    }
 
     public class DrawParams { public RenderContextBase RenderContext; public Viewport Viewport; internal Func<Point3D, Point3D> Project; }
     public class RenderParams : DrawParams { }
@@ -274,7 +295,19 @@ namespace devDept.Eyeshot
         public TextStyleKeyedCollection TextStyles = new TextStyleKeyedCollection();
         public LineTypeKeyedCollection LineTypes = new LineTypeKeyedCollection();
         public RenderedSettings Rendered = new RenderedSettings();
-        public BoundingBox BoundingBox => new BoundingBox(Entities.BoxMin, Entities.BoxMax);
+        readonly BoundingBox boundingBox = new BoundingBox(null, null);
+        /// <summary>The box round the entities; Visible is kept between reads.</summary>
+        public BoundingBox BoundingBox { get { boundingBox.Min = Entities.BoxMin; boundingBox.Max = Entities.BoxMax; return boundingBox; } }
+        public displayType DisplayMode = displayType.Shaded;
+        public bool ShowLabels = true, AutoHideLabels, ShowVertices, AntiAliasing;
+        public ObjectManipulator ObjectManipulator = new ObjectManipulator();
+        /// <summary>The plain drawing has no icons or shaders to compile.</summary>
+        public void CompileUserInterfaceElements() { }
+        /// <summary>This stand-in has no licence to unlock: the key is neither checked nor kept.</summary>
+        public void Unlock(string serialNumber) { }
+        public void Clear() { Entities.Clear(); Labels.Clear(); }
+        /// <summary>Turns the camera about axis (world axes) by angleInDegrees.</summary>
+        public void RotateCamera(Vector3D axis, double angleInDegrees, bool animate) { Camera.Rotation = new Quaternion(axis, angleInDegrees) * Camera.Rotation; Invalidate(); }
         public List<Grid> Grids => ActiveViewport.Grids;
         /// <summary>Makes one viewport per pane of LayoutMode, each with its own camera.</summary>
         public void UpdateViewportsSizeAndLocation()
@@ -374,7 +407,7 @@ namespace devDept.Eyeshot
                 }
                 else e.DrawOn(dp);
             }
-            foreach (var lb in Labels.Where(x => x.Visible))
+            foreach (var lb in Labels.Where(x => x.Visible && ShowLabels))
             {
                 var s = WorldToScreen(lb.AnchorPoint);
                 using (var f = new Font("Tahoma", 8.25f)) DrawText((int)s.X, (int)s.Y, lb.Text, f, lb.Color, ContentAlignment.BottomLeft);

@@ -12,7 +12,7 @@ namespace SharpMap.Forms
 {
     public class MapBox : Control
     {
-        public enum Tools { Pan, ZoomIn, ZoomOut, Query, QueryBox, QueryPoint, ZoomWindow, DrawPoint, DrawLine, DrawPolygon, None }
+        public enum Tools { Pan, ZoomIn, ZoomOut, Query, QueryBox, QueryPoint, ZoomWindow, DrawPoint, DrawLine, DrawPolygon, None, Pan_Left = Pan }
         public enum MapQueryType { LayerByIndex, TopMostLayer, AllLayers, VisibleLayers, QueryLayers }
 
         public delegate void MouseEventHandler(Coordinate worldPos, MouseEventArgs imagePos);

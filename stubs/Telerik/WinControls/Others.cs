@@ -60,7 +60,8 @@ namespace Telerik.WinControls.UI
             LoadDocument(tmp);
         }
         public void UnloadDocument() { pages.Controls.Clear(); DocumentFile = null; }
-        public void FitFullPage() { }
+        /// <summary>Kept as set; the pages show at their own size.</summary>
+        public bool FitFullPage { get; set; }
         public void FitToWidth() { }
         public void Print() { if (DocumentFile != null) Process.Start(new ProcessStartInfo("lp", "\"" + DocumentFile + "\"") { UseShellExecute = false }); }
     }

@@ -122,7 +122,8 @@ namespace Telerik.WinControls.UI
         private bool readOnly;
         public override string Label { get => base.Label ?? Descriptor.DisplayName; set => base.Label = value; }
         public object Value { get => Descriptor.GetValue(Component); set { Descriptor.SetValue(Component, value); Grid?.Refresh(); } }
-        public object FormattedValue => Convert.ToString(Value);
+        /// <summary>The value as text; text set here is turned into the property's type.</summary>
+        public object FormattedValue { get => Convert.ToString(Value); set => Value = value is string s ? Descriptor.Converter.ConvertFromString(s) : value; }
         public Type PropertyType => Descriptor.PropertyType;
         public string Category { get; set; }
         public bool ReadOnly { get => readOnly; set { readOnly = value; Grid?.RefreshItems(); } }

@@ -35,6 +35,11 @@ namespace Telerik.Windows.Documents.Fixed.FormatProviders.Pdf
                 pdf.Save(output, false);
             }
         }
+
+        public byte[] Export(RadFixedDocument document)
+        {
+            using (var output = new MemoryStream()) { Export(document, output); return output.ToArray(); }
+        }
     }
 }
 
