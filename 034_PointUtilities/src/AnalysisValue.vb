@@ -2997,4 +2997,38 @@ Public Class AnalysisValue
     End Function
 
 
+    ''' <summary>
+    ''' This result as one analysis of the BBoring (StanLab) web service, with the sample's Jupiter id
+    ''' as its sample reference. Attribute A goes out as "<" and B as ">", as in the other overloads;
+    ''' limits and uncertainties are sent only when set (not -999).
+    ''' </summary>
+    Public Sub SaveToJupiter(ByVal Analysis As JupiterUtilities2.BBoringProd20.AnalysisStructureType)
+        Try
+            Analysis.ReportReference = AnalysisSample.ReportNo
+            Analysis.Sc1079AnalysisSiteCode = SiteId
+            Analysis.StartDateTime = AnalysisDate
+            Analysis.SampleStructure = New JupiterUtilities2.BBoringProd20.SampleStructureType
+            Analysis.SampleStructure.SampleReference = AnalysisSample.JupiterId
+            Dim Result As New JupiterUtilities2.BBoringProd20.AnalysisResultStructureType
+            Result.Sc1008ParameterCode = ParameterId
+            Result.AccreditedIndicator = Accredited
+            Result.Sc1077ResultAttributeCode = If(Attribute = "A", "<", If(Attribute = "B", ">", Attribute))
+            Result.ResultMeasure = nz(Value, nz(DetectionLimit, 0, -999), -999)
+            If DetectionLimit > -999 Then Result.DetectionLimitMeasure = DetectionLimit
+            Result.QuantificationLimitMeasureSpecified = QuantificationLimit > -999
+            If Result.QuantificationLimitMeasureSpecified Then Result.QuantificationLimitMeasure = QuantificationLimit
+            Result.AbsoluteExpandedMeasurementUncertaintyMeasureSpecified = Uncertainty > -999
+            If Result.AbsoluteExpandedMeasurementUncertaintyMeasureSpecified Then Result.AbsoluteExpandedMeasurementUncertaintyMeasure = Uncertainty
+            Result.RelativeExpandedMeasurementUncertaintyMeasureSpecified = UncertaintyPct > -999
+            If Result.RelativeExpandedMeasurementUncertaintyMeasureSpecified Then Result.RelativeExpandedMeasurementUncertaintyMeasure = UncertaintyPct
+            Result.Sc1009MeasurementUnitCode = UnitId
+            Result.Sc1010MeasurementMethodCode = MethodId
+            Result.Sc1030SampleFractionCode = FractionId
+            Result.CommentText = Mid(FlatString(Remark), 1, 60)
+            Analysis.AnalysisResultStructure = {Result}
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
 End Class

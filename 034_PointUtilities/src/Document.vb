@@ -279,4 +279,23 @@ Partial Public Class Document
 
 #End Region
 
+    ''' <summary>
+    ''' The borehole report and its file (the document file's content, when it is there) for the
+    ''' BBoring web service. A positive JupiterId is the report's file id there.
+    ''' </summary>
+    Public Sub SaveToJupiter(ByVal Report As JupiterUtilities2.BBoringProd20.boreholeGeotechReportStruktur,
+                             ByVal ReportFile As JupiterUtilities2.BBoringProd20.boreholeGeotechReportCreateStruktur, ByVal JupiterId As Integer)
+        Try
+            Report.dguNr = Point.PublicNo
+            If JupiterId > 0 Then
+                Report.fileId = JupiterId
+                Report.fileIdSpecified = True
+            End If
+            ReportFile.dgunr = Point.PublicNo
+            If DocumentFile <> "" AndAlso IO.File.Exists(DocumentFile) Then ReportFile.report = IO.File.ReadAllBytes(DocumentFile)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
 End Class

@@ -1647,4 +1647,21 @@ Public Class Intake
         Return Function(Intake2 As Intake) StringNo = Intake2.StringNo AndAlso IntakeNo = Intake2.IntakeNo
     End Function
 
+    ''' <summary>
+    ''' The intake and its screen (Depth1 to Depth2, a missing top as 0 and bottom as 0.01) for a
+    ''' BBoring web-service borehole construction.
+    ''' </summary>
+    Public Sub SaveToJupiter(ByRef Intake As JupiterUtilities2.BBoringProd20.intake, ByRef Screen As JupiterUtilities2.BBoringProd20.screen)
+        Try
+            Intake.boreholeNo = Point.PublicNo
+            Intake.intakeNo = IntakeNo
+            Screen.intakeNo = IntakeNo
+            Screen.screenNo = nz(ScreenNo, IntakeNo, -999)
+            Screen.top = nz(Depth1, 0, -999)
+            Screen.bottom = nz(Depth2, 0.01, -999)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
 End Class

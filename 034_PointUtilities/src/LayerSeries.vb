@@ -73,6 +73,13 @@ Public Class LayerSeries
     End Sub
 
     ''' <summary>
+    ''' A series from a row of a LayerSeries table alone, without its layers.
+    ''' </summary>
+    Public Sub New(DataRow As DataRow)
+        Load(DataRow)
+    End Sub
+
+    ''' <summary>
     ''' Adds a new series row to the PointDataSet's LayerSeries table, with a new SeriesId.
     ''' </summary>
     Public Sub New(PointDataSet As PointDataSet)
@@ -128,10 +135,7 @@ Public Class LayerSeries
                     Layers.Add(New Layer(Me, Row))
                 Next
             End If
-            For Each Layer As Layer In Layers
-                Layer.SubLayers.Clear()
-                Layer.SubLayers.AddRange(Layers.FindAll(Function(L As Layer) L.ParentId = Layer.LayerId AndAlso L.ParentId <> Guid.Empty))
-            Next
+            LoadSubLayers()
 
             GrainSizeClassifications.Clear()
             If Not IsNothing(GrainSizeClassificationsDataTab) Then
@@ -144,6 +148,16 @@ Public Class LayerSeries
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Fills each layer's SubLayers with the layers whose ParentId is its LayerId.
+    ''' </summary>
+    Public Sub LoadSubLayers()
+        For Each Layer As Layer In Layers
+            Layer.SubLayers.Clear()
+            Layer.SubLayers.AddRange(Layers.FindAll(Function(L As Layer) L.ParentId = Layer.LayerId AndAlso L.ParentId <> Guid.Empty))
+        Next
     End Sub
 
     Public Sub UpdateRow()

@@ -547,4 +547,102 @@ Partial Public Class Point
 
     End Sub
 
+    ''' <summary>
+    ''' Datum, UTM zone and coordinates (rounded to 2 decimals) for the BBoring web-service contents,
+    ''' from the first of Projection1 (25832, 25833, 23032) and Projection2 (25832, 25833) that is
+    ''' set. False when neither is set or its coordinates are not positive.
+    ''' </summary>
+    Private Function JupiterCoordinates(ByRef Datum As String, ByRef UtmZone As Integer, ByRef X As Double, ByRef Y As Double) As Boolean
+        If Projection1 = 25832 Or Projection1 = 25833 Or Projection1 = 23032 Then
+            Datum = If(Projection1 = 23032, "ED50", "EUREF89")
+            UtmZone = If(Projection1 = 25833, 33, 32)
+            X = X1
+            Y = Y1
+        ElseIf Projection2 = 25832 Or Projection2 = 25833 Then
+            Datum = "EUREF89"
+            UtmZone = If(Projection2 = 25833, 33, 32)
+            X = X2
+            Y = Y2
+        Else
+            Return False
+        End If
+        X = Math.Round(X, 2)
+        Y = Math.Round(Y, 2)
+        Return X > 0 And Y > 0
+    End Function
+
+    ''' <summary>
+    ''' The JupiterUtilities3.Borehole rules, for the content of a BBoring web-service borehole.
+    ''' </summary>
+    Public Function SaveToJupiter(ByVal Content As JupiterUtilities2.BBoringProd20.boreholeContentStruktur, ByVal DataOwner As String) As Boolean
+        Try
+            If PublicNo <> "" Then Content.boreholeNo = PublicNo
+            If MunicipalityNo > 0 Then
+                Content.borhTownNo2007 = MunicipalityNo
+            ElseIf Me.Project.MunicipalityNo > 0 Then
+                Content.borhTownNo2007 = Me.Project.MunicipalityNo
+            End If
+            Content.dataOwner = Trim(Utilities.Strings.nz(Me.DataOwner, DataOwner))
+            Content.drillBorNo = Utilities.Strings.FlatString(PointNo)
+            Dim oCompany As Company = Me.Project.ProjectList.Companies.Find(Company.FindByCompanyId(Utilities.Strings.nz(ContractorId, Me.Project.ContractorId, Guid.Empty)))
+            Content.driller = If(Not IsNothing(oCompany) AndAlso oCompany.JupiterId <> "", oCompany.JupiterId, "ukendt")
+            Content.location = Utilities.Strings.FlatString(Utilities.Strings.nz(Address, Utilities.Strings.nz(Me.Project.Address, Utilities.Strings.nz(Me.Project.Title, Me.Project.ProjectNo))))
+            Dim oPointCoordinateMethod As PointCoordinateMethod = Me.Project.ProjectList.PointCoordinateMethods.Find(PointCoordinateMethod.FindByMethod(Trim(Utilities.Strings.nz(CoordinateMethod1, "A"))))
+            Content.locatMetho = If(Not IsNothing(oPointCoordinateMethod) AndAlso oPointCoordinateMethod.JupiterId <> "", Trim(oPointCoordinateMethod.JupiterId), "A")
+            Dim oPurpose As PointPurpose = Me.Project.ProjectList.PointPurposes.Find(PointPurpose.FindByPurpose(Purpose))
+            Content.purpose = If(Not IsNothing(oPurpose) AndAlso oPurpose.JupiterId <> "", Trim(oPurpose.JupiterId), "A")
+            Return SaveToJupiterCoordinates(Content)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            Return False
+        End Try
+    End Function
+
+    Public Function SaveToJupiterCoordinates(ByVal Content As JupiterUtilities2.BBoringProd20.boreholeContentStruktur) As Boolean
+        Try
+            Dim Datum As String = "", UtmZone As Integer, X As Double, Y As Double
+            If JupiterCoordinates(Datum, UtmZone, X, Y) Then
+                Content.datum = Datum
+                Content.utmZone = UtmZone.ToString
+                Content.XUtm = X.ToString(Globalization.CultureInfo.InvariantCulture)
+                Content.YUtm = Y.ToString(Globalization.CultureInfo.InvariantCulture)
+            End If
+            Return True
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The JupiterUtilities3.SampleSite rules, for the content of a BBoring web-service sample site.
+    ''' </summary>
+    Public Sub SaveToJupiter(ByVal Content As JupiterUtilities2.BBoringProd20.sampleSiteContentStruktur, ByVal DataOwner As String)
+        Try
+            Content.municipalityNo2007 = Utilities.Strings.nz(MunicipalityNo, Me.Project.MunicipalityNo, -999)
+            Content.sampleSiteName = Utilities.Strings.FlatString(PointNo)
+            Content.sampleSiteAddress = Mid(Utilities.Strings.FlatString(Utilities.Strings.nz(Me.Address, Me.Project.Address)), 1, 64)
+            Content.dataOwner = Trim(Utilities.Strings.nz(Me.DataOwner, DataOwner))
+            SaveToJupiterCoordinates(Content)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Public Function SaveToJupiterCoordinates(ByVal Content As JupiterUtilities2.BBoringProd20.sampleSiteContentStruktur) As Boolean
+        Try
+            Dim Datum As String = "", UtmZone As Integer, X As Double, Y As Double
+            If JupiterCoordinates(Datum, UtmZone, X, Y) Then
+                Content.datum = Datum
+                Content.utmZone = UtmZone
+                Content.XUtm = X
+                Content.YUtm = Y
+            End If
+            Return True
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            Return False
+        End Try
+    End Function
+
 End Class

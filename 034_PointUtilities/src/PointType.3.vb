@@ -113,4 +113,26 @@ Partial Public Class PointType
 		End Set
 	End Property
 
+	''' <summary>
+	''' The kind of Jupiter point the type exports as, from its Jupiter code: 1 borehole, 2 sample
+	''' site, 3 plant.
+	''' </summary>
+	Public ReadOnly Property Borehole() As Boolean
+		Get
+			Return Me._Jupiter = 1
+		End Get
+	End Property
+
+	Public ReadOnly Property SampleSite() As Boolean
+		Get
+			Return Me._Jupiter = 2
+		End Get
+	End Property
+
+	Public ReadOnly Property Plant() As Boolean
+		Get
+			Return Me._Jupiter = 3
+		End Get
+	End Property
+
 End Class

@@ -452,4 +452,42 @@ found:
             MsgBox(ex.ToString)
         End Try
     End Sub
+    ''' <summary>
+    ''' The JupiterUtilities3.Locality rules, for the content of a BBoring web-service locality. Dates
+    ''' are sent only when set (the 1/1/1900 that Load gives an empty date is not).
+    ''' </summary>
+    Public Function SaveToJupiter(Locality As JupiterUtilities2.BBoringProd20.localityContentStruktur, DataOwner As String) As Boolean
+        Try
+            Locality.municipalityno2007 = MunicipalityNo
+            Locality.localityIdent = ProjectNo
+            Locality.title = Utilities.Strings.FlatString(Title)
+            Locality.address = Mid(Utilities.Strings.FlatString(Address), 1, 64)
+            If Postalcode <> "" AndAlso IsNumeric(Postalcode) Then
+                Locality.postalcode = Postalcode
+                Locality.postalcodeSpecified = True
+            End If
+            Locality.town = Utilities.Strings.FlatString(Town)
+            Locality.startDate = DateStart
+            Locality.startDateSpecified = DateStart > #1/1/1900#
+            Locality.endDate = DateEnd
+            Locality.endDateSpecified = DateEnd > #1/1/1900#
+            Locality.dataOwner = Trim(Utilities.Strings.nz(Me.DataOwner, DataOwner))
+            If Projection1 = 25832 Or Projection1 = 25833 Then
+                Locality.datum = "EUREF89"
+                Locality.utmZone = If(Projection1 = 25833, 33, 32)
+                Locality.XUtm = X1
+                Locality.YUtm = Y1
+            ElseIf Projection2 = 25832 Or Projection2 = 25833 Then
+                Locality.datum = "EUREF89"
+                Locality.utmZone = If(Projection2 = 25833, 33, 32)
+                Locality.XUtm = X2
+                Locality.YUtm = Y2
+            End If
+            SaveToJupiter = True
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            SaveToJupiter = False
+        End Try
+    End Function
+
 End Class

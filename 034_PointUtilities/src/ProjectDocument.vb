@@ -526,4 +526,23 @@ Public Class ProjectDocument
 
 #End Region
 
+    ''' <summary>
+    ''' The document, with the content of its file when the file is there, for a locality of the
+    ''' BBoring web service. A positive JupiterId is the document's id there.
+    ''' </summary>
+    Public Sub SaveToJupiter(ByVal LocalityDoc As JupiterUtilities2.BBoringTest20.localityGeotechDocStruktur, ByVal JupiterId As Integer)
+        Try
+            If JupiterId > 0 Then
+                LocalityDoc.documentId = JupiterId
+                LocalityDoc.documentIdSpecified = True
+            End If
+            LocalityDoc.documentName = Utilities.Strings.nz(Document, IO.Path.GetFileName(DocumentFile))
+            LocalityDoc.documentType = DocumentType
+            LocalityDoc.comment = Utilities.Strings.FlatString(Description)
+            If DocumentFile <> "" AndAlso IO.File.Exists(DocumentFile) Then LocalityDoc.document = IO.File.ReadAllBytes(DocumentFile)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
 End Class

@@ -2230,4 +2230,30 @@ Exits2:
     End Function
 
 
+    ''' <summary>
+    ''' The LithSamp rules, for a BBoring web-service lithology sample.
+    ''' </summary>
+    Public Sub SaveToJupiter(ByVal LithSamp As JupiterUtilities2.BBoringProd20.lithSamp, Optional ByVal SampleNo As Integer = -999)
+        Try
+            If SampleNo > 0 Then LithSamp.sampleNo = SampleNo
+            LithSamp.boreholeNo = Me.Point.PublicNo
+            LithSamp.top = Math.Round(nz(Me.EDepth1, Me.Depth1, -999), 2)
+            LithSamp.bottom = Math.Round(nz(Me.EDepth2, Me.Depth2, -999), 2)
+            If Abs(LithSamp.bottom - LithSamp.top) < 0.005 Then
+                LithSamp.bottom = LithSamp.top + 0.01
+            End If
+            Dim OtherDescr As String = Description
+            Utilities.Strings.change(OtherDescr, "$", ",")
+            Utilities.Strings.change(OtherDescr, "£", ",")
+            Utilities.Strings.change(OtherDescr, " ,", ", ")
+            LithSamp.otherDescr = OtherDescr
+            If Not IsNothing(Me.Project.LayerSeries) AndAlso Me.LayerId <> Guid.Empty Then
+                Dim Layer As Layer = Me.Project.LayerSeries.Layers.Find(Layer.FindByLayerId(Me.LayerId))
+                If Not IsNothing(Layer) Then LithSamp.rockSymbol = Microsoft.VisualBasic.LCase(Layer.Key)
+            End If
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
 End Class

@@ -511,4 +511,41 @@ Partial Public Class BackFill
 
     End Function
 
+    ''' <summary>
+    ''' The JupiterUtilities3.Grout rules, for a BBoring web-service grout.
+    ''' </summary>
+    Public Sub SaveToJupiter(ByVal Grout As JupiterUtilities2.BBoringProd20.grout, Optional ByVal JupiterId As Integer = 0)
+        Try
+            If JupiterId > 0 Then
+                Me.JupiterId = JupiterId
+                Call Me.UpdateRow()
+            End If
+            Grout.groutNo = Me.JupiterId
+            Grout.top = nz(Me.Depth1, 0, -999)
+            Grout.bottom = Me.Depth2
+            If Not IsNothing(Me.BackFillMaterial) Then
+                Grout.material = Me.BackFillMaterial.JupiterId
+            End If
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The JupiterUtilities3.GravPack rules, for a BBoring web-service gravel pack.
+    ''' </summary>
+    Public Sub SaveToJupiter(ByVal GravPack As JupiterUtilities2.BBoringProd20.gravPack, Optional ByVal JupiterId As Integer = 0)
+        Try
+            If JupiterId > 0 Then
+                Me.JupiterId = JupiterId
+                Call Me.UpdateRow()
+            End If
+            GravPack.gravPackNo = Me.JupiterId
+            GravPack.top = nz(Me.Depth1, 0, -999)
+            GravPack.bottom = Me.Depth2
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
 End Class
