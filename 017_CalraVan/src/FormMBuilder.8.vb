@@ -352,7 +352,7 @@ Loop1:
     End Sub
 
     Public Sub Wireframe()
-        ViewportLayout1.DisplayMode = displayType.Wireframe
+        ViewportLayout1.DisplayMode = devDept.Eyeshot.displayType.Wireframe
         ' The axis and view-cube icons are kept unlit in every display mode. They must be
         ' recompiled for that change to show.
         ViewportLayout1.CoordinateSystemIcon.Lighting = False
@@ -361,7 +361,7 @@ Loop1:
         ViewportLayout1.Invalidate()
     End Sub
     Public Sub Flat()
-        ViewportLayout1.DisplayMode = displayType.Flat
+        ViewportLayout1.DisplayMode = devDept.Eyeshot.displayType.Flat
         ' Flat mode also switches the camera to orthographic.
         ViewportLayout1.Camera.ProjectionMode = projectionType.Orthographic
         ViewportLayout1.CoordinateSystemIcon.Lighting = False
@@ -374,7 +374,7 @@ Loop1:
         End If
     End Sub
     Public Sub Shaded()
-        ViewportLayout1.DisplayMode = displayType.Shaded
+        ViewportLayout1.DisplayMode = devDept.Eyeshot.displayType.Shaded
         ViewportLayout1.CoordinateSystemIcon.Lighting = False
         ViewportLayout1.ViewCubeIcon.Lighting = False
         ViewportLayout1.CompileUserInterfaceElements()
@@ -406,7 +406,7 @@ Loop1:
         ViewportLayout1.Invalidate()
     End Sub
     Public Sub Rendered()
-        ViewportLayout1.DisplayMode = displayType.Rendered
+        ViewportLayout1.DisplayMode = devDept.Eyeshot.displayType.Rendered
         ' Rendered mode always hides edges.
         ViewportLayout1.Rendered.ShowEdges = False
         ViewportLayout1.CoordinateSystemIcon.Lighting = False

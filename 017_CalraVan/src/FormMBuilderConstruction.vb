@@ -353,7 +353,7 @@ Public Class FormMBuilderConstruction
             FormMBuilder.MBuilder.Construction = Construction
             FormMBuilder.Parallel()
             Me.FormMBuilder.ViewportLayout1.SetView(devDept.Eyeshot.viewType.Top)
-            Me.FormMBuilder.ViewportLayout1.ActionInitialize(MBuilderUtilities.mBuilder.ActionType.Digitize_Project)
+            Me.FormMBuilder.ViewportLayout1.ActionInitialize(MBuilderUtilities.mBuilder.ActionType.DigitizeConstructionQuad)
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try

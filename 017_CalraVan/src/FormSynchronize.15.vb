@@ -750,7 +750,7 @@ Partial Public Class FormSynchronize
 
             Next
 
-        Catch ex As Exception
+        Catch ex As System.Exception
             ' Each recursive call has its own handler, so an exception stops only the loop over
             ' this node's children. The caller then goes on with its remaining nodes and its own
             ' saves.

@@ -17,7 +17,7 @@ Partial Public Class FormSynchronize
     ''' before calling. Any exception is shown in a message box and the tree keeps whatever was
     ''' built before it.
     ''' </summary>
-    Private Sub LoadTree(TreeView As Telerik.WinControls.UI.RadTreeView, DBShort As String, ProjectList As PointUtilities.ProjectList, Optional DisplayCheckboxes As Boolean = True, Optional DisplayRadioButtons As Boolean = False)
+    Friend Sub LoadTree(TreeView As Telerik.WinControls.UI.RadTreeView, DBShort As String, ProjectList As PointUtilities.ProjectList, Optional DisplayCheckboxes As Boolean = True, Optional DisplayRadioButtons As Boolean = False)
         Try
 
             ' Clearing first makes a reload replace the tree instead of appending a second copy of
@@ -427,12 +427,12 @@ Partial Public Class FormSynchronize
 
                 For Each Interpretation As Interpretation In ProjectList.Interpretations
                     Dim ntemp As New Telerik.WinControls.UI.RadTreeNode
-                    ntemp.Text = Interpretation.Interpretation
+                    ntemp.Text = Interpretation.InterpretationText
                     If DisplayCheckboxes Then
                         ntemp.CheckType = Telerik.WinControls.UI.CheckType.CheckBox
                     End If
                     ntemp.Tag = Interpretation
-                    ntemp.Value = Interpretation.Interpretation
+                    ntemp.Value = Interpretation.InterpretationText
                     ninterpretation.Nodes.Add(ntemp)
                 Next
             End If

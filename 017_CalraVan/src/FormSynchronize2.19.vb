@@ -220,7 +220,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As ProjectPermit = N1.Tag
                             Dim O23 As ProjectPermit
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New ProjectPermit(O21, Nothing)
+                                O23 = New ProjectPermit(O21)
                                 O23.Copy(O22, OverwriteIfNull, False)
                                 O23.SetDataSource(DataSourceId)
                                 O21.ProjectPermits.Add(O23)
@@ -467,7 +467,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.FieldLog = N1.Tag
                             Dim O23 As PointUtilities.FieldLog
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.FieldLog(O21, Nothing)
+                                O23 = New PointUtilities.FieldLog(O21)
                                 O23.Copy(O22, OverwriteIfNull, NewKeyValues)
                                 O23.SetDataSource(DataSourceId)
                                 O21.FieldLogs.Add(O23)
@@ -481,7 +481,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.HoleDiameter = N1.Tag
                             Dim O23 As PointUtilities.HoleDiameter
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.HoleDiameter(O21, Nothing)
+                                O23 = New PointUtilities.HoleDiameter(O21)
                                 O23.Copy(O22, OverwriteIfNull, NewKeyValues)
                                 O23.SetDataSource(DataSourceId)
                                 O21.HoleDiameters.Add(O23)
@@ -496,7 +496,7 @@ Partial Public Class FormSynchronize2
                             Dim O22x As PointUtilities.Casing = N1.Tag
                             Dim O23 As PointUtilities.Casing
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.Casing(O21, Nothing)
+                                O23 = New PointUtilities.Casing(O21)
                                 O23.Copy(O22x, OverwriteIfNull, NewKeyValues)
                                 O23.SetDataSource(DataSourceId)
                                 O21.Casings.Add(O23)
@@ -541,7 +541,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.Sample = N1.Tag
                             Dim O23 As PointUtilities.Sample = Nothing
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.Sample(O21, Nothing)
+                                O23 = New PointUtilities.Sample(O21)
                                 O23.Copy(O22, OverwriteIfNull, NewKeyValues)
                                 O23.SetDataSource(DataSourceId)
                                 O21.Samples.Add(O23)
@@ -1125,7 +1125,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.Intake = N1.Tag
                             Dim O23 As PointUtilities.Intake = Nothing
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.Intake(O21, Nothing)
+                                O23 = New PointUtilities.Intake(O21)
                                 O23.Copy(O22, OverwriteIfNull, NewKeyValues)
                                 O23.SetDataSource(DataSourceId)
                                 O21.Intakes.Add(O23)
@@ -1145,7 +1145,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.WaterLevelMP = N1.Tag
                             Dim O23 As PointUtilities.WaterLevelMP
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.WaterLevelMP(O21, Nothing)
+                                O23 = New PointUtilities.WaterLevelMP(O21)
                                 O23.Copy(O22, OverwriteIfNull, NewKeyValues)
                                 O23.SetDataSource(DataSourceId)
                                 O21.WaterLevelMPs.Add(O23)
@@ -1159,7 +1159,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.WaterLevelAmberValue = N1.Tag
                             Dim O23 As PointUtilities.WaterLevelAmberValue
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.WaterLevelAmberValue(O21, Nothing)
+                                O23 = New PointUtilities.WaterLevelAmberValue(O21)
                                 O23.Copy(O22, OverwriteIfNull, NewKeyValues)
                                 O23.SetDataSource(DataSourceId)
                                 O21.WaterLevelAmberValues.Add(O23)
@@ -1187,7 +1187,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.WaterLevel = N1.Tag
                             Dim O23 As PointUtilities.WaterLevel
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.WaterLevel(O21, Nothing)
+                                O23 = New PointUtilities.WaterLevel(O21)
                                 O23.Copy(O22, OverwriteIfNull, NewKeyValues)
                                 O23.SetDataSource(DataSourceId)
                                 O21.WaterLevels.Add(O23)
@@ -1201,7 +1201,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.IntakeAbandonGrout = N1.Tag
                             Dim O23 As PointUtilities.IntakeAbandonGrout
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.IntakeAbandonGrout(O21, Nothing)
+                                O23 = New PointUtilities.IntakeAbandonGrout(O21)
                                 O23.Copy(O22, OverwriteIfNull, NewKeyValues)
                                 O23.SetDataSource(DataSourceId)
                                 O21.IntakeAbandonGrouting.Add(O23)
@@ -1215,7 +1215,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.WaterVolume = N1.Tag
                             Dim O23 As PointUtilities.WaterVolume
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.WaterVolume(O21, Nothing)
+                                O23 = New PointUtilities.WaterVolume(O21)
                                 O23.Copy(O22, OverwriteIfNull, NewKeyValues)
                                 O23.SetDataSource(DataSourceId)
                                 O21.WaterVolumes.Add(O23)
@@ -1229,7 +1229,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.PointPermit = N1.Tag
                             Dim O23 As PointUtilities.PointPermit
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.PointPermit(O21, Nothing)
+                                O23 = New PointUtilities.PointPermit(O21)
                                 ' Point permits pass False as the third Copy argument on insert
                                 ' too.
                                 O23.Copy(O22, OverwriteIfNull, False)
@@ -1259,7 +1259,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.BackFill = N1.Tag
                             Dim O23 As PointUtilities.BackFill
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.BackFill(O21, Nothing)
+                                O23 = New PointUtilities.BackFill(O21)
                                 O23.Copy(O22, OverwriteIfNull, NewKeyValues)
                                 O23.SetDataSource(DataSourceId)
                                 O21.BackFills.Add(O23)
@@ -1286,7 +1286,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.AnalysisSample = N1.Tag
                             Dim O23 As PointUtilities.AnalysisSample = Nothing
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.AnalysisSample(O21, Nothing)
+                                O23 = New PointUtilities.AnalysisSample(O21)
                                 O23.Copy(O22, OverwriteIfNull, NewKeyValues)
                                 O23.SetDataSource(DataSourceId)
                                 O21.AnalysisSamples.Add(O23)
@@ -1304,7 +1304,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.AnalysisValue = N1.Tag
                             Dim O23 As PointUtilities.AnalysisValue
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.AnalysisValue(O21, Nothing)
+                                O23 = New PointUtilities.AnalysisValue(O21)
                                 O23.Copy(O22, OverwriteIfNull, NewKeyValues)
                                 O21.AnalysisValues.Add(O23)
                             ElseIf O1.RowState = DataRowState.Modified And AllowUpdates Then
@@ -1316,7 +1316,7 @@ Partial Public Class FormSynchronize2
                             Dim O22 As PointUtilities.AnalysisRemark = N1.Tag
                             Dim O23 As PointUtilities.AnalysisRemark
                             If O1.RowState = DataRowState.Added And AllowInserts Then
-                                O23 = New PointUtilities.AnalysisRemark(O21, Nothing)
+                                O23 = New PointUtilities.AnalysisRemark(O21)
                                 O23.Copy(O22, OverwriteIfNull, NewKeyValues)
                                 O21.AnalysisRemarks.Add(O23)
                             ElseIf O1.RowState = DataRowState.Modified And AllowUpdates Then

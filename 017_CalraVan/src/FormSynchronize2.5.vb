@@ -194,7 +194,7 @@ Partial Public Class FormSynchronize2
                         'Case Sensitive Jupiter Liste2 Projekter
                         For Each ProjectFaseRow As DataRow In ProjectRow.GetChildRows("LokaliteterProjekter")
                             For Each ProjektFaserRow As DataRow In ProjectFaseRow.GetChildRows("ProjekterProjektFaser")
-                                Dim ProjectPhase As New ProjectPhase(Project)
+                                Dim ProjectPhase As New PointUtilities.ProjectPhase(Project)
                                 ProjectPhase.ProjectId = Project.ProjectId
                                 ProjectPhase.PhaseId = ProjektFaserRow.Item("UnikFaseId")
                                 ProjectPhase.PhaseType = nz(ProjektFaserRow.Item("FaseType"), "")
