@@ -55,7 +55,7 @@ Partial Public Class FormMBuilderImportSurface
                 ' ignored.
                 SurfaceDataSource = Surface.SurfaceDataSources.Find(PointUtilities.SurfaceDataSource.FindByDataSource(baseName))
                 If IsNothing(SurfaceDataSource) Then
-                    SurfaceDataSource = New PointUtilities.SurfaceDataSource(Surface, baseName)
+                    SurfaceDataSource = New PointUtilities.SurfaceDataSource(Surface)
                     SurfaceDataSource.Filename = files
                     SurfaceDataSource.Filetype = filetype
                     SurfaceDataSource.SearchMode = 1
@@ -70,10 +70,7 @@ Partial Public Class FormMBuilderImportSurface
                     SurfaceDataSource.Accuracy = GetVal(Accuracy.Text)
                     SurfaceDataSource.Overwrite = Overwrite.Checked
                     SurfaceDataSource.Active = True
-                    ' The row is written before the source is added to the surface's list, so that
-                    ' list only ever holds saved sources.
                     SurfaceDataSource.UpdateRow()
-                    Surface.SurfaceDataSources.Add(SurfaceDataSource)
                 End If
 
                 GetData()
@@ -84,7 +81,7 @@ Partial Public Class FormMBuilderImportSurface
 
                 SurfaceDataSource = Surface.SurfaceDataSources.Find(PointUtilities.SurfaceDataSource.FindByDataSource(baseName))
                 If IsNothing(SurfaceDataSource) Then
-                    SurfaceDataSource = New PointUtilities.SurfaceDataSource(Surface, baseName)
+                    SurfaceDataSource = New PointUtilities.SurfaceDataSource(Surface)
                     SurfaceDataSource.Filename = files
                     SurfaceDataSource.Filetype = filetype
                     SurfaceDataSource.SearchMode = 2
@@ -100,7 +97,6 @@ Partial Public Class FormMBuilderImportSurface
                     SurfaceDataSource.Overwrite = Overwrite.Checked
                     SurfaceDataSource.Active = True
                     SurfaceDataSource.UpdateRow()
-                    Surface.SurfaceDataSources.Add(SurfaceDataSource)
                 End If
 
                 GetData()
@@ -113,7 +109,7 @@ Partial Public Class FormMBuilderImportSurface
 
                 SurfaceDataSource = Surface.SurfaceDataSources.Find(PointUtilities.SurfaceDataSource.FindByDataSource(baseName))
                 If IsNothing(SurfaceDataSource) Then
-                    SurfaceDataSource = New PointUtilities.SurfaceDataSource(Surface, baseName)
+                    SurfaceDataSource = New PointUtilities.SurfaceDataSource(Surface)
                     SurfaceDataSource.Filename = files
                     SurfaceDataSource.Filetype = filetype
                     SurfaceDataSource.SearchMode = 3
@@ -130,7 +126,6 @@ Partial Public Class FormMBuilderImportSurface
                     SurfaceDataSource.Overwrite = Overwrite.Checked
                     SurfaceDataSource.Active = True
                     SurfaceDataSource.UpdateRow()
-                    Surface.SurfaceDataSources.Add(SurfaceDataSource)
                 End If
 
                 GetData()
@@ -141,7 +136,7 @@ Partial Public Class FormMBuilderImportSurface
 
                 SurfaceDataSource = Surface.SurfaceDataSources.Find(PointUtilities.SurfaceDataSource.FindByDataSource(baseName))
                 If IsNothing(SurfaceDataSource) Then
-                    SurfaceDataSource = New PointUtilities.SurfaceDataSource(Surface, baseName)
+                    SurfaceDataSource = New PointUtilities.SurfaceDataSource(Surface)
                     SurfaceDataSource.Filename = files
                     SurfaceDataSource.Filetype = filetype
                     SurfaceDataSource.SearchMode = 3
@@ -158,7 +153,6 @@ Partial Public Class FormMBuilderImportSurface
                     SurfaceDataSource.Overwrite = Overwrite.Checked
                     SurfaceDataSource.Active = True
                     SurfaceDataSource.UpdateRow()
-                    Surface.SurfaceDataSources.Add(SurfaceDataSource)
                 End If
 
                 GetData()
@@ -181,7 +175,7 @@ Partial Public Class FormMBuilderImportSurface
                     SurfaceDataSource = Surface.SurfaceDataSources.Find(PointUtilities.SurfaceDataSource.FindByDataSource(fi.Name))
                     If IsNothing(SurfaceDataSource) Then
                         baseName = Utilities.Strings.FindName(fi.Name)
-                        SurfaceDataSource = New PointUtilities.SurfaceDataSource(Surface, baseName)
+                        SurfaceDataSource = New PointUtilities.SurfaceDataSource(Surface)
                         SurfaceDataSource.Filename = fi.FullName
                         SurfaceDataSource.Filetype = filetype
                         SurfaceDataSource.SearchMode = 1
@@ -217,7 +211,6 @@ Partial Public Class FormMBuilderImportSurface
                         SurfaceDataSource.Overwrite = Overwrite.Checked
                         SurfaceDataSource.Active = True
                         SurfaceDataSource.UpdateRow()
-                        Surface.SurfaceDataSources.Add(SurfaceDataSource)
 
                     End If
                 Next

@@ -330,9 +330,8 @@ Partial Public Class FormMBuilderImportSurface
     Private Sub bNew_Click(sender As Object, e As EventArgs)
         Dim ErrorMessage As String = ""
         Try
-            SurfaceDataSource = New PointUtilities.SurfaceDataSource(Surface, "New DataSource")
-            Surface.SurfaceDataSources.Add(SurfaceDataSource)
-            SurfaceDataSource.Save(ErrorMessage)
+            SurfaceDataSource = New PointUtilities.SurfaceDataSource(Surface) With {.DataSource = "New DataSource"}
+            SurfaceDataSource.Save()
             DataSourceList.Rebind()
             DataSourceList.SelectedValue = SurfaceDataSource.DataSourceId
         Catch ex As Exception
@@ -349,7 +348,7 @@ Partial Public Class FormMBuilderImportSurface
         Try
             Surface.SurfaceDataSources.Remove(SurfaceDataSource)
             SurfaceDataSource.Delete()
-            SurfaceDataSource.Save(ErrorMessage)
+            SurfaceDataSource.Save()
             DataSourceList.Rebind()
         Catch ex As Exception
             MsgBox(ex.ToString)

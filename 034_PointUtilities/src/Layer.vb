@@ -52,6 +52,18 @@ Public Class Layer
     Public Property KValueLower As Double
     Public Property KValueUpper As Double
     Public Property ParentId As Guid
+    ''' <summary>True for a symbol layer: one that other layers of the series have as parent (LoadSubLayers).</summary>
+    Public ReadOnly Property sLayer As Boolean
+        Get
+            Return SubLayers.Count > 0
+        End Get
+    End Property
+    ''' <summary>The symbol layer this layer belongs to (its ParentId).</summary>
+    Public ReadOnly Property sLayerId As Guid
+        Get
+            Return ParentId
+        End Get
+    End Property
     Public Property Color As Color
     Public Series As LayerSeries
     Public SubLayers As New List(Of Layer)

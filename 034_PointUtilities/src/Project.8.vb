@@ -410,6 +410,10 @@ Partial Public Class Project
         DefinitionByPoints
         DefinitionByArea = 10
         DefinitionByAlignment
+        ' Names the model builder uses for the same modes; Alignment2 is its second alignment mode.
+        Extent = DefinitionByExtent
+        Alignment = DefinitionByAlignment
+        Alignment2
     End Enum
     Public Enum SubSectionType
         None = 0

@@ -121,6 +121,13 @@ Partial Public Class Stratum : Inherits PointObject
         End Set
     End Property
 
+    ''' <summary>The stratum's place in the layer order: its LayerNo.</summary>
+    ReadOnly Property Sequence As Integer
+        Get
+            Return LayerNo
+        End Get
+    End Property
+
     Property LayerName As String
         Get
             Return _LayerName
@@ -381,6 +388,25 @@ Partial Public Class Stratum : Inherits PointObject
 
     End Sub
 
+
+    ''' <summary>
+    ''' A new stratum of the point for an interpretation: depths, layer number and name, and
+    ''' description set, then written like the Point-only constructor.
+    ''' </summary>
+    Sub New(Point As Point, Interpretation As String, Depth1 As Single, Depth2 As Single, LayerNo As Integer, LayerName As String, Description As String)
+        Me.New(Point)
+        Try
+            Me.Interpretation = Interpretation
+            Me.Depth1 = Depth1
+            Me.Depth2 = Depth2
+            Me.LayerNo = LayerNo
+            Me.LayerName = LayerName
+            Me.Description = Description
+            UpdateRow()
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
 
     'Constructor with Point object instance
     Sub New(Point As Point)

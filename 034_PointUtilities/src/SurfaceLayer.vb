@@ -16,6 +16,33 @@ Public Class SurfaceLayer
     Public Property Active As Boolean
     Public Surface As Surface
 
+    ''' <summary>
+    ''' The series layer of LayerId in the surface's project, whose name, description and colour
+    ''' the row shows; empty values when the project has no such layer.
+    ''' </summary>
+    Private Function SeriesLayer() As Layer
+        If IsNothing(Surface) OrElse IsNothing(Surface.Project) OrElse IsNothing(Surface.Project.LayerSeries) Then Return Nothing
+        Return Surface.Project.LayerSeries.Layers.Find(PointUtilities.Layer.FindByLayerId(LayerId))
+    End Function
+    Public ReadOnly Property Layer As String
+        Get
+            Dim L As Layer = SeriesLayer()
+            Return If(IsNothing(L), "", L.Layer)
+        End Get
+    End Property
+    Public ReadOnly Property Description As String
+        Get
+            Dim L As Layer = SeriesLayer()
+            Return If(IsNothing(L), "", L.Description)
+        End Get
+    End Property
+    Public ReadOnly Property Color As Color
+        Get
+            Dim L As Layer = SeriesLayer()
+            Return If(IsNothing(L), Color.Empty, L.Color)
+        End Get
+    End Property
+
     Public Sub New(Surface As Surface, DataRow As DataRow)
         Try
             Me.Surface = Surface
