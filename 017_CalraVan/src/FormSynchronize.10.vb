@@ -427,7 +427,11 @@ Partial Public Class FormSynchronize
 
                 JupiterObject = CType(Tag, JupiterObject)
 
-                If TypeOf JupiterObject.Item Is JupiterUtilities2.BBoringProd20.boreholeContentStruktur Then
+                If TypeOf JupiterObject.Item Is JupiterUtilities2.JBorehole Then
+
+                    Return FindGeoGISPointNode(PNode, CType(JupiterObject.Item, JupiterUtilities2.JBorehole).BoreholeNo)
+
+                ElseIf TypeOf JupiterObject.Item Is JupiterUtilities2.BBoringProd20.boreholeContentStruktur Then
 
                     With CType(JupiterObject.Item, JupiterUtilities2.BBoringProd20.boreholeContentStruktur)
 
