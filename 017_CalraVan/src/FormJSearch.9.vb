@@ -37,8 +37,8 @@ Partial Public Class FormJSearch
             If cPurposes.Checked AndAlso Trim(Purposes.Text) <> "" Then W = GetAND(W) & "PURPOSE IN (" & GetStringList(GetParameters(Purposes.Text)) & ")"
             If cExtent.Checked AndAlso Not IsNothing(ExtentList.SelectedValue) Then W = GetAND(W) & "EXTENT = " & QuoteLiteral(CStr(ExtentList.SelectedValue))
             If cExtents.Checked AndAlso Trim(Extents.Text) <> "" Then W = GetAND(W) & "EXTENT IN (" & GetStringList(GetParameters(Extents.Text)) & ")"
-            If cStartDate.Checked Then W = GetAND(W) & "SAMPLEDATE >= " & DBUtilities.dbMisc.GetSQLDate(ConnectData, StartDate.Value)
-            If cEndDate.Checked Then W = GetAND(W) & "SAMPLEDATE <= " & DBUtilities.dbMisc.GetSQLDate(ConnectData, EndDate.Value)
+            If cStartDate.Checked Then W = GetAND(W) & "SAMPLEDATE >= " & QuoteLiteral(Format(StartDate.Value, "yyyy-MM-dd"))
+            If cEndDate.Checked Then W = GetAND(W) & "SAMPLEDATE <= " & QuoteLiteral(Format(EndDate.Value, "yyyy-MM-dd"))
             If cStatus.Checked AndAlso Not IsNothing(StatusList.SelectedValue) Then W = GetAND(W) & "STATUS = " & QuoteLiteral(CStr(StatusList.SelectedValue))
             If cCompoundNo.Checked AndAlso Not IsNothing(CompoundNoList.SelectedValue) Then W = GetAND(W) & "COMPOUNDNO = " & Val(CompoundNoList.SelectedValue)
             If cCompoundNos.Checked AndAlso Trim(CompoundNoGroups.Text) <> "" Then W = GetAND(W) & "COMPOUNDNO IN (" & GetIntegerList(GetParameters(CompoundNoGroups.Text)) & ")"
@@ -57,9 +57,9 @@ Partial Public Class FormJSearch
     Private Sub FormInit()
         Dim Err As String = ""
         Try
-            ExportList.DataSource = DB.DBFormat.MetaDB.PageById(PageId).FormRelations
+            ExportList.DataSource = DB.DBFormat.MetaDB.PageById(PageId).metaFormRelations
             ExportList.ValueMember = "FormRelationId"
-            ExportList.DisplayMember = "Description"
+            ExportList.DisplayMember = "Remark"
 
             RegionList.DataSource = New dbTable(ConnectData, "SELECT DISTINCT REGION FROM MUNICIPALITY2007 ORDER BY REGION", "REGION", True, False, Err, Nothing).DataTable
             RegionList.ValueMember = "REGION"
