@@ -89,8 +89,8 @@ Public Class GIS
     BottomRight
   End Enum
 
-  Public GISId As Guid
-  Public GIS As String
+  Public Property GISId As Guid
+  Public Property GIS As String
   Public GISGroup As String
   Public DBFormat As String
   Public DBName As String
