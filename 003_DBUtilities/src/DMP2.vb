@@ -59,6 +59,13 @@ Public Class DMP2
                 Return Nothing
             End If
 
+            ' An address for the service in the program's settings (appSettings PCJupiterXLUrl, or
+            ' PCJupiterXLTestUrl for the test service) is called as it stands, without the sign-in.
+            Dim SettingUrl As String = System.Configuration.ConfigurationManager.AppSettings.Get(If(UseTestServices, "PCJupiterXLTestUrl", "PCJupiterXLUrl"))
+            If Not String.IsNullOrEmpty(SettingUrl) Then
+                Return New ChannelFactory(Of PCJupiterXLProd.PCJupiterXLChannel)(New BasicHttpBinding With {.MaxReceivedMessageSize = 2147483647}, New EndpointAddress(SettingUrl)).CreateChannel()
+            End If
+
             dmpTokenPCJupiter = Nothing
 
             If (dmpTokenPCJupiter IsNot Nothing) Then

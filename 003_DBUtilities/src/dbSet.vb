@@ -184,14 +184,10 @@ Public Class dbSet
                     Dim User As String = dbMisc.ConnectGetUsername(Connect)
                     Dim Pwd As String = dbMisc.ConnectGetPassword(Connect)
 
-#If JUPITER Then
                     Dim DB3 As New dbJupiter3(Connect, User, Pwd, SQLSelect, TableName, Reload, MaxCacheTime)
                     DB3.Read()
                     ErrMessage = DB3.ErrMessage
                     DataSet = DB3.DataSet
-#Else
-                    Throw New NotSupportedException("dbJupiter3 is not in this build")
-#End If
                 Else
                     Dim DBU As New wwwDBServer.Service
 
@@ -458,16 +454,12 @@ Public Class dbSet
                     Dim User As String = dbMisc.ConnectGetUsername(Connect)
                     Dim Pwd As String = dbMisc.ConnectGetPassword(Connect)
 
-#If JUPITER Then
                     Dim DB3 As New dbJupiter3(Connect, User, Pwd, SQLSelect, TableName, Reload, MaxCacheTime)
                     ' The Jupiter service saves from this DataSet. On success the rows are
                     ' accepted so they are not sent again.
                     DB3.DataSet = DataSet
                     DB3.Save()
                     ErrMessage = DB3.ErrMessage
-#Else
-                    Throw New NotSupportedException("dbJupiter3 is not in this build")
-#End If
 
                     If ErrMessage = "" Then
                         Table.AcceptChanges()

@@ -196,16 +196,12 @@ Public Class dbTable
                     OleDbConnection1.Close()
                 End Try
             ElseIf InStr(Connect, "dk.geus.jupiter", CompareMethod.Text) Then
-#If JUPITER Then
                 Dim DB3 As New dbJupiter3(Connect, dbMisc.ConnectGetUsername(Connect), dbMisc.ConnectGetPassword(Connect), SQLSelect, TableName, Reload, MaxCacheTime)
                 DB3.DataTable = DataTable
                 DB3.Save()
                 ErrMessage = DB3.ErrMessage
                 ErrCount = DB3.nErrors
                 If ErrMessage = "" Then DataTable.AcceptChanges()
-#Else
-                Throw New NotSupportedException("dbJupiter3 is not in this build")
-#End If
             Else
                 Dim DBU As New wwwDBServer.Service
                 Dim WSUrl As String = ""

@@ -328,6 +328,7 @@ Namespace PCJupiterXLProd
 	 System.SerializableAttribute(),  _
 	 System.Diagnostics.DebuggerStepThroughAttribute(),  _
 	 System.ComponentModel.DesignerCategoryAttribute("code"),  _
+	 System.Xml.Serialization.XmlIncludeAttribute(GetType(boreholeResponse)),  _
 	 System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ws.pcjupiterxl/")>  _
 	Public Class responseAll
 		Inherits Object
