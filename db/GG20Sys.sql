@@ -43,7 +43,7 @@ CREATE TABLE [sysTableRoles] (
 );
 CREATE TABLE [sysTableGroups] (
   [Table] TEXT,
-  [Group] TEXT,
+  [Group] INTEGER,
   [Description] TEXT,
   [Sequence] INTEGER,
   [Expand] BIT,
@@ -54,7 +54,7 @@ CREATE TABLE [sysTableGroups] (
 CREATE TABLE [sysTableGroupDescriptions] (
   [Setup] TEXT,
   [Table] TEXT,
-  [Group] TEXT,
+  [Group] INTEGER,
   [Description] TEXT,
   PRIMARY KEY ([Setup], [Table], [Group])
 );
@@ -77,7 +77,7 @@ CREATE TABLE [sysCntrlDescriptions] (
 CREATE TABLE [sysTableColumns] (
   [Table] TEXT,
   [Column] TEXT,
-  [Group] TEXT,
+  [Group] INTEGER,
   [ControlId] GUID,
   [Caption] TEXT,
   [Description] TEXT,
@@ -168,6 +168,7 @@ CREATE TABLE [Forms] (
   [FormId] GUID PRIMARY KEY,
   [DBFormat] TEXT,
   [FormName] TEXT,
+  [Name] TEXT,
   [FormNo] INTEGER,
   [FormTitle] TEXT,
   [FormDescription] TEXT,
@@ -683,33 +684,33 @@ CREATE VIEW qryFormRelations AS SELECT FormRelations.*, Forms.FormName FROM Form
 INSERT INTO System (Setup, Version) VALUES ('DK', '20.04.41');
 INSERT INTO sysDBFormats (DBFormat, Description, Prefix, SeedDB, Version, Active, Sequence) VALUES ('CalraVan', 'CalraVan', 'CV', '', '20.04.41', 1, 1);
 INSERT INTO sysTables ([Table], DBFormat, DBTable, Caption, Description, [Group], History, Sequence, Shadow) VALUES ('Points', 'CalraVan', 'Points', 'Points', 'Points', 'Points', 0, 1, 0);
-INSERT INTO sysTableGroups ([Table], [Group], Description, Sequence, Expand, Freeze, Visible) VALUES ('Points', 'Points', 'Points', 1, 1, 0, 1);
-INSERT INTO sysTableGroupDescriptions (Setup, [Table], [Group], Description) VALUES ('DK', 'Points', 'Points', 'Boringer'), ('UK', 'Points', 'Points', 'Points'), ('US', 'Points', 'Points', 'Points');
+INSERT INTO sysTableGroups ([Table], [Group], Description, Sequence, Expand, Freeze, Visible) VALUES ('Points', 1, 'Points', 1, 1, 0, 1);
+INSERT INTO sysTableGroupDescriptions (Setup, [Table], [Group], Description) VALUES ('DK', 'Points', 1, 'Boringer'), ('UK', 'Points', 1, 'Points'), ('US', 'Points', 1, 'Points');
 INSERT INTO sysCntrls (ControlId, DBFormat, Control, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000001', 'CalraVan', 'PointId', 'Id', 'Id', '');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000001', 'DK', 'Id', 'Id', '');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000001', 'UK', 'Id', 'Id', '');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000001', 'US', 'Id', 'Id', '');
-INSERT INTO sysTableColumns ([Table], [Column], [Group], ControlId, Caption, Description, DataType, Size, Sequence, DisplaySequence, Width, Key, Autonumber, Visible, Enabled, Locked, Mandatory, Required) VALUES ('Points', 'PointId', 'Points', 'c0000000-0000-0000-0000-000000000001', 'Id', 'Id', 'Guid', 0, 1, 1, 100, 1, 0, 1, 1, 0, 1, 1);
+INSERT INTO sysTableColumns ([Table], [Column], [Group], ControlId, Caption, Description, DataType, Size, Sequence, DisplaySequence, Width, Key, Autonumber, Visible, Enabled, Locked, Mandatory, Required) VALUES ('Points', 'PointId', 1, 'c0000000-0000-0000-0000-000000000001', 'Id', 'Id', 'Guid', 0, 1, 1, 100, 1, 0, 1, 1, 0, 1, 1);
 INSERT INTO sysCntrls (ControlId, DBFormat, Control, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000002', 'CalraVan', 'Point', 'Point', 'Point', '');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000002', 'DK', 'Point', 'Point', '');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000002', 'UK', 'Point', 'Point', '');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000002', 'US', 'Point', 'Point', '');
-INSERT INTO sysTableColumns ([Table], [Column], [Group], ControlId, Caption, Description, DataType, Size, Sequence, DisplaySequence, Width, Key, Autonumber, Visible, Enabled, Locked, Mandatory, Required) VALUES ('Points', 'Point', 'Points', 'c0000000-0000-0000-0000-000000000002', 'Point', 'Point', 'String', 50, 2, 2, 100, 0, 0, 1, 1, 0, 1, 1);
+INSERT INTO sysTableColumns ([Table], [Column], [Group], ControlId, Caption, Description, DataType, Size, Sequence, DisplaySequence, Width, Key, Autonumber, Visible, Enabled, Locked, Mandatory, Required) VALUES ('Points', 'Point', 1, 'c0000000-0000-0000-0000-000000000002', 'Point', 'Point', 'String', 50, 2, 2, 100, 0, 0, 1, 1, 0, 1, 1);
 INSERT INTO sysCntrls (ControlId, DBFormat, Control, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000003', 'CalraVan', 'X', 'X', 'X', 'm');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000003', 'DK', 'X', 'X', 'm');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000003', 'UK', 'X', 'X', 'm');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000003', 'US', 'X', 'X', 'm');
-INSERT INTO sysTableColumns ([Table], [Column], [Group], ControlId, Caption, Description, DataType, Size, Sequence, DisplaySequence, Width, Key, Autonumber, Visible, Enabled, Locked, Mandatory, Required) VALUES ('Points', 'X', 'Points', 'c0000000-0000-0000-0000-000000000003', 'X', 'X', 'Double', 0, 3, 3, 100, 0, 0, 1, 1, 0, 0, 0);
+INSERT INTO sysTableColumns ([Table], [Column], [Group], ControlId, Caption, Description, DataType, Size, Sequence, DisplaySequence, Width, Key, Autonumber, Visible, Enabled, Locked, Mandatory, Required) VALUES ('Points', 'X', 1, 'c0000000-0000-0000-0000-000000000003', 'X', 'X', 'Double', 0, 3, 3, 100, 0, 0, 1, 1, 0, 0, 0);
 INSERT INTO sysCntrls (ControlId, DBFormat, Control, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000004', 'CalraVan', 'Y', 'Y', 'Y', 'm');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000004', 'DK', 'Y', 'Y', 'm');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000004', 'UK', 'Y', 'Y', 'm');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000004', 'US', 'Y', 'Y', 'm');
-INSERT INTO sysTableColumns ([Table], [Column], [Group], ControlId, Caption, Description, DataType, Size, Sequence, DisplaySequence, Width, Key, Autonumber, Visible, Enabled, Locked, Mandatory, Required) VALUES ('Points', 'Y', 'Points', 'c0000000-0000-0000-0000-000000000004', 'Y', 'Y', 'Double', 0, 4, 4, 100, 0, 0, 1, 1, 0, 0, 0);
+INSERT INTO sysTableColumns ([Table], [Column], [Group], ControlId, Caption, Description, DataType, Size, Sequence, DisplaySequence, Width, Key, Autonumber, Visible, Enabled, Locked, Mandatory, Required) VALUES ('Points', 'Y', 1, 'c0000000-0000-0000-0000-000000000004', 'Y', 'Y', 'Double', 0, 4, 4, 100, 0, 0, 1, 1, 0, 0, 0);
 INSERT INTO sysCntrls (ControlId, DBFormat, Control, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000005', 'CalraVan', 'Z', 'Z', 'Z', 'm');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000005', 'DK', 'Z', 'Z', 'm');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000005', 'UK', 'Z', 'Z', 'm');
 INSERT INTO sysCntrlDescriptions (ControlId, Setup, Caption, Description, Unit) VALUES ('c0000000-0000-0000-0000-000000000005', 'US', 'Z', 'Z', 'm');
-INSERT INTO sysTableColumns ([Table], [Column], [Group], ControlId, Caption, Description, DataType, Size, Sequence, DisplaySequence, Width, Key, Autonumber, Visible, Enabled, Locked, Mandatory, Required) VALUES ('Points', 'Z', 'Points', 'c0000000-0000-0000-0000-000000000005', 'Z', 'Z', 'Double', 0, 5, 5, 100, 0, 0, 1, 1, 0, 0, 0);
+INSERT INTO sysTableColumns ([Table], [Column], [Group], ControlId, Caption, Description, DataType, Size, Sequence, DisplaySequence, Width, Key, Autonumber, Visible, Enabled, Locked, Mandatory, Required) VALUES ('Points', 'Z', 1, 'c0000000-0000-0000-0000-000000000005', 'Z', 'Z', 'Double', 0, 5, 5, 100, 0, 0, 1, 1, 0, 0, 0);
 INSERT INTO Forms (FormId, DBFormat, FormName, FormNo, FormTitle, FormDescription, FormType, [Table], DBTable, Description, Title, SQLSelect, SQLUpdate, ReadOnly, Expand) VALUES ('f0000000-0000-0000-0000-000000000001', 'CalraVan', 'Points', 1, 'Points', 'Points', 0, 'Points', 'Points', 'Points', 'Points', 'SELECT * FROM Points ORDER BY Point', 'SELECT TOP 1 * FROM Points', 0, 1);
 INSERT INTO Pages (PageId, DBFormat, PageNo, PageName, PageTitle, PageDescription, Name, Title, Description, Sequence, FormRelationId, SplitView, SplitDistance) VALUES ('a0000000-0000-0000-0000-000000000001', 'CalraVan', 1, 'Points', 'Points', 'Points', 'Points', 'Points', 'Points', 1, 'b0000000-0000-0000-0000-000000000001', 0, 200);
 INSERT INTO PageDescriptions (PageId, Setup, PageName, PageTitle, Description) VALUES ('a0000000-0000-0000-0000-000000000001', 'DK', 'Boringer', 'Boringer', 'Boringer'), ('a0000000-0000-0000-0000-000000000001', 'UK', 'Points', 'Points', 'Points'), ('a0000000-0000-0000-0000-000000000001', 'US', 'Points', 'Points', 'Points');

@@ -213,8 +213,10 @@ Partial Public Class FormData
     End Sub
 
     Public Sub SetActiveWindow()
-        If Not IsNothing(FormPage) AndAlso TypeOf Parent Is DockWindow Then FormPage.SetActiveWindow(CType(Parent, DockWindow))
+        ' The page's SetActiveWindow calls this after taking the window, so this only takes the form
+        ' (calling back into the page would recurse without end).
         cFormData = Me
+        SetActiveCacheDate()
     End Sub
 
 #End Region

@@ -37,7 +37,8 @@ Partial Public Class FormMain
             If TypeOf Item Is Control Then CType(Item, Control).Name = Through.PropertyName
             If TypeOf Item Is RadElement Then
                 CType(Item, RadElement).Name = Through.PropertyName
-                CType(Item, RadElement).Text = Caption(Through.PropertyName)
+                ' Lists and text boxes hold what the user types or picks, no caption.
+                If Not TypeOf Item Is RadDropDownListElement AndAlso Not TypeOf Item Is RadTextBoxElement Then CType(Item, RadElement).Text = Caption(Through.PropertyName)
             End If
             If TypeOf Item Is ToolStripItem Then
                 CType(Item, ToolStripItem).Name = Through.PropertyName

@@ -288,7 +288,17 @@ namespace Telerik.WinControls.UI
         public StripViewItemFitMode ItemFitMode { get; set; }
         public bool ShowItemCloseButton { get; set; }
     }
-    public class RadPageViewStripElement : RadPageViewElement { }
+    /// <summary>The strip's element tree as the program indexes it: Children(0) the item container (its
+    /// Children(0) the item layout, Children(1) the buttons panel), Children(1) the content area.</summary>
+    public class RadPageViewStripElement : RadPageViewElement
+    {
+        public RadPageViewStripElement()
+        {
+            var itemContainer = new RadElement();
+            itemContainer.Children.AddRange(new RadElement(), new RadElement());
+            Children.AddRange(itemContainer, ContentArea);
+        }
+    }
     [Flags] public enum StripViewButtons { None = 0, Scroll = 1, ItemList = 2, Close = 4, Auto = 8, All = 15, LeftScroll = 16, RightScroll = 32, VS = 64 }
     public enum StripViewAlignment { Top, Bottom, Left, Right }
     public enum StripViewItemAlignment { Near, Center, Far }

@@ -428,6 +428,8 @@ namespace Telerik.WinControls.UI
     /// <summary>Stands in for Telerik's RadForm: a Form that keeps the theme's name and runs the items' shortcuts.</summary>
     public class RadForm : Form, System.ComponentModel.ISupportInitialize
     {
+        // Telerik's forms take a transparent BackColor (the designers set one).
+        public RadForm() { SetStyle(ControlStyles.SupportsTransparentBackColor, true); }
         void System.ComponentModel.ISupportInitialize.BeginInit() { }
         void System.ComponentModel.ISupportInitialize.EndInit() { }
         public string ThemeName { get; set; }

@@ -314,7 +314,8 @@ namespace Telerik.WinControls.UI
         protected override void OnNodeMouseClick(TreeNodeMouseClickEventArgs e)
         {
             base.OnNodeMouseClick(e);
-            if (e.Button == MouseButtons.Right) base.SelectedNode = e.Node;
+            // The click on a node (not on its expander) selects it before NodeMouseClick, as the handlers read SelectedNode.
+            if (e.Button == MouseButtons.Right || e.Node.Bounds.Contains(e.Location)) base.SelectedNode = e.Node;
             NodeMouseClick?.Invoke(this, new RadTreeViewEventArgs(e.Node as RadTreeNode));
             if (e.Button == MouseButtons.Right && e.Node is RadTreeNode n && n.ContextMenu != null) n.ContextMenu.Show(this, e.Location);
         }
