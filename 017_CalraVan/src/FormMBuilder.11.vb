@@ -43,10 +43,9 @@ Partial Public Class FormMBuilder
 
     ''' <summary>
     ''' Shows the first selected entity's layer in the layer tree, so Info and the property grid
-    ''' follow the selection in the model. Joined to the viewport's SelectionChanged event where
-    ''' the viewport has one.
+    ''' follow the selection in the model.
     ''' </summary>
-    Private Sub ViewportLayout1_SelectionChanged(sender As Object, e As EventArgs)
+    Private Sub ViewportLayout1_SelectionChanged(sender As Object, e As EventArgs) Handles ViewportLayout1.SelectionChanged
         Try
             For Each Entity As Entity In ViewportLayout1.Entities
                 If Entity.Selected Then

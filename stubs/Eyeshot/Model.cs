@@ -278,6 +278,28 @@ namespace devDept.Eyeshot
         public OriginSymbol OriginSymbol => ActiveViewport.OriginSymbol;
         public ViewCubeIcon ViewCubeIcon => ActiveViewport.ViewCubeIcon;
         public EntityList Entities = new EntityList();
+
+        /// <summary>Raised when a click selects an entity (the one whose drawn box holds the click) or clears the selection.</summary>
+        public event EventHandler SelectionChanged;
+
+        protected override void OnMouseClick(MouseEventArgs e)
+        {
+            base.OnMouseClick(e);
+            if (e.Button != MouseButtons.Left) return;
+            Entities.ClearSelection();
+            foreach (var entity in Entities)
+            {
+                if (entity.BoxMin == null) continue;
+                Point3D a = WorldToScreen(entity.BoxMin), b = WorldToScreen(entity.BoxMax);
+                if (e.X >= Math.Min(a.X, b.X) - 3 && e.X <= Math.Max(a.X, b.X) + 3 && e.Y >= Math.Min(a.Y, b.Y) - 3 && e.Y <= Math.Max(a.Y, b.Y) + 3)
+                {
+                    entity.Selected = true;
+                    break;
+                }
+            }
+            SelectionChanged?.Invoke(this, EventArgs.Empty);
+            Invalidate();
+        }
         public LayerKeyedCollection Layers = new LayerKeyedCollection();
         public BlockKeyedCollection Blocks = new BlockKeyedCollection();
         public MaterialKeyedCollection Materials = new MaterialKeyedCollection();
