@@ -1,4 +1,4 @@
-Option Compare Text
+﻿Option Compare Text
 
 Imports MetaDataUtilities2
 Imports Utilities.Strings
@@ -16,7 +16,7 @@ Partial Public Class FormData
 
     ''' <summary>
     ''' Binds DTab to the grid through BindingSource, with one column for each meta column that is
-    ''' not skipped (AddColumns), then styles the cells. Read-only forms allow no edits.
+    ''' not skipped, in the order ReOrder gives (AddColumns), then styles the cells. Read-only forms allow no edits.
     ''' </summary>
     Public Sub LoadGrid()
         Try
@@ -26,6 +26,7 @@ Partial Public Class FormData
             If IsNothing(metaDBTable) Then
                 RadGrid.AutoGenerateColumns = True
             Else
+                metaDBTable.ReOrder(DTab)
                 AddColumns()
             End If
             RadGrid.DataSource = BindingSource
@@ -193,11 +194,29 @@ Partial Public Class FormData
     End Sub
 
     ''' <summary>
-    ''' The column window lists the table's column groups (one row per metaDBTableGroup).
+    ''' The column window lists the table's column groups (one row per metaDBTableGroup), and
+    ''' beneath each group the cells that RadGridMeta_RowSourceNeeded fills for its columns.
     ''' </summary>
     Public Sub LoadMetaGrid()
         Try
             If IsNothing(metaDBTable) Then Exit Sub
+            If RadGridMeta.Columns.Count = 0 Then
+                RadGridMeta.Columns.Add(New GridViewCheckBoxColumn("GroupVisible"))
+                RadGridMeta.Columns.Add(New GridViewDecimalColumn("Group"))
+                RadGridMeta.Columns.Add(New GridViewTextBoxColumn("Description"))
+                Dim Template As New GridViewTemplate
+                For Each Name As String In Split("Group,Sequence,Column,Caption,Unit,Visible,Key,Mandatory,Required,Autonumber,Internal,Enabled,Locked,Combo,RowSource,SQLManagerRowSource,Check,CheckSource,SQLManagerCheckSource,Fill,Skip,DefaultValue,Format,DataType,Size,ColumnType,PTable", ",")
+                    If InStr("Visible-Key-Mandatory-Required-Autonumber-Internal-Enabled-Locked-Combo-Check-Skip-Fill", Name, CompareMethod.Binary) > 0 Then
+                        Template.Columns.Add(New GridViewCheckBoxColumn(Name))
+                    ElseIf Name.StartsWith("SQLManager") Then
+                        Template.Columns.Add(New GridViewCommandColumn(Name))
+                    Else
+                        Template.Columns.Add(New GridViewTextBoxColumn(Name))
+                    End If
+                Next
+                Template.HierarchyDataProvider = New GridViewEventRowSourceProvider(Template)
+                RadGridMeta.MasterTemplate.Templates.Add(Template)
+            End If
             RadGridMeta.DataSource = metaDBTable.MetaDBTableGroups
         Catch ex As Exception
             MsgBox(ex.ToString)

@@ -28,7 +28,13 @@ Public Class StartTests
                 Assert.Contains(DBList.AllNodes, Function(N) N.Text = "CalraVanDemo")
                 Dim Formats As DataTable = CType(CType(GetMember(F, "DBFormatList"), RadDropDownListElement).DataSource, DataTable)
                 Assert.Equal({"CalraVan"}, Formats.Rows.Cast(Of DataRow).Select(Function(R) CStr(R("DBFormat"))))
-                Assert.Empty(MessageBoxes.Shown)
+                ' No key is made: the licence check refuses and shows the licence window, and nothing else.
+                Dim Waited As Integer = 0
+                Do While MessageBoxes.Shown.Count = 0 And Waited < 3000
+                    Threading.Thread.Sleep(100)
+                    Waited += 100
+                Loop
+                Assert.Equal({"Licens"}, MessageBoxes.Shown)
             End Using
         Finally
             Environment.SetEnvironmentVariable("XDG_DATA_HOME", OldHome)

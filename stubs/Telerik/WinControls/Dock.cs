@@ -121,6 +121,7 @@ namespace Telerik.WinControls.UI.Docking
             }
         }
         internal void SetState(DockState s) => state = s;
+        internal bool Closing;
         internal RadDock FindDock() { for (Control c = Parent; c != null; c = c.Parent) if (c is RadDock d) return d; return null; }
         public override string Text { get => base.Text; set { base.Text = value; if (Parent is TabPage p) p.Text = value; if (FloatingForm != null) FloatingForm.Text = value; } }
         public virtual void Close()
@@ -579,6 +580,8 @@ namespace Telerik.WinControls.UI.Docking
         /// <summary>Closes the window as its CloseAction says (hide it or close and dispose it and its form).</summary>
         public void CloseWindow(DockWindow window)
         {
+            // The hosted form's FormClosed closes its window again: once is enough.
+            if (window.Closing) return;
             var c = new DockWindowCancelEventArgs(window);
             DockWindowClosing?.Invoke(this, c);
             if (c.Cancel) return;
@@ -590,6 +593,7 @@ namespace Telerik.WinControls.UI.Docking
                 if (fc.Cancel) return;
             }
             bool wasActive = active == window;
+            window.Closing = true;
             Detach(window);
             if (window.CloseAction == DockWindowCloseAction.Hide) { window.SetState(DockState.Hidden); hidden.Add(window); }
             DockWindowClosed?.Invoke(this, new DockWindowEventArgs(window));
@@ -601,6 +605,7 @@ namespace Telerik.WinControls.UI.Docking
                     typeof(Form).GetMethod("OnFormClosed", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(form, new object[] { new FormClosedEventArgs(CloseReason.UserClosing) });
                 window.Dispose();
             }
+            window.Closing = false;
             if (wasActive) { active = null; var next = AllWindows().FirstOrDefault(); if (next != null) ActivateWindow(next); }
             PerformLayout();
         }
