@@ -38,6 +38,10 @@ Friend Module Internals
         GetType(CalraVan.FormData).Assembly.GetType("CalraVan.GlobalSettings").GetField(Name, Any).SetValue(Nothing, Value)
     End Sub
 
+    Friend Function GetGlobal(Name As String) As Object
+        Return GetType(CalraVan.FormData).Assembly.GetType("CalraVan.GlobalSettings").GetField(Name, Any).GetValue(Nothing)
+    End Function
+
     ''' <summary>Raises a control's event the way the control does (OnClick, OnSelectionChanged …).</summary>
     Friend Sub Raise(Control As Object, OnMethod As String, Args As EventArgs)
         Dim T As Type = Control.GetType

@@ -5,7 +5,8 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' The parts report their errors in message boxes. A test would wait for ever on one, so this
-''' notes each one shown (its text) and closes it; a test then asserts that none was shown.
+''' notes each one shown (its text) and closes it; a test then asserts that none was shown. Windows
+''' that don't wait for an answer (not modal) stay open.
 ''' </summary>
 Public Module MessageBoxes
 
@@ -22,7 +23,7 @@ Public Module MessageBoxes
             Sub()
                 Do
                     Threading.Thread.Sleep(200)
-                    For Each form As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    For Each form As Form In Application.OpenForms.Cast(Of Form)().Where(Function(F) F.Modal).ToList()
                         SyncLock Shown
                             ' Mono's message box draws its text itself and keeps it in a field.
                             Dim text = form.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)

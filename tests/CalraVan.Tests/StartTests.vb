@@ -1,3 +1,4 @@
+Imports System.Windows.Forms
 Imports Telerik.WinControls.UI
 Imports Xunit
 Imports CalraVan
@@ -11,35 +12,54 @@ Public Class StartTests
 
     <Fact>
     Public Sub Main_ReloadLoadsDatabaseListAndFormats()
+        Using F As FormMain = Start()
+            F.Reload()
+            Dim DBList As RadTreeView = CType(GetMember(F, "DBList"), RadTreeView)
+            Assert.Contains(DBList.AllNodes, Function(N) N.Text = "CalraVanDemo")
+            Dim Formats As DataTable = CType(CType(GetMember(F, "DBFormatList"), RadDropDownListElement).DataSource, DataTable)
+            Assert.Equal({"CalraVan"}, Formats.Rows.Cast(Of DataRow).Select(Function(R) CStr(R("DBFormat"))))
+            Assert.Empty(MessageBoxes.Shown)
+            ' No key is made: the licence check refuses and shows the licence window.
+            Assert.Contains(Application.OpenForms.Cast(Of Form), Function(L) TypeOf L Is FormLicense)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Main_ClickOnTheDemoDatabaseOpensItsPointsForm()
+        Using F As FormMain = Start()
+            F.Show()
+            Dim DBList As RadTreeView = CType(GetMember(F, "DBList"), RadTreeView)
+            Dim Node As RadTreeNode = DBList.AllNodes.First(Function(N) N.Text = "CalraVanDemo")
+            Node.EnsureVisible()
+            Raise(DBList, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(Node, MouseButtons.Left, 1, Node.Bounds.X + 2, Node.Bounds.Y + 2))
+            Dim Waited As Integer = 0
+            Do While GetGlobal("cFormData") Is Nothing And Waited < 20000
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+                Waited += 50
+            Loop
+            Dim Grid As RadGridView = CType(GetMember(GetGlobal("cFormData"), "RadGrid"), RadGridView)
+            Assert.Equal({"B1", "B2"}, Grid.Rows.Select(Function(R) CStr(R.Cells("Point").Value)))
+            ' Load shows each of the test host's own command-line arguments (LoadCommands).
+            Assert.Empty(MessageBoxes.Shown.Where(Function(T) Not T.StartsWith("LoadCommands: ")))
+        End Using
+    End Sub
+
+    ''' <summary>The main window on a copy of the settings file that points at the DBServer stand-in.</summary>
+    Private Function Start() As FormMain
         MessageBoxes.Watch()
+        SetGlobal("cFormData", Nothing)
         Dim Url As String = Environment.GetEnvironmentVariable("DBSERVER_URL")
         If String.IsNullOrEmpty(Url) Then Url = "http://127.0.0.1:5080/DBServer.asmx"
         Dim Home As String = IO.Path.Combine(IO.Path.GetTempPath, "CalraVanStart" & Guid.NewGuid.ToString("N"))
         IO.Directory.CreateDirectory(IO.Path.Combine(Home, "CalraVan"))
         Dim Settings As String = IO.File.ReadAllText(IO.Path.Combine(Root, "db", "CalraVanSettings.xml"))
         IO.File.WriteAllText(IO.Path.Combine(Home, "CalraVan", "CalraVanSettings.xml"), Settings.Replace("http://127.0.0.1:5080/DBServer.asmx", Url))
-        ' Mono's per-user data folder (LocalApplicationData) follows XDG_DATA_HOME.
-        Dim OldHome As String = Environment.GetEnvironmentVariable("XDG_DATA_HOME")
+        ' Mono's per-user data folder (LocalApplicationData) follows XDG_DATA_HOME; it is read when
+        ' the settings load, so it stays set.
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Home)
-        Try
-            Using F As New FormMain
-                F.Reload()
-                Dim DBList As RadTreeView = CType(GetMember(F, "DBList"), RadTreeView)
-                Assert.Contains(DBList.AllNodes, Function(N) N.Text = "CalraVanDemo")
-                Dim Formats As DataTable = CType(CType(GetMember(F, "DBFormatList"), RadDropDownListElement).DataSource, DataTable)
-                Assert.Equal({"CalraVan"}, Formats.Rows.Cast(Of DataRow).Select(Function(R) CStr(R("DBFormat"))))
-                ' No key is made: the licence check refuses and shows the licence window, and nothing else.
-                Dim Waited As Integer = 0
-                Do While MessageBoxes.Shown.Count = 0 And Waited < 3000
-                    Threading.Thread.Sleep(100)
-                    Waited += 100
-                Loop
-                Assert.Equal({"Licens"}, MessageBoxes.Shown)
-            End Using
-        Finally
-            Environment.SetEnvironmentVariable("XDG_DATA_HOME", OldHome)
-        End Try
-    End Sub
+        Return New FormMain
+    End Function
 
     ''' <summary>The checkout's root, above tests/.</summary>
     Private ReadOnly Property Root As String
