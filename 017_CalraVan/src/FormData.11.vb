@@ -146,7 +146,7 @@ Partial Public Class FormData
     End Sub
 
     ''' <summary>
-    ''' Takes the current row as DataRow and the selected rows as DataRows, shows the current row in
+    ''' Takes the current row as DataRow (its keys as KeyValues) and the selected rows as DataRows, shows the current row in
     ''' the detail window and, with bCoordinate, has the page load the child forms for them.
     ''' </summary>
     Public Sub SelectionChanged(Optional ByVal bCoordinate As Boolean = True)
@@ -158,6 +158,11 @@ Partial Public Class FormData
             If Not IsNothing(RadGrid.CurrentRow) AndAlso TypeOf RadGrid.CurrentRow.DataBoundItem Is DataRowView Then
                 DataRow = CType(RadGrid.CurrentRow.DataBoundItem, DataRowView).Row
                 If DataRows.Count = 0 Then DataRows.Add(DataRow)
+                If Not IsNothing(KeyNames) AndAlso Not IsNothing(KeyValues) Then
+                    For i As Integer = 0 To Math.Min(KeyNames.Count, KeyValues.Length) - 1
+                        If DataRow.Table.Columns.Contains(KeyNames(i)) Then KeyValues(i) = DataRow(KeyNames(i))
+                    Next
+                End If
                 DetailWindow.Enabled = True
                 SetPropertyGridValues(DataRow)
             Else
@@ -469,18 +474,10 @@ Partial Public Class FormData
     ''' </summary>
     Public Sub Filter(ByVal FilterText As String)
         Try
+            ' The rows are filtered through RadGrid_CustomFiltering, which reads FilterText.
             Me.FilterText = FilterText
-            If IsNothing(BindingSource) Then Exit Sub
-            If FilterText = "" Then
-                BindingSource.RemoveFilter()
-                Exit Sub
-            End If
-            Dim Text As String = Replace(Replace(Replace(FilterText, "'", "''"), "*", ""), "%", "")
-            Dim Parts As New List(Of String)
-            For Each Col As DataColumn In DTab.Columns
-                Parts.Add("Convert([" & Col.ColumnName & "], 'System.String') LIKE '%" & Text & "%'")
-            Next
-            BindingSource.Filter = Join(Parts.ToArray, " OR ")
+            RadGrid.EnableCustomFiltering = (FilterText <> "")
+            RadGrid.MasterTemplate.Refresh()
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try

@@ -16,7 +16,8 @@ Partial Public Class FormMain
     ''' Builds the main window. Every control and ribbon element that the FormMain pieces declare is
     ''' made first, through its WithEvents property, so the Handles clauses join. The ribbon is laid
     ''' out from the names: a group goes to the tab whose name it starts with (Utilities takes the
-    ''' rest), and a button, list or check box to the group whose name it shares most with. The
+    ''' rest), and a button, list or check box to the group whose name it shares most with (else to
+    ''' the group declared before it). The
     ''' database lists sit in tool windows on the left of DockMain, the pages fill the rest, and the
     ''' status labels and progress bar are in the status strip.
     ''' </summary>
@@ -78,6 +79,9 @@ Partial Public Class FormMain
                 Next
                 If Score > BestScore Then Best = G : BestScore = Score
             Next
+            ' One that shares no name with a group goes to the group declared just before it (the
+            ' designer's unnamed spares, RadButtonElement21 …, stay out).
+            If IsNothing(Best) AndAlso Not E.Name.StartsWith("Rad") Then Best = Made.Take(Made.IndexOf(E)).OfType(Of RadRibbonBarGroup).LastOrDefault
             If Not IsNothing(Best) Then Best.Items.Add(E)
         Next
         For Each T In Tabs

@@ -1,5 +1,8 @@
 ' Contract pieces of the JupiterWrite service that the generated client beside this file calls and that
 ' its Reference files do not hold; written from the client's calls in svcutil's style.
+' The messages and types that the Test contract shares with this one to the letter stand once, in
+' JupiterWriteTest12/JupiterWrite.vb (the project imports that namespace); those left here use this
+' namespace's own elementError, watlevel and other Reference types, or differ (the contract).
 Namespace JupiterWrite12
 
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
@@ -382,162 +385,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="getDRWFirmInMunicipalityByContactTypePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class getDRWFirmInMunicipalityByContactTypePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public municipalityno2007 As Integer
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public contactTypeId As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal municipalityno2007 As Integer, ByVal contactTypeId As Integer)
-            MyBase.New
-            Me.municipalityno2007 = municipalityno2007
-            Me.contactTypeId = contactTypeId
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="userPriviledges", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class userPriviledgesRequest
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="userPriviledgesResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class userPriviledgesResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public [return] As userPriviledgesRet
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal [return] As userPriviledgesRet)
-            MyBase.New
-            Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertAdministratorPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertAdministratorPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public admin As administrator
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal admin As administrator)
-            MyBase.New
-            Me.admin = admin
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="getSingleDRWFirmPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class getSingleDRWFirmPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public firmId As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal firmId As Integer)
-            MyBase.New
-            Me.firmId = firmId
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="getSingleDRWFirmPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class getSingleDRWFirmPwResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public [return] As drwFirm
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal [return] As drwFirm)
-            MyBase.New
-            Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="getDRWFirmInMunicipalityPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class getDRWFirmInMunicipalityPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public municipalityno2007 As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal municipalityno2007 As Integer)
-            MyBase.New
-            Me.municipalityno2007 = municipalityno2007
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertDRWPlantPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertDRWPlantPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public plant As drwPlant
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal plant As drwPlant)
-            MyBase.New
-            Me.plant = plant
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="insertDRWPlantPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class insertDRWPlantPwResponse1
         
@@ -552,86 +399,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As newPlantIdRet)
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertDRWPlantCompanyTypePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertDRWPlantCompanyTypePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public plantCompanyType As drwPlantCompanyType
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal plantCompanyType As drwPlantCompanyType)
-            MyBase.New
-            Me.plantCompanyType = plantCompanyType
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertDRWChemSamplePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertDRWChemSamplePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public sample As drwChemSample
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal sample As drwChemSample)
-            MyBase.New
-            Me.sample = sample
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertDRWChemSamplePwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertDRWChemSamplePwResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public [return] As newDrwChemSampleRet
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal [return] As newDrwChemSampleRet)
-            MyBase.New
-            Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertDRWChemAnalysisPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertDRWChemAnalysisPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public analysis As drwChemAnalysis
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal analysis As drwChemAnalysis)
-            MyBase.New
-            Me.analysis = analysis
         End Sub
     End Class
     
@@ -678,26 +445,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertWatLevMpPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertWatLevMpPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public watLevMp As watlevMp
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal watLevMp As watlevMp)
-            MyBase.New
-            Me.watLevMp = watLevMp
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="insertWatLevMpPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class insertWatLevMpPwResponse
         
@@ -712,26 +459,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertBoreCatchCondPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertBoreCatchCondPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public boreCatchCond As boreCatchCond
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal boreCatchCond As boreCatchCond)
-            MyBase.New
-            Me.boreCatchCond = boreCatchCond
         End Sub
     End Class
     
@@ -758,66 +485,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertCatchPermPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertCatchPermPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public catchPerm As catchPerm
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal catchPerm As catchPerm)
-            MyBase.New
-            Me.catchPerm = catchPerm
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertCatchPermPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertCatchPermPwResponse1
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public [return] As newCatchPermRet
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal [return] As newCatchPermRet)
-            MyBase.New
-            Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertDRWFirmPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertDRWFirmPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public drwFirm As drwFirm
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal drwFirm As drwFirm)
-            MyBase.New
-            Me.drwFirm = drwFirm
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="insertDRWFirmPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class insertDRWFirmPwResponse1
         
@@ -832,26 +499,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As newDrwFirmRet)
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertDRWFirmRefPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertDRWFirmRefPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public drwFirmRef As drwFirmRef
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal drwFirmRef As drwFirmRef)
-            MyBase.New
-            Me.drwFirmRef = drwFirmRef
         End Sub
     End Class
     
@@ -918,26 +565,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertDRWPlantIntakePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertDRWPlantIntakePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public drwPlantIntake As drwPlantIntake
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal drwPlantIntake As drwPlantIntake)
-            MyBase.New
-            Me.drwPlantIntake = drwPlantIntake
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="insertDRWPlantIntakePwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class insertDRWPlantIntakePwResponse1
         
@@ -958,26 +585,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertDRWSampleRemarkPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertDRWSampleRemarkPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public drwSampleRemark As drwSampleRemark
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal drwSampleRemark As drwSampleRemark)
-            MyBase.New
-            Me.drwSampleRemark = drwSampleRemark
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="insertDRWSampleRemarkPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class insertDRWSampleRemarkPwResponse
         
@@ -992,26 +599,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertFieldWatCondPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertFieldWatCondPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public fieldWatCond As fieldWatCond
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal fieldWatCond As fieldWatCond)
-            MyBase.New
-            Me.fieldWatCond = fieldWatCond
         End Sub
     End Class
     
@@ -1118,26 +705,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertGRWChemSamplePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertGRWChemSamplePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public grwChemSample As grwChemSample
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal grwChemSample As grwChemSample)
-            MyBase.New
-            Me.grwChemSample = grwChemSample
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="insertGRWChemSamplePwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class insertGRWChemSamplePwResponse1
         
@@ -1152,26 +719,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As newGrwChemSampleRet)
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertGRWSampleRemarkPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertGRWSampleRemarkPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public grwSampleRemark As grwSampleRemark
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal grwSampleRemark As grwSampleRemark)
-            MyBase.New
-            Me.grwSampleRemark = grwSampleRemark
         End Sub
     End Class
     
@@ -1198,26 +745,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertIntakeCatchmentPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertIntakeCatchmentPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public intakeCatchment As intakeCatchment
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal intakeCatchment As intakeCatchment)
-            MyBase.New
-            Me.intakeCatchment = intakeCatchment
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="insertIntakeCatchmentPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class insertIntakeCatchmentPwResponse
         
@@ -1232,26 +759,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertMeasuringStationPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertMeasuringStationPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public measuringStation As measuringStation
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal measuringStation As measuringStation)
-            MyBase.New
-            Me.measuringStation = measuringStation
         End Sub
     End Class
     
@@ -1278,26 +785,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertSupplAnalysesParamPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertSupplAnalysesParamPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public supplantAnalyseParam As supplAnalyseParam
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal supplantAnalyseParam As supplAnalyseParam)
-            MyBase.New
-            Me.supplantAnalyseParam = supplantAnalyseParam
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="insertSupplAnalysesParamPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class insertSupplAnalysesParamPwResponse
         
@@ -1312,26 +799,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertTreatmentPlantPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertTreatmentPlantPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public treatmentPlant As treatmentPlant
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal treatmentPlant As treatmentPlant)
-            MyBase.New
-            Me.treatmentPlant = treatmentPlant
         End Sub
     End Class
     
@@ -1398,26 +865,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertWRRExportPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertWRRExportPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public wrrExport As wrrExport
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal wrrExport As wrrExport)
-            MyBase.New
-            Me.wrrExport = wrrExport
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="insertWRRExportPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class insertWRRExportPwResponse
         
@@ -1472,26 +919,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertWRRSupplyPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertWRRSupplyPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public wrrSupply As wrrSupply
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal wrrSupply As wrrSupply)
-            MyBase.New
-            Me.wrrSupply = wrrSupply
         End Sub
     End Class
     
@@ -1558,26 +985,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="insertWRRWatCourInfluPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class insertWRRWatCourInfluPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public wrrWatCourInflu As wrrWatCourInflu
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal wrrWatCourInflu As wrrWatCourInflu)
-            MyBase.New
-            Me.wrrWatCourInflu = wrrWatCourInflu
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="insertWRRWatCourInfluPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class insertWRRWatCourInfluPwResponse
         
@@ -1592,26 +999,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateAdministratorPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateAdministratorPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public administrator As administrator
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal administrator As administrator)
-            MyBase.New
-            Me.administrator = administrator
         End Sub
     End Class
     
@@ -1638,26 +1025,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateDRWPlantPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateDRWPlantPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public plant As drwPlant
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal plant As drwPlant)
-            MyBase.New
-            Me.plant = plant
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="updateDRWPlantPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class updateDRWPlantPwResponse
         
@@ -1672,26 +1039,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateDRWPlantCompanyTypePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateDRWPlantCompanyTypePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public plantCompanyType As drwPlantCompanyType
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal plantCompanyType As drwPlantCompanyType)
-            MyBase.New
-            Me.plantCompanyType = plantCompanyType
         End Sub
     End Class
     
@@ -1718,26 +1065,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateDRWChemSamplePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateDRWChemSamplePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public sample As drwChemSample
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal sample As drwChemSample)
-            MyBase.New
-            Me.sample = sample
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="updateDRWChemSamplePwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class updateDRWChemSamplePwResponse
         
@@ -1752,26 +1079,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateDRWChemAnalysisPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateDRWChemAnalysisPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public analysis As drwChemAnalysis
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal analysis As drwChemAnalysis)
-            MyBase.New
-            Me.analysis = analysis
         End Sub
     End Class
     
@@ -1838,26 +1145,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateWatLevMpPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateWatLevMpPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public watLevMp As watlevMp
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal watLevMp As watlevMp)
-            MyBase.New
-            Me.watLevMp = watLevMp
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="updateWatLevMpPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class updateWatLevMpPwResponse
         
@@ -1872,26 +1159,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateBoreCatchCondPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateBoreCatchCondPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public boreCatchCond As boreCatchCond
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal boreCatchCond As boreCatchCond)
-            MyBase.New
-            Me.boreCatchCond = boreCatchCond
         End Sub
     End Class
     
@@ -1918,26 +1185,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateCatchPermPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateCatchPermPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public catchPerm As catchPerm
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal catchPerm As catchPerm)
-            MyBase.New
-            Me.catchPerm = catchPerm
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="updateCatchPermPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class updateCatchPermPwResponse
         
@@ -1958,26 +1205,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateDRWFirmPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateDRWFirmPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public drwFirm As drwFirm
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal drwFirm As drwFirm)
-            MyBase.New
-            Me.drwFirm = drwFirm
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="updateDRWFirmPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class updateDRWFirmPwResponse
         
@@ -1992,26 +1219,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateDRWFirmRefPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateDRWFirmRefPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public drwFirmRef As drwFirmRef
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal drwFirmRef As drwFirmRef)
-            MyBase.New
-            Me.drwFirmRef = drwFirmRef
         End Sub
     End Class
     
@@ -2078,26 +1285,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateDRWPlantIntakePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateDRWPlantIntakePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public drwPlantIntake As drwPlantIntake
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal drwPlantIntake As drwPlantIntake)
-            MyBase.New
-            Me.drwPlantIntake = drwPlantIntake
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="updateDRWPlantIntakePwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class updateDRWPlantIntakePwResponse
         
@@ -2118,26 +1305,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateDRWSampleRemarkPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateDRWSampleRemarkPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public drwSampleRemark As drwSampleRemark
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal drwSampleRemark As drwSampleRemark)
-            MyBase.New
-            Me.drwSampleRemark = drwSampleRemark
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="updateDRWSampleRemarkPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class updateDRWSampleRemarkPwResponse
         
@@ -2152,26 +1319,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateFieldWatCondPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateFieldWatCondPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public fieldWatCond As fieldWatCond
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal fieldWatCond As fieldWatCond)
-            MyBase.New
-            Me.fieldWatCond = fieldWatCond
         End Sub
     End Class
     
@@ -2278,26 +1425,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateGRWChemSamplePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateGRWChemSamplePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public grwChemSample As grwChemSample
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal grwChemSample As grwChemSample)
-            MyBase.New
-            Me.grwChemSample = grwChemSample
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="updateGRWChemSamplePwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class updateGRWChemSamplePwResponse
         
@@ -2312,26 +1439,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateGRWSampleRemarkPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateGRWSampleRemarkPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public grwSampleRemark As grwSampleRemark
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal grwSampleRemark As grwSampleRemark)
-            MyBase.New
-            Me.grwSampleRemark = grwSampleRemark
         End Sub
     End Class
     
@@ -2358,26 +1465,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateIntakeCatchmentPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateIntakeCatchmentPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public intakeCatchment As intakeCatchment
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal intakeCatchment As intakeCatchment)
-            MyBase.New
-            Me.intakeCatchment = intakeCatchment
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="updateIntakeCatchmentPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class updateIntakeCatchmentPwResponse
         
@@ -2392,26 +1479,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateMeasuringStationPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateMeasuringStationPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public measuringStation As measuringStation
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal measuringStation As measuringStation)
-            MyBase.New
-            Me.measuringStation = measuringStation
         End Sub
     End Class
     
@@ -2438,26 +1505,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateSupplAnalysesParamPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateSupplAnalysesParamPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public supplantAnalyseParam As supplAnalyseParam
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal supplantAnalyseParam As supplAnalyseParam)
-            MyBase.New
-            Me.supplantAnalyseParam = supplantAnalyseParam
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="updateSupplAnalysesParamPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class updateSupplAnalysesParamPwResponse
         
@@ -2472,26 +1519,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateTreatmentPlantPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateTreatmentPlantPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public treatmentPlant As treatmentPlant
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal treatmentPlant As treatmentPlant)
-            MyBase.New
-            Me.treatmentPlant = treatmentPlant
         End Sub
     End Class
     
@@ -2558,26 +1585,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateWRRExportPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateWRRExportPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public wrrExport As wrrExport
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal wrrExport As wrrExport)
-            MyBase.New
-            Me.wrrExport = wrrExport
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="updateWRRExportPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class updateWRRExportPwResponse
         
@@ -2632,26 +1639,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateWRRSupplyPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateWRRSupplyPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public wrrSupply As wrrSupply
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal wrrSupply As wrrSupply)
-            MyBase.New
-            Me.wrrSupply = wrrSupply
         End Sub
     End Class
     
@@ -2718,26 +1705,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="updateWRRWatCourInfluPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class updateWRRWatCourInfluPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public wrrWatCourInflu As wrrWatCourInflu
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal wrrWatCourInflu As wrrWatCourInflu)
-            MyBase.New
-            Me.wrrWatCourInflu = wrrWatCourInflu
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="updateWRRWatCourInfluPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class updateWRRWatCourInfluPwResponse
         
@@ -2752,26 +1719,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteAdministratorPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteAdministratorPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public administratorid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal administratorid As Integer)
-            MyBase.New
-            Me.administratorid = administratorid
         End Sub
     End Class
     
@@ -2798,31 +1745,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteBoreCatchCondPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteBoreCatchCondPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public boreholeNo As String
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public permissionid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal boreholeNo As String, ByVal permissionid As Integer)
-            MyBase.New
-            Me.boreholeNo = boreholeNo
-            Me.permissionid = permissionid
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteBoreCatchCondPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteBoreCatchCondPwResponse
         
@@ -2837,26 +1759,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteCatchPermPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteCatchPermPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public permissionid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal permissionid As Integer)
-            MyBase.New
-            Me.permissionid = permissionid
         End Sub
     End Class
     
@@ -2883,36 +1785,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWChemAnalysisPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteDRWChemAnalysisPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public sampleid As Integer
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public compoundno As Integer
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=2),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public analysisno As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal sampleid As Integer, ByVal compoundno As Integer, ByVal analysisno As Integer)
-            MyBase.New
-            Me.sampleid = sampleid
-            Me.compoundno = compoundno
-            Me.analysisno = analysisno
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWChemAnalysisPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteDRWChemAnalysisPwResponse
         
@@ -2927,26 +1799,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWChemSamplePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteDRWChemSamplePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public sampleid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal sampleid As Integer)
-            MyBase.New
-            Me.sampleid = sampleid
         End Sub
     End Class
     
@@ -2973,26 +1825,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWFirmPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteDRWFirmPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public firmid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal firmid As Integer)
-            MyBase.New
-            Me.firmid = firmid
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWFirmPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteDRWFirmPwResponse
         
@@ -3007,36 +1839,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWFirmRefPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteDRWFirmRefPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public plantid As Integer
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public contacttypeid As Integer
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=2),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public firmid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal plantid As Integer, ByVal contacttypeid As Integer, ByVal firmid As Integer)
-            MyBase.New
-            Me.plantid = plantid
-            Me.contacttypeid = contacttypeid
-            Me.firmid = firmid
         End Sub
     End Class
     
@@ -3063,26 +1865,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWPlantPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteDRWPlantPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public plantid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal plantid As Integer)
-            MyBase.New
-            Me.plantid = plantid
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWPlantPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteDRWPlantPwResponse
         
@@ -3097,31 +1879,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWPlantCompanyTypePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteDRWPlantCompanyTypePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public plantid As Integer
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public companytype As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal plantid As Integer, ByVal companytype As String)
-            MyBase.New
-            Me.plantid = plantid
-            Me.companytype = companytype
         End Sub
     End Class
     
@@ -3148,26 +1905,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWPlantIntakePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteDRWPlantIntakePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public intakeplantid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal intakeplantid As Integer)
-            MyBase.New
-            Me.intakeplantid = intakeplantid
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWPlantIntakePwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteDRWPlantIntakePwResponse
         
@@ -3182,26 +1919,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWPlantLandRegPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteDRWPlantLandRegPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public landregid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal landregid As Integer)
-            MyBase.New
-            Me.landregid = landregid
         End Sub
     End Class
     
@@ -3228,31 +1945,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWSampleRemarkPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteDRWSampleRemarkPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public sampleid As Integer
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public remarkid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal sampleid As Integer, ByVal remarkid As Integer)
-            MyBase.New
-            Me.sampleid = sampleid
-            Me.remarkid = remarkid
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteDRWSampleRemarkPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteDRWSampleRemarkPwResponse
         
@@ -3267,31 +1959,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteFieldWatCondPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteFieldWatCondPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public boreholeNo As String
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public permissionid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal boreholeNo As String, ByVal permissionid As Integer)
-            MyBase.New
-            Me.boreholeNo = boreholeNo
-            Me.permissionid = permissionid
         End Sub
     End Class
     
@@ -3318,36 +1985,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteFieldWatSoilTypePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteFieldWatSoilTypePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public subsoiltype As String
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public boreholeNo As String
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=2),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public permissionid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal subsoiltype As String, ByVal boreholeNo As String, ByVal permissionid As Integer)
-            MyBase.New
-            Me.subsoiltype = subsoiltype
-            Me.boreholeNo = boreholeNo
-            Me.permissionid = permissionid
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteFieldWatSoilTypePwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteFieldWatSoilTypePwResponse
         
@@ -3362,36 +1999,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteGRWChemAnalysisPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteGRWChemAnalysisPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public sampleid As Integer
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public compoundno As Integer
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=2),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public analysisno As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal sampleid As Integer, ByVal compoundno As Integer, ByVal analysisno As Integer)
-            MyBase.New
-            Me.sampleid = sampleid
-            Me.compoundno = compoundno
-            Me.analysisno = analysisno
         End Sub
     End Class
     
@@ -3418,26 +2025,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteGRWChemSamplePw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteGRWChemSamplePwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public sampleid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal sampleid As Integer)
-            MyBase.New
-            Me.sampleid = sampleid
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteGRWChemSamplePwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteGRWChemSamplePwResponse
         
@@ -3452,31 +2039,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteGRWSampleRemarkPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteGRWSampleRemarkPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public sampleid As Integer
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public remarkid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal sampleid As Integer, ByVal remarkid As Integer)
-            MyBase.New
-            Me.sampleid = sampleid
-            Me.remarkid = remarkid
         End Sub
     End Class
     
@@ -3503,31 +2065,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteIntakeCatchmentPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteIntakeCatchmentPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public startdate As Date
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public intakeplantid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal startdate As Date, ByVal intakeplantid As Integer)
-            MyBase.New
-            Me.startdate = startdate
-            Me.intakeplantid = intakeplantid
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteIntakeCatchmentPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteIntakeCatchmentPwResponse
         
@@ -3542,26 +2079,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteMeasuringStationPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteMeasuringStationPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public measuringstationid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal measuringstationid As Integer)
-            MyBase.New
-            Me.measuringstationid = measuringstationid
         End Sub
     End Class
     
@@ -3588,36 +2105,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteSupplAnalyseParamPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteSupplAnalyseParamPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public boreholeNo As String
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public permissionid As Integer
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=2),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public parameter As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal boreholeNo As String, ByVal permissionid As Integer, ByVal parameter As Integer)
-            MyBase.New
-            Me.boreholeNo = boreholeNo
-            Me.permissionid = permissionid
-            Me.parameter = parameter
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteSupplAnalyseParamPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteSupplAnalyseParamPwResponse
         
@@ -3632,31 +2119,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteTreatmentPlantPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteTreatmentPlantPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public plantid As Integer
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public treatmentplantno As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal plantid As Integer, ByVal treatmentplantno As Integer)
-            MyBase.New
-            Me.plantid = plantid
-            Me.treatmentplantno = treatmentplantno
         End Sub
     End Class
     
@@ -3683,31 +2145,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteWatlevelPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteWatlevelPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public boreholeNo As String
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public watlevelNo As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal boreholeNo As String, ByVal watlevelNo As Integer)
-            MyBase.New
-            Me.boreholeNo = boreholeNo
-            Me.watlevelNo = watlevelNo
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteWatlevelPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteWatlevelPwResponse
         
@@ -3722,31 +2159,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteWatlevMpPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteWatlevMpPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public boreholeNo As String
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public watlevmpNo As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal boreholeNo As String, ByVal watlevmpNo As Integer)
-            MyBase.New
-            Me.boreholeNo = boreholeNo
-            Me.watlevmpNo = watlevmpNo
         End Sub
     End Class
     
@@ -3773,26 +2185,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteWRRCatchmentPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteWRRCatchmentPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public plantcatchmentid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal plantcatchmentid As Integer)
-            MyBase.New
-            Me.plantcatchmentid = plantcatchmentid
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteWRRCatchmentPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteWRRCatchmentPwResponse
         
@@ -3807,26 +2199,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteWRRExportPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteWRRExportPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public expid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal expid As Integer)
-            MyBase.New
-            Me.expid = expid
         End Sub
     End Class
     
@@ -3853,31 +2225,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteWRRFeeBillPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteWRRFeeBillPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public year As Date
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public plantid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal year As Date, ByVal plantid As Integer)
-            MyBase.New
-            Me.year = year
-            Me.plantid = plantid
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteWRRFeeBillPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteWRRFeeBillPwResponse
         
@@ -3892,36 +2239,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteWRRSupplyPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteWRRSupplyPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public plantid As Integer
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=1),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public startdate As Date
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=2),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public supplytype As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal plantid As Integer, ByVal startdate As Date, ByVal supplytype As Integer)
-            MyBase.New
-            Me.plantid = plantid
-            Me.startdate = startdate
-            Me.supplytype = supplytype
         End Sub
     End Class
     
@@ -3948,26 +2265,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteWRRWatCourDrainPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteWRRWatCourDrainPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public drainageareaid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal drainageareaid As Integer)
-            MyBase.New
-            Me.drainageareaid = drainageareaid
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteWRRWatCourDrainPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteWRRWatCourDrainPwResponse
         
@@ -3988,26 +2285,6 @@ Namespace JupiterWrite12
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="deleteWRRWatCourInfluPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class deleteWRRWatCourInfluPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified)>  _
-        Public watercourseinfluenceid As Integer
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal watercourseinfluenceid As Integer)
-            MyBase.New
-            Me.watercourseinfluenceid = watercourseinfluenceid
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
      System.ServiceModel.MessageContractAttribute(WrapperName:="deleteWRRWatCourInfluPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
     Partial Public Class deleteWRRWatCourInfluPwResponse
         
@@ -4022,57 +2299,6 @@ Namespace JupiterWrite12
         Public Sub New(ByVal [return] As elementError())
             MyBase.New
             Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="getDRWFirmPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class getDRWFirmPwRequest
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="getDRWFirmPwResponse", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class getDRWFirmPwResponse
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute("return", Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public [return] As drwFirm()
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal [return] As drwFirm())
-            MyBase.New
-            Me.[return] = [return]
-        End Sub
-    End Class
-    
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.ServiceModel.MessageContractAttribute(WrapperName:="selectPw", WrapperNamespace:="urn:oio:dk.geus.jupiter.jupiterWriteV120", IsWrapped:=true)>  _
-    Partial Public Class selectPwRequest
-        
-        <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120", Order:=0),  _
-         System.Xml.Serialization.XmlElementAttribute(Form:=System.Xml.Schema.XmlSchemaForm.Unqualified, IsNullable:=true)>  _
-        Public sql As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal sql As String)
-            MyBase.New
-            Me.sql = sql
         End Sub
     End Class
     
@@ -4101,150 +2327,6 @@ Namespace JupiterWrite12
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class administrator
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class boreCatchCond
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class catchPerm
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class drwChemAnalysis
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class drwChemSample
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class drwFirm
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class drwFirmRef
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class drwPlant
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class drwPlantCompanyType
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class drwPlantIntake
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class drwSampleRemark
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class fieldWatCond
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class grwChemSample
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class grwSampleRemark
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class intakeCatchment
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class measuringStation
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class newCatchPermRet
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class newDrwChemSampleRet
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
     Partial Public Class newGrwChemSampleRet
     End Class
     
@@ -4254,62 +2336,6 @@ Namespace JupiterWrite12
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
     Partial Public Class newPlantIdRet
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class supplAnalyseParam
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class treatmentPlant
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class userPriviledgesRet
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class watlevMp
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class wrrExport
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class wrrSupply
-    End Class
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.0"),  _
-     System.SerializableAttribute(),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code"),  _
-     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:oio:dk.geus.jupiter.jupiterWriteV120")>  _
-    Partial Public Class wrrWatCourInflu
     End Class
     
     <System.Xml.Serialization.XmlIncludeAttribute(GetType(drwPlantLandReg)),  _

@@ -539,7 +539,8 @@ namespace Telerik.WinControls.UI.Docking
             {
                 if (window.FloatingForm != f) return;
                 e.Cancel = true;
-                CloseWindow(window);
+                // Closed after the click on the form's own X is handled (the close disposes the form).
+                f.BeginInvoke(new Action(() => CloseWindow(window)));
             };
             window.SetState(DockState.Floating);
             FloatingWindowCreated?.Invoke(this, EventArgs.Empty);
