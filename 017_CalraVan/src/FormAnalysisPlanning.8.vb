@@ -63,6 +63,7 @@ Partial Public Class FormAnalysisPlanning
         Next
         YearList.DataSource = Years
         YearList.SelectedValue = Now.Year
+        PlannedSamples.DataSource = Enumerable.Range(0, 13).ToList
 
         Dim Groups As DataTable = New DBUtilities.dbTable(ConnectData, "SELECT * FROM AnalysisGroups ORDER BY GroupName", "AnalysisGroups", True, False, ErrMessage).DataTable
         For Each List As RadCheckedDropDownList In {PlannedGroups01, PlannedGroups02, PlannedGroups03, PlannedGroups04, PlannedGroups05, PlannedGroups06, PlannedGroups07, PlannedGroups08, PlannedGroups09, PlannedGroups10, PlannedGroups11, PlannedGroups12}

@@ -413,7 +413,7 @@ Partial Public Class FormSynchronize
     ''' JupiterXL only Point-type databases are kept. An unknown format gives an empty list, and an
     ''' error gives Nothing after a message box.
     ''' </summary>
-    Private Function DBList(DBFormatName As String) As List(Of DB)
+    Friend Shared Function DBList(DBFormatName As String) As List(Of DB)
         Try
             Dim DBs As New List(Of DB)
 

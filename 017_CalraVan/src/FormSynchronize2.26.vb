@@ -84,4 +84,9 @@ Partial Public Class FormSynchronize2
         End Try
     End Sub
 
+    ''' <summary>The active databases of a format for the two database lists, as FormSynchronize lists them.</summary>
+    Private Function DBList(DBFormatName As String) As List(Of MetaDataUtilities2.DB)
+        Return FormSynchronize.DBList(DBFormatName)
+    End Function
+
 End Class

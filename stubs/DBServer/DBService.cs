@@ -202,7 +202,8 @@ public class DBService : IDBService
                 type = first switch { long => typeof(int), double => typeof(double), byte[] => typeof(byte[]), _ => typeof(string) };
                 if (first is long l && (l > int.MaxValue || l < int.MinValue)) type = typeof(long);
             }
-            var name = r.GetName(i);
+            // SQLite names a column of a nested join that repeats a name "Name:1"; the program reads it as Name.
+            var name = Regex.Replace(r.GetName(i), @":\d+$", "");
             var unique = name;
             for (int k = 1; t.Columns.Contains(unique); k++) unique = name + k;
             var col = t.Columns.Add(unique, type);

@@ -3,6 +3,7 @@
 //   SELECT [DISTINCT] TOP n ...      -> SELECT [DISTINCT] ... LIMIT n   (outermost select)
 //   {guid} '{guid}' {guid {guid}}    -> 'guid' (lower case, as the stand-in stores Guid columns)
 //   #MM/dd/yyyy [HH:mm[:ss]]#         -> 'yyyy-MM-dd HH:mm:ss' (as the stand-in stores dates)
+//   BETWEEN 'yyyyMMdd' AND 'yyyyMMdd' -> BETWEEN 'yyyy-MM-dd 00:00:00' AND ... (SQL Server date strings)
 //   Tbl.Table, Tbl.Group ...          -> Tbl.[Table], Tbl.[Group] (keywords as qualified column names)
 //   Nz(), Now(), NEWID(), GETDATE()   -> functions registered on the connection
 using System.Globalization;
@@ -14,6 +15,7 @@ public static class SqlTranslator
     const string Hex = "[0-9a-fA-F]{8}-[0-9a-fA-F]{4}-[0-9a-fA-F]{4}-[0-9a-fA-F]{4}-[0-9a-fA-F]{12}";
     static readonly Regex GuidLiteral = new(@"\{guid\s*\{(" + Hex + @")\}\s*\}|'\{(" + Hex + @")\}'|\{(" + Hex + @")\}|'(" + Hex + ")'", RegexOptions.IgnoreCase);
     static readonly Regex DateLiteral = new(@"#(\d{1,2})/(\d{1,2})/(\d{4})(?:\s+(\d{1,2}):(\d{2})(?::(\d{2}))?)?#");
+    static readonly Regex BetweenDates = new(@"\bBETWEEN\s+'(\d{4})(\d{2})(\d{2})'\s+AND\s+'(\d{4})(\d{2})(\d{2})'", RegexOptions.IgnoreCase);
     static readonly Regex Top = new(@"^(\s*select\s+(?:distinct\s+)?)top\s+(\d+)\s+", RegexOptions.IgnoreCase);
 
     static readonly Regex QualifiedKeyword = new(@"(?<=[A-Za-z_\]]\.)(Table|Group|Order|Index|Default|Check|Key|Values|Unique|References|Primary|Constraint|Transaction)\b", RegexOptions.IgnoreCase);
@@ -33,6 +35,7 @@ public static class SqlTranslator
                 m.Groups[4].Success ? int.Parse(m.Groups[4].Value) : 0, m.Groups[5].Success ? int.Parse(m.Groups[5].Value) : 0, m.Groups[6].Success ? int.Parse(m.Groups[6].Value) : 0);
             return "'" + d.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture) + "'";
         });
+        sql = BetweenDates.Replace(sql, "BETWEEN '$1-$2-$3 00:00:00' AND '$4-$5-$6 00:00:00'");
         var top = Top.Match(sql);
         if (top.Success)
             sql = top.Groups[1].Value + sql.Substring(top.Length).TrimEnd().TrimEnd(';') + " LIMIT " + top.Groups[2].Value;
