@@ -208,6 +208,7 @@ Partial Public Class FormAnalysisPlanning
             If Not AnalysisPlanning.AnalysisPlanningGroups.Exists(Function(G) G.GroupId.Equals(Item.Value)) Then
                 Dim Group As New AnalysisPlanningGroup(AnalysisPlanning)
                 Group.GroupId = CType(Item.Value, Guid)
+                Group.GroupName = Item.Text
                 Group.Sequence = AnalysisPlanning.AnalysisPlanningGroups.Count + 1
                 Group.UpdateRow()
                 AnalysisPlanning.AnalysisPlanningGroups.Add(Group)
@@ -382,7 +383,9 @@ Partial Public Class FormAnalysisPlanning
             If IsNothing(Project) Then Exit Sub
             If MsgBox("Importer punkter og indtag fra projekt?", MsgBoxStyle.YesNo, "Importer") = vbNo Then Exit Sub
             Cursor = Cursors.WaitCursor
-            For Each ItemPoint As PointUtilities.Point In Project.Points
+            Dim ProjectDataSet As New PointUtilities.PointDataSet With {.ConnectData = ConnectData, .MetaDB = DB.DBFormat.MetaDB}
+            ProjectDataSet.LoadDataByProjectId5(ProjectId)
+            For Each ItemPoint As PointUtilities.Point In New PointUtilities.ProjectList(ProjectDataSet).Projects(0).Points
                 If ItemPoint.Active Then AddPlanningYears(ItemPoint)
             Next
             Project.Save()
