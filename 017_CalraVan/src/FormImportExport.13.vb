@@ -32,8 +32,9 @@ Partial Public Class FormImportExport
             Dim DefinitionNode As New RadTreeNode(ImportDefinition.Description)
             DefinitionNode.Value = ImportDefinition.TableId
             DefinitionNode.Tag = ImportDefinition
-            Node.Nodes.Add(DefinitionNode)
+            ' Formatted before it joins the tree, so setting its check box raises no NodeCheckedChanged (which saves).
             FormatNode(DefinitionNode)
+            Node.Nodes.Add(DefinitionNode)
             For Each ImportColumn As ImportColumn In ImportDefinition.ImportColumns
                 Dim ColumnNode As New RadTreeNode(ImportColumn.Column)
                 ColumnNode.Tag = ImportColumn

@@ -42,14 +42,15 @@ Partial Public Class FormMBuilder
     End Sub
 
     ''' <summary>
-    ''' Shows the first selected entity's layer in the layer tree, so Info and the property grid
-    ''' follow the selection in the model.
+    ''' Shows the first selected entity in the layer tree (a block reference's own node, any other
+    ''' entity's layer), so Info and the property grid follow the selection in the model.
     ''' </summary>
     Private Sub ViewportLayout1_SelectionChanged(sender As Object, e As EventArgs) Handles ViewportLayout1.SelectionChanged
         Try
             For Each Entity As Entity In ViewportLayout1.Entities
                 If Entity.Selected Then
                     Dim Node As RadTreeNode = FindEntityNode(LayerTreeView.Nodes, Entity)
+                    If IsNothing(Node) Then Node = FindNode(LayerTreeView, Entity.LayerName)
                     If Not IsNothing(Node) Then LayerTreeView.SelectedNode = Node
                     Exit For
                 End If

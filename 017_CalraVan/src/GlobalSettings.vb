@@ -108,7 +108,8 @@ Module GlobalSettings
             End If
 
             ' The exe part is stripped to leave the install folder. For example,
-            ' C:\CalraVan\Bin\CalraVan.exe becomes C:\CalraVan.
+            ' C:\CalraVan\Bin\CalraVan.exe becomes C:\CalraVan (on Mono, / becomes \ first).
+            sys.Path = sys.Path.Replace(IO.Path.DirectorySeparatorChar, "\")
             Change(sys.Path, "\Bin\CalraVan.exe", "")
             Change(sys.Path, "\Bin\Debug\CalraVan.exe", "")
 

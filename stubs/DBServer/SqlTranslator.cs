@@ -1,7 +1,7 @@
 // Stand-in for the maker's database web service (DBServer.asmx): reads the Access/SQL Server SQL
 // forms that the program's own SQL uses in SQLite's terms. Only these:
 //   SELECT [DISTINCT] TOP n ...      -> SELECT [DISTINCT] ... LIMIT n   (outermost select)
-//   {guid} '{guid}' {guid {guid}}    -> 'guid' (lower case, as the stand-in stores Guid columns)
+//   {guid} '{guid}' "guid" {guid {guid}} -> 'guid' (lower case, as the stand-in stores Guid columns)
 //   #MM/dd/yyyy [HH:mm[:ss]]#         -> 'yyyy-MM-dd HH:mm:ss' (as the stand-in stores dates)
 //   BETWEEN 'yyyyMMdd' AND 'yyyyMMdd' -> BETWEEN 'yyyy-MM-dd 00:00:00' AND ... (SQL Server date strings)
 //   Tbl.Table, Tbl.Group ...          -> Tbl.[Table], Tbl.[Group] (keywords as qualified column names)
@@ -13,7 +13,7 @@ using Microsoft.Data.Sqlite;
 public static class SqlTranslator
 {
     const string Hex = "[0-9a-fA-F]{8}-[0-9a-fA-F]{4}-[0-9a-fA-F]{4}-[0-9a-fA-F]{4}-[0-9a-fA-F]{12}";
-    static readonly Regex GuidLiteral = new(@"\{guid\s*\{(" + Hex + @")\}\s*\}|'\{(" + Hex + @")\}'|\{(" + Hex + @")\}|'(" + Hex + ")'", RegexOptions.IgnoreCase);
+    static readonly Regex GuidLiteral = new(@"\{guid\s*\{(" + Hex + @")\}\s*\}|'\{(" + Hex + @")\}'|\{(" + Hex + @")\}|'(" + Hex + ")'|\"(" + Hex + ")\"", RegexOptions.IgnoreCase);
     static readonly Regex DateLiteral = new(@"#(\d{1,2})/(\d{1,2})/(\d{4})(?:\s+(\d{1,2}):(\d{2})(?::(\d{2}))?)?#");
     static readonly Regex BetweenDates = new(@"\bBETWEEN\s+'(\d{4})(\d{2})(\d{2})'\s+AND\s+'(\d{4})(\d{2})(\d{2})'", RegexOptions.IgnoreCase);
     static readonly Regex Top = new(@"^(\s*select\s+(?:distinct\s+)?)top\s+(\d+)\s+", RegexOptions.IgnoreCase);
@@ -26,7 +26,7 @@ public static class SqlTranslator
         sql = QualifiedKeyword.Replace(sql, "[$1]");
         sql = GuidLiteral.Replace(sql, m =>
         {
-            var g = m.Groups[1].Success ? m.Groups[1].Value : m.Groups[2].Success ? m.Groups[2].Value : m.Groups[3].Success ? m.Groups[3].Value : m.Groups[4].Value;
+            var g = m.Groups[1].Success ? m.Groups[1].Value : m.Groups[2].Success ? m.Groups[2].Value : m.Groups[3].Success ? m.Groups[3].Value : m.Groups[4].Success ? m.Groups[4].Value : m.Groups[5].Value;
             return "'" + g.ToLowerInvariant() + "'";
         });
         sql = DateLiteral.Replace(sql, m =>

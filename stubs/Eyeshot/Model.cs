@@ -290,8 +290,10 @@ namespace devDept.Eyeshot
             foreach (var entity in Entities)
             {
                 if (entity.BoxMin == null) continue;
+                // WorldToScreen counts Y up from the bottom, the mouse down from the top.
                 Point3D a = WorldToScreen(entity.BoxMin), b = WorldToScreen(entity.BoxMax);
-                if (e.X >= Math.Min(a.X, b.X) - 3 && e.X <= Math.Max(a.X, b.X) + 3 && e.Y >= Math.Min(a.Y, b.Y) - 3 && e.Y <= Math.Max(a.Y, b.Y) + 3)
+                double y = Height - e.Y;
+                if (e.X >= Math.Min(a.X, b.X) - 3 && e.X <= Math.Max(a.X, b.X) + 3 && y >= Math.Min(a.Y, b.Y) - 3 && y <= Math.Max(a.Y, b.Y) + 3)
                 {
                     entity.Selected = true;
                     break;

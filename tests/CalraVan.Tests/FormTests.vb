@@ -13,6 +13,8 @@ Public Class FormTests
         MessageBoxes.Watch()
         SetGlobal("sys", New SystemUtilities2.sysDefinition With {.Setup = "UK", .WrkPath = IO.Path.GetTempPath})
         SetGlobal("cFormMain", New FormMain)
+        ' No data form from another test: the forms take their database and rows from it.
+        SetGlobal("cFormData", Nothing)
     End Sub
 
     <Fact>
@@ -100,6 +102,8 @@ Public Class FormTests
     <Fact>
     Public Sub MBuilderModel_WritingModelValuesNeedsASection()
         Using F As New FormMBuilderModel
+            ' The lists may have chosen the demo database's section: none is chosen here.
+            SetMember(F, "Section", Nothing)
             MessageBoxes.Shown.Clear()
             Raise(GetMember(F, "bWriteModelValuesToSection"), "OnClick", EventArgs.Empty)
             Assert.Contains("Select Section", MessageBoxes.Shown)

@@ -155,6 +155,8 @@ namespace Telerik.WinControls.UI
         public DateTime? NullableValue { get => Checked || !ShowCheckBox ? (DateTime?)Value : null; set { if (value.HasValue) Value = value.Value; else if (ShowCheckBox) Checked = false; } }
         public string NullText { get; set; }
         public bool ReadOnly { get => !Enabled; set => Enabled = !value; }
+        /// <summary>Text that reads as a date sets the value; other text (a designer's date in another locale) is ignored.</summary>
+        public override string Text { get => base.Text; set { if (DateTime.TryParse(value, out var d)) Value = d; } }
         public event EventHandler ValueChanging;
     }
     public class RadDateTimePickerElement : RadElement
