@@ -126,6 +126,11 @@ Partial Public Class FormMBuilder
     End Sub
 
     Private Sub FormMBuilder_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        ' The Dispose calls below raise Disposed again where the framework does not skip an
+        ' already disposing form (Mono): once is enough.
+        Static Busy As Boolean
+        If Busy Then Exit Sub
+        Busy = True
         Try
             GlobalSettings.cFormMBuilder.Dispose()
             ' Clearing the field after Dispose stops later code from reaching the disposed object

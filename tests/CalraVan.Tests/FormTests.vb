@@ -134,4 +134,18 @@ Public Class FormTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MBuilder_ClickOnAnEntityShowsItsLayer()
+        Using F As New FormMBuilder(New SystemUtilities2.sysDefinition With {.Setup = "DK", .WrkPath = IO.Path.GetTempPath})
+            Dim Viewport As devDept.Eyeshot.Model = CType(GetMember(F, "ViewportLayout1"), devDept.Eyeshot.Model)
+            Dim Layers As RadTreeView = CType(GetMember(F, "LayerTreeView"), RadTreeView)
+            Layers.Nodes.Add(New RadTreeNode("Clay") With {.Value = "Clay"})
+            Viewport.Entities.Add(New devDept.Eyeshot.Entities.Line(0, 0, 10, 10) With {.LayerName = "Clay"})
+            Viewport.ZoomFit()
+            Dim Centre = Viewport.WorldToScreen(New devDept.Geometry.Point3D(5, 5, 0))
+            Raise(Viewport, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, CInt(Centre.X), Viewport.Height - CInt(Centre.Y), 0))
+            Assert.Equal("Clay", Layers.SelectedNode?.Text)
+        End Using
+    End Sub
+
 End Class
